@@ -1,0 +1,57 @@
+Imports IxmeTo
+Imports AppState
+
+Namespace BribeLor
+''' <summary>
+''' Load always switches this dialog to the no-update state. After Load only OK is visible.
+''' </summary>
+Public Class frmUpdate
+
+    Private Sub btnLater_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLater.Click
+        ' Both exits return Abort. Dispose closes the form, so ShowDialog returns that result.
+        Me.DialogResult = System.Windows.Forms.DialogResult.Abort
+        Me.Dispose()
+    End Sub
+
+    '29 juin 2015
+    Private Sub frmUpdate_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Try
+            ' Overrides the designer title. The caption must match the buttons shown below.
+            Me.Text = "No Software Updates Available"
+
+            btnDownload.Hide()
+            btnLater.Hide()
+
+            cmdOK.Show()
+
+        Catch ex As Exception
+            ' Errors are reported with this form as owner, and the dialog stays open.
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, AlviFenName, Me)
+        End Try
+    End Sub
+
+    '29 juin 2015 06 21 2200
+    Private Sub btnDownload_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDownload.Click
+        Try
+            Me.Hide()
+            ' Str gives a non-negative number a leading space; the trims remove it. Str(1024) is "
+            ' 1024", which becomes "1024".
+            MsgBox("Restart Automatic download and install of BribeLor" & LTrim(RTrim(Str(FileSizeBytes))) & " for: " & LatestVersion & "", MsgBoxStyle.OkOnly)
+
+            Dim p As String = "http://www.vendor.example/product" & LTrim(RTrim(Str(FileSizeBytes))) & "/" & LTrim(RTrim(LatestVersion)) & ""
+            ' The browser is started before End. End stops the process at once, so FormClosing
+            ' handlers and the dialog result never run.
+            Process.Start(p)
+            End
+        Catch ex As Exception
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, AlviFenName, Me)
+            Exit Sub
+        End Try
+    End Sub
+
+    Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
+        Me.DialogResult = System.Windows.Forms.DialogResult.Abort
+        Me.Dispose()
+    End Sub
+End Class
+End Namespace

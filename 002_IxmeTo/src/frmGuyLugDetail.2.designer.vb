@@ -1,0 +1,62 @@
+Partial Class frmGuyLugDetail
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents PictureBox2 As System.Windows.Forms.PictureBox
+    Public WithEvents btnResetGraphics As System.Windows.Forms.Button
+    Friend WithEvents lblElAdj As System.Windows.Forms.Label
+    Public WithEvents btnDrawing As System.Windows.Forms.Button
+    Friend WithEvents pnlGuyClassification As System.Windows.Forms.Panel
+    Friend WithEvents rbStrand As System.Windows.Forms.RadioButton
+    Friend WithEvents lblGuyClassification As System.Windows.Forms.Label
+    Friend WithEvents rbRope As System.Windows.Forms.RadioButton
+    Friend WithEvents lblGuyWireDia As System.Windows.Forms.Label
+    Friend WithEvents lblElevation As System.Windows.Forms.Label
+    Friend WithEvents txtElevation As System.Windows.Forms.TextBox
+    Friend WithEvents txtGuyWireDia As System.Windows.Forms.TextBox
+    Friend WithEvents tcGuyLugDetail As System.Windows.Forms.TabControl
+    Friend WithEvents tpSingleGuyLug As System.Windows.Forms.TabPage
+    Friend WithEvents lblSingleFilletWeldLegSize As System.Windows.Forms.Label
+    Friend WithEvents lblCheekPlateOD As System.Windows.Forms.Label
+    Friend WithEvents lblRepadBandExtensionAboveOrBelowLug As System.Windows.Forms.Label
+    Friend WithEvents lblCheekPlateThickness As System.Windows.Forms.Label
+    Friend WithEvents lblRepadBandThickness As System.Windows.Forms.Label
+    Friend WithEvents lblStiffeningRingThickness As System.Windows.Forms.Label
+    Friend WithEvents lblSingleHoleDiameter As System.Windows.Forms.Label
+    Friend WithEvents lblSingleLugThickness As System.Windows.Forms.Label
+    Friend WithEvents lblDistFromTopOfLugToHole As System.Windows.Forms.Label
+    Friend WithEvents lblRadiusOfLug As System.Windows.Forms.Label
+    Friend WithEvents lblDistFromODOfRepadToHole As System.Windows.Forms.Label
+    Friend WithEvents txtSingleFilletWeldLegSize As System.Windows.Forms.TextBox
+    Friend WithEvents txtCheekPlateOD As System.Windows.Forms.TextBox
+    Friend WithEvents txtCheekPlateThickness As System.Windows.Forms.TextBox
+    Friend WithEvents txtRepadBandExtensionAboveOrBelowLug As System.Windows.Forms.TextBox
+    Friend WithEvents txtRepadBandThickness As System.Windows.Forms.TextBox
+    Friend WithEvents txtStiffeningRingThickness As System.Windows.Forms.TextBox
+    Friend WithEvents txtSingleHoleDiameter As System.Windows.Forms.TextBox
+    Friend WithEvents txtSingleLugThickness As System.Windows.Forms.TextBox
+    Friend WithEvents txtDistFromTopOfLugToHole As System.Windows.Forms.TextBox
+    Friend WithEvents txtRadiusOfLug As System.Windows.Forms.TextBox
+    Friend WithEvents txtDistFromODOfRepadToHole As System.Windows.Forms.TextBox
+    Friend WithEvents tpDoubleGuyLug As System.Windows.Forms.TabPage
+    Friend WithEvents lblFilletWeldLegSize As System.Windows.Forms.Label
+    Friend WithEvents lblLugHeight As System.Windows.Forms.Label
+    Friend WithEvents lblThicknessOfStiffeners As System.Windows.Forms.Label
+    Friend WithEvents txtLugHeight As System.Windows.Forms.TextBox
+    Friend WithEvents txtDistFromEdgeOfStiffenerToHole As System.Windows.Forms.TextBox
+    Friend WithEvents txtLugRadius As System.Windows.Forms.TextBox
+    Friend WithEvents txtLugThickness As System.Windows.Forms.TextBox
+    Friend WithEvents txtHoleDiameter As System.Windows.Forms.TextBox
+    Friend WithEvents txtThicknessOfCheekPlate As System.Windows.Forms.TextBox
+    Friend WithEvents txtODOfCheckPlate As System.Windows.Forms.TextBox
+    Friend WithEvents txtDepthOfStiffeners As System.Windows.Forms.TextBox
+    Friend WithEvents txtThicknessOfStiffeners As System.Windows.Forms.TextBox
+    Friend WithEvents txtFilletWeldLegSize As System.Windows.Forms.TextBox
+    Friend WithEvents lblDepthOfStiffeners As System.Windows.Forms.Label
+    Friend WithEvents lblODOfCheckPlate As System.Windows.Forms.Label
+    Friend WithEvents lblThicknessOfCheekPlate As System.Windows.Forms.Label
+    Friend WithEvents lblHoleDiameter As System.Windows.Forms.Label
+    Friend WithEvents lblLugThickness As System.Windows.Forms.Label
+    Friend WithEvents lblLugRadius As System.Windows.Forms.Label
+    Friend WithEvents lblDistFromEdgeOfStiffenerToHole As System.Windows.Forms.Label
+
+End Class
