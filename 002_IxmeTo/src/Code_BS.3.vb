@@ -1,5 +1,5 @@
 Imports System.Math
-Imports ValretroLibrary
+Imports MecaLibrary
 
 Partial Public Module Code_BS
 
@@ -20,10 +20,10 @@ Partial Public Module Code_BS
         Public Property Dist_To_Sea As Double
         Public Property Terrain As String
         '----------------------------------------------------
-        Public Property UserInput As ValretroInput.clsUserInputCollection
-        Public Property FEA As ValretroLibrary.Valretro_RisFEA.clsRisFEA
+        Public Property UserInput As MecaInput.clsUserInputCollection
+        Public Property FEA As MecaLibrary.Meca_RisFEA.clsRisFEA
         Public Property DampCriteria As Damp_Criteria_Module.clsDamp_Criteria
-        Public Property DynMode As Valretro_FEA.clsDynMode
+        Public Property DynMode As Meca_FEA.clsDynMode
         Public Property WindLoads As MembJointLoads.clsMembJointLoad_Collection
         Public Property Fac_BS4076 As Double
 
@@ -51,15 +51,15 @@ Partial Public Module Code_BS
         '--- Read from input file
         Public Sub FileIO(ByVal objSR As System.IO.StreamReader, ByVal objSW As System.IO.StreamWriter, ByVal readOrWrite As String)
             Try
-                ValretroFileIO.LineIO(objSR, objSW, readOrWrite, "WIND_BS6399.VB", Vb, 0)
-                ValretroFileIO.LineIO(objSR, objSW, readOrWrite, "WIND_BS6399.DS", Ds, 0)
-                ValretroFileIO.LineIO(objSR, objSW, readOrWrite, "WIND_BS6399.SE", Se, 0)
-                ValretroFileIO.LineIO(objSR, objSW, readOrWrite, "WIND_BS6399.S", s, 0)
-                ValretroFileIO.LineIO(objSR, objSW, readOrWrite, "WIND_BS6399.SS", Ss, 0)
-                ValretroFileIO.LineIO(objSR, objSW, readOrWrite, "WIND_BS6399.SP", Sp, 0)
-                ValretroFileIO.LineIO(objSR, objSW, readOrWrite, "WIND_BS6399.KT", Kt, 0)
-                ValretroFileIO.LineIO(objSR, objSW, readOrWrite, "WIND_BS6399.DIST_TO_SEA", Dist_To_Sea, 0)
-                ValretroFileIO.LineIO(objSR, objSW, readOrWrite, "WIND_BS6399.TERRAIN", Terrain, "A")
+                MecaFileIO.LineIO(objSR, objSW, readOrWrite, "WIND_BS6399.VB", Vb, 0)
+                MecaFileIO.LineIO(objSR, objSW, readOrWrite, "WIND_BS6399.DS", Ds, 0)
+                MecaFileIO.LineIO(objSR, objSW, readOrWrite, "WIND_BS6399.SE", Se, 0)
+                MecaFileIO.LineIO(objSR, objSW, readOrWrite, "WIND_BS6399.S", s, 0)
+                MecaFileIO.LineIO(objSR, objSW, readOrWrite, "WIND_BS6399.SS", Ss, 0)
+                MecaFileIO.LineIO(objSR, objSW, readOrWrite, "WIND_BS6399.SP", Sp, 0)
+                MecaFileIO.LineIO(objSR, objSW, readOrWrite, "WIND_BS6399.KT", Kt, 0)
+                MecaFileIO.LineIO(objSR, objSW, readOrWrite, "WIND_BS6399.DIST_TO_SEA", Dist_To_Sea, 0)
+                MecaFileIO.LineIO(objSR, objSW, readOrWrite, "WIND_BS6399.TERRAIN", Terrain, "A")
             Catch ex As Exception
                 Throw ex
             End Try
@@ -105,8 +105,8 @@ Partial Public Module Code_BS
             Bs = Me.DampCriteria.Calc_Bs(Me.DynMode.ModeNum, Nothing, "ENGLISH")
         End Function
         '----------------------------------------------------
-        Public Function Calc_Sa(ByVal Units As String, Optional ByRef _Output As ValretroOutput.clsOutput_Collection = Nothing) As Double
-            Dim Output As New ValretroOutput.clsOutput_Collection
+        Public Function Calc_Sa(ByVal Units As String, Optional ByRef _Output As MecaOutput.clsOutput_Collection = Nothing) As Double
+            Dim Output As New MecaOutput.clsOutput_Collection
             Try
                 Dim SaSub1 As Double
                 Dim SaSub2 As Double
@@ -115,11 +115,11 @@ Partial Public Module Code_BS
                 ' For example, Ds = 100 gives 1.1. With Dt = 50, Se = 0.1 and s = 0.5, Sa2 = 1.05
                 ' + 0.06 = 1.11, so Sa is 1.11.
                 SaSub1 = 1 + 0.001 * Ds
-                Output.Add("Sa1", "1 + 0.001 * Ds    {Eqn 9}", SaSub1, Units, ValretroUnits.Unit_None3)
+                Output.Add("Sa1", "1 + 0.001 * Ds    {Eqn 9}", SaSub1, Units, MecaUnits.Unit_None3)
                 ' Dt is not read from the form or file here and is not copied by Clone, so it
                 ' keeps whatever was set directly, 0 by default.
                 SaSub2 = 1 + 0.001 * Dt + 1.2 * Se * s
-                Output.Add("Sa2", "1 + 0.001 * Dt + 1.2 * Se * s     {Eqn 10}", SaSub2, Units, ValretroUnits.Unit_None3)
+                Output.Add("Sa2", "1 + 0.001 * Dt + 1.2 * Se * s     {Eqn 10}", SaSub2, Units, MecaUnits.Unit_None3)
 
                 ' A tie takes Sa2; the value is the same either way.
                 If SaSub1 > SaSub2 Then
@@ -127,7 +127,7 @@ Partial Public Module Code_BS
                 Else
                     Sa = SaSub2
                 End If
-                Output.Add("Sa", "Greater of Sa1 or Sa2", Sa, Units, ValretroUnits.Unit_None3)
+                Output.Add("Sa", "Greater of Sa1 or Sa2", Sa, Units, MecaUnits.Unit_None3)
 
                 ' Lines are added only when the caller passes a collection, so the call inside
                 ' Calc_Vs adds nothing to the report.
@@ -141,9 +141,9 @@ Partial Public Module Code_BS
         '----------------------------------------------------
         '--- Equation 8 Reference
         Public Function Calc_Vs(ByVal Units As String, _
-                    Optional ByVal _Output As ValretroOutput.clsOutput_Collection = Nothing, _
+                    Optional ByVal _Output As MecaOutput.clsOutput_Collection = Nothing, _
                                 Optional ByVal Consider_BS4076 As Boolean = True) As Double
-            Dim Output As New ValretroOutput.clsOutput_Collection
+            Dim Output As New MecaOutput.clsOutput_Collection
             Try
                 Dim Vs As Double
                 Vs = 0
@@ -155,13 +155,13 @@ Partial Public Module Code_BS
                     Output.AddLine("BS 4076 is being used, and as a result of the vortex shedding analysis per")
                     Output.AddLine("Appendix B, a factor must be multiplied by the wind speed in the Along Wind Analysis.")
                     Output.AddBlank()
-                    Output.Add("Fac_BS4076", "Factor multiplied by wind speed per BS 4076 Appendix B", Fac_BS4076, "NONE", ValretroUnits.Unit_None3)
+                    Output.Add("Fac_BS4076", "Factor multiplied by wind speed per BS 4076 Appendix B", Fac_BS4076, "NONE", MecaUnits.Unit_None3)
                     ' The literal 1 stands for Sd in the reported formula.
                     Vs = Vb * Sa * 1 * Ss * Sp * Fac_BS4076
-                    Output.Add("Vs", "Vb * Sa * Sd * Ss * Sp * Fac_BS4076 {Modified Eqn 8 per BS4076}", Vs, Units, ValretroUnits.Unit_Velocity)
+                    Output.Add("Vs", "Vb * Sa * Sd * Ss * Sp * Fac_BS4076 {Modified Eqn 8 per BS4076}", Vs, Units, MecaUnits.Unit_Velocity)
                 Else
                     Vs = Vb * Sa * 1 * Ss * Sp
-                    Output.Add("Vs", "Vb * Sa * Sd * Ss * Sp      {Eqn 8}", Vs, Units, ValretroUnits.Unit_Velocity, "METRIC")
+                    Output.Add("Vs", "Vb * Sa * Sd * Ss * Sp      {Eqn 8}", Vs, Units, MecaUnits.Unit_Velocity, "METRIC")
                 End If
                 If _Output IsNot Nothing Then _Output.Add(Output)
 
@@ -171,11 +171,11 @@ Partial Public Module Code_BS
             End Try
         End Function
         '----------------------------------------------------
-        Public Function Calc_Wind_Press(ByVal _FEA As ValretroLibrary.Valretro_RisFEA.clsRisFEA, _
+        Public Function Calc_Wind_Press(ByVal _FEA As MecaLibrary.Meca_RisFEA.clsRisFEA, _
                                         ByVal _DampCriteria As Damp_Criteria_Module.clsDamp_Criteria, _
-                                        ByVal Units As String, ByRef TOC As ValretroOutput.clsTOC_Collection) As ValretroOutput.clsOutput_Collection
+                                        ByVal Units As String, ByRef TOC As MecaOutput.clsTOC_Collection) As MecaOutput.clsOutput_Collection
 
-            Dim Output As New ValretroOutput.clsOutput_Collection
+            Dim Output As New MecaOutput.clsOutput_Collection
             Try
                 '--- Set to Self's Variables
                 Me.FEA = _FEA
@@ -199,14 +199,14 @@ Partial Public Module Code_BS
                 Dim He As Double            '--- Effective Height of structure
                 ' He is h alone, without Base_Dist.
                 He = h()
-                Output.Add("He", "Effective Height of structure", He, "METRIC", ValretroUnits.Unit_Len_Big, "METRIC")
+                Output.Add("He", "Effective Height of structure", He, "METRIC", MecaUnits.Unit_Len_Big, "METRIC")
                 '--- Define Step 1 (Establish Structural Damping)
-                Output.Add("Bs", "Structural Damping", Bs(), Units, ValretroUnits.Unit_None4)
+                Output.Add("Bs", "Structural Damping", Bs(), Units, MecaUnits.Unit_None4)
 
                 '--- Define Step 2 (Establish Natural Frequency)
                 Dim NF As Double
                 NF = Me.DynMode.Frequency
-                Output.Add("NF", "Natural Frequency", NF, Units, ValretroUnits.Unit_Hz)
+                Output.Add("NF", "Natural Frequency", NF, Units, MecaUnits.Unit_Hz)
 
                 '--- Define Step 3 (Calculate Amplification Factors)
                 Dim Sa As Double
@@ -218,8 +218,8 @@ Partial Public Module Code_BS
                 If Me.Sp = 0 Then Me.Sp = 1
                 '--- Define Step 4 (To Base Wind Speed)
                 Dim Vs As Double
-                Output.Add("Ss", "Seasonal Factor (See 2.2.2.4)", Me.Ss, "NONE", ValretroUnits.Unit_None3)
-                Output.Add("Sp", "Probability Factor (See 2.2.2.5)", Me.Sp, "NONE", ValretroUnits.Unit_None3)
+                Output.Add("Ss", "Seasonal Factor (See 2.2.2.4)", Me.Ss, "NONE", MecaUnits.Unit_None3)
+                Output.Add("Sp", "Probability Factor (See 2.2.2.5)", Me.Sp, "NONE", MecaUnits.Unit_None3)
                 ' Vs is always calculated in metric, whatever Units holds.
                 Vs = Calc_Vs("METRIC", Output)
                 '----------------------------------------
@@ -228,13 +228,13 @@ Partial Public Module Code_BS
                 Dim St As Double
                 Calc_Table22(Sc, St)
                 Output.AddBlank()
-                Output.Add("Sc", "Fetch factor per Table 22", Sc, Units, ValretroUnits.Unit_None3)
-                Output.Add("St", "Turbulence factor per Table 22", St, Units, ValretroUnits.Unit_None3)
+                Output.Add("Sc", "Fetch factor per Table 22", Sc, Units, MecaUnits.Unit_None3)
+                Output.Add("St", "Turbulence factor per Table 22", St, Units, MecaUnits.Unit_None3)
                 Dim Tc As Double    '--- Fetch adjustment factor per Table 23
                 Dim Tt As Double    '--- Turbulence factor per Table 23
                 Calc_Table23(Tc, Tt)
-                Output.Add("Tc", "Fetch adjustment factor per Table 23", Tc, Units, ValretroUnits.Unit_None3)
-                Output.Add("Tt", "Turbulence factor per Table 23", Tt, Units, ValretroUnits.Unit_None3)
+                Output.Add("Tc", "Fetch adjustment factor per Table 23", Tc, Units, MecaUnits.Unit_None3)
+                Output.Add("Tt", "Turbulence factor per Table 23", Tt, Units, MecaUnits.Unit_None3)
                 Dim Sh As Double
                 ' The Sh pieces meet at Se = 0.3, where 2 * 0.3 * s equals 0.6 * s. For example,
                 ' Se = 0.2 and s = 0.5 give Sh = 0.2.
@@ -245,11 +245,11 @@ Partial Public Module Code_BS
                 Else
                     Sh = 0.6 * s
                 End If
-                Output.Add("Sh", "Topographic Increment (per Table 25)", Sh, Units, ValretroUnits.Unit_None3)
+                Output.Add("Sh", "Topographic Increment (per Table 25)", Sh, Units, MecaUnits.Unit_None3)
 
                 Dim gt As Double    '--- Gust Peak Factor (dimensionless) 
                 gt = Calc_gt(Me.h(), Sa)
-                Output.Add("gt", "Gust peak factor (a = Stack Ht)", gt, Units, ValretroUnits.Unit_None3)
+                Output.Add("gt", "Gust peak factor (a = Stack Ht)", gt, Units, MecaUnits.Unit_None3)
 
                 Dim Sg As Double    '--- Gust factor 
                 ' The match is case-sensitive. Any value other than "A", including an empty
@@ -260,19 +260,19 @@ Partial Public Module Code_BS
                     Sg = 1 + gt * St * Tt
                 End If
                 If Terrain = "A" Then
-                    Output.Add("Sg", "Gust Factor (1+gt*St) [Annex C.1.2]", Sg, Units, ValretroUnits.Unit_None3)
+                    Output.Add("Sg", "Gust Factor (1+gt*St) [Annex C.1.2]", Sg, Units, MecaUnits.Unit_None3)
                 Else
-                    Output.Add("Sg", "Gust Factor (1+gt*St*Tt) [Annex C.1.2]", Sg, Units, ValretroUnits.Unit_None3)
+                    Output.Add("Sg", "Gust Factor (1+gt*St*Tt) [Annex C.1.2]", Sg, Units, MecaUnits.Unit_None3)
                 End If
 
                 Dim So As Double    '--- Effective Design Wind Speed
                 ' The same Terrain test as for Sg: only "A" leaves out Tc.
                 If Terrain = "A" Then
                     So = Sc * (1 + Sh)
-                    Output.Add("So", "Sc * (1 + Sh)", So, Units, ValretroUnits.Unit_None3)
+                    Output.Add("So", "Sc * (1 + Sh)", So, Units, MecaUnits.Unit_None3)
                 Else
                     So = Sc * Tc * (1 + Sh)
-                    Output.Add("So", "Sc * Tc * (1 + Sh)", So, Units, ValretroUnits.Unit_None3)
+                    Output.Add("So", "Sc * Tc * (1 + Sh)", So, Units, MecaUnits.Unit_None3)
                 End If
 
                 '--- Define Step 6 (Calculate Dynamic Amplification Factor)
@@ -288,13 +288,13 @@ Partial Public Module Code_BS
                     b = a
                     Dim es As Double
                     es = ((h_adj() ^ 2) + (a / 2 + b / 2) ^ 2) ^ 0.5  '--- Find Eff Diam
-                    Output.Add("a", "Diagonal dimension for entire stack height", es, "METRIC", ValretroUnits.Unit_Elev2, "METRIC")
+                    Output.Add("a", "Diagonal dimension for entire stack height", es, "METRIC", MecaUnits.Unit_Elev2, "METRIC")
 
                     Dim Ca As Double    '--- Size Effect Factor [Table 4]
                     ' Ca is worked out once from the overall es and reused unchanged for every
                     ' element's force.
                     Ca = Calc_Ca(h(), es)
-                    Output.Add("Ca", "Size effect factor from Table 4 ", Ca, "NONE", ValretroUnits.Unit_None3)
+                    Output.Add("Ca", "Size effect factor from Table 4 ", Ca, "NONE", MecaUnits.Unit_None3)
 
                     '--- Calc Combined Turbulence and Building Factor [Eq 21]
                     '--- Note: h in metric
@@ -304,12 +304,12 @@ Partial Public Module Code_BS
                     ' With Double arithmetic, a zero NF or Bs gives Infinity or NaN here rather
                     ' than raising an exception.
                     KtxKb = Kt * ((20 * So / (NF ^ 2 * es)) ^ (2 / 3)) * (Vs / (24 * Bs()))
-                    Output.Add("KhxKb", "(Kt*(20*So/(NF^2)*a)^0.667)*(Vs / (24*Bs))", KtxKb, Units, ValretroUnits.Unit_None2)
+                    Output.Add("KhxKb", "(Kt*(20*So/(NF^2)*a)^0.667)*(Vs / (24*Bs))", KtxKb, Units, MecaUnits.Unit_None2)
 
                     Dim Ct As Double    '--- Dynamic Amplification Factor [Eqn C.1]
                     ' If gt * St is zero then Sg is 1, the first bracket is 0, and Ct is 0.
                     Ct = (1 - (1 / Sg ^ 2)) * ((1 + KtxKb / 60) ^ 0.5 - 1)
-                    Output.Add("Ct", "Dynamic Augmentation Factor     {Eqn C.1}", Ct, Units, ValretroUnits.Unit_None3)
+                    Output.Add("Ct", "Dynamic Augmentation Factor     {Eqn C.1}", Ct, Units, MecaUnits.Unit_None3)
                     Output.AddBlank()
 
                     '--- Define Remaining Equations for Calculating Wind Force
@@ -325,7 +325,7 @@ Partial Public Module Code_BS
                         Output.AddLine("      BribeLor, if a factor is to be applied please include that factor")
                         Output.AddLine("      by manually adjusting the load factor in the load combinations.")
                         Output.AddBlank()
-                        Output.Add("DynFac", "Struc is dynamic, more rigorous calc's needed, use 1.0", 1, "NONE", ValretroUnits.Unit_None3)
+                        Output.Add("DynFac", "Struc is dynamic, more rigorous calc's needed, use 1.0", 1, "NONE", MecaUnits.Unit_None3)
                         Output.AddBlank()
                         DynFac = 1
                     Else
@@ -334,7 +334,7 @@ Partial Public Module Code_BS
                         Output.AddLine("multiplied by the loads calculated below. (Ref C1.2)")
                         Output.AddBlank()
                         DynFac = 1 + Ct
-                        Output.Add("DynFac", "Ratio of Peak deflection to static deflection: 1 + Ct", DynFac, "NONE", ValretroUnits.Unit_None3)
+                        Output.Add("DynFac", "Ratio of Peak deflection to static deflection: 1 + Ct", DynFac, "NONE", MecaUnits.Unit_None3)
 
                         Output.AddBlank()
                     End If
@@ -428,7 +428,7 @@ Partial Public Module Code_BS
                         ArrLoadT.Add(WindLoad)
                         ' One pressure per element, converted to English units, in the same order
                         ' as RisElems.
-                        WindPress.Add(Qs * Ca * DynFac * ValretroUnits.Unit_WindPress.English_Per_Metric)
+                        WindPress.Add(Qs * Ca * DynFac * MecaUnits.Unit_WindPress.English_Per_Metric)
                         ArrAr.Add(Ar)
                         '--- Calc Cpe value in Table 7
                         Cpe = Calc_Cpe(Z, D, True)
@@ -443,34 +443,34 @@ Partial Public Module Code_BS
                     ' The sum is appended as one extra last row. ArrLoad then holds Count+1
                     ' entries while the other columns hold Count, and the table shows that extra
                     ' row as the structure total.
-                    ArrLoad.Add(ValretroFunctions.Arraylist_Summation(ArrLoad))
+                    ArrLoad.Add(MecaFunctions.Arraylist_Summation(ArrLoad))
                     '----------------------------
                     '--- Place Data to Table 
-                    Dim TableData As ValretroTables.clsTableData = New ValretroTables.clsTableData
+                    Dim TableData As MecaTables.clsTableData = New MecaTables.clsTableData
                     With TableData
-                        .Cols.AddCol("Elev", "", ValretroUnits.Unit_Elev2, Windows.Forms.HorizontalAlignment.Right,
+                        .Cols.AddCol("Elev", "", MecaUnits.Unit_Elev2, Windows.Forms.HorizontalAlignment.Right,
                                      Windows.Forms.HorizontalAlignment.Center, ArrElev1, "METRIC", "METRIC")
                         ' The same elevations are shown a second time, converted to English units.
-                        .Cols.AddCol("Elev", "", ValretroUnits.Unit_Elev2, Windows.Forms.HorizontalAlignment.Right,
+                        .Cols.AddCol("Elev", "", MecaUnits.Unit_Elev2, Windows.Forms.HorizontalAlignment.Right,
                                      Windows.Forms.HorizontalAlignment.Center, ArrElev1, "METRIC", "ENGLISH")
-                        .Cols.AddCol("Sb", "", ValretroUnits.Unit_None3, Windows.Forms.HorizontalAlignment.Right,
+                        .Cols.AddCol("Sb", "", MecaUnits.Unit_None3, Windows.Forms.HorizontalAlignment.Right,
                                      Windows.Forms.HorizontalAlignment.Center, ArrSb, "METRIC", "METRIC")
-                        .Cols.AddCol("Ve", "", ValretroUnits.Unit_Velocity, Windows.Forms.HorizontalAlignment.Right,
+                        .Cols.AddCol("Ve", "", MecaUnits.Unit_Velocity, Windows.Forms.HorizontalAlignment.Right,
                                      Windows.Forms.HorizontalAlignment.Center, ArrVe, "METRIC", "METRIC")
-                        .Cols.AddCol("qs", "", ValretroUnits.Unit_WindPress, Windows.Forms.HorizontalAlignment.Center,
+                        .Cols.AddCol("qs", "", MecaUnits.Unit_WindPress, Windows.Forms.HorizontalAlignment.Center,
                                      Windows.Forms.HorizontalAlignment.Center, ArrQs, "METRIC", "METRIC")
-                        .Cols.AddCol("Cpe", "", ValretroUnits.Unit_None3, Windows.Forms.HorizontalAlignment.Right,
+                        .Cols.AddCol("Cpe", "", MecaUnits.Unit_None3, Windows.Forms.HorizontalAlignment.Right,
                                      Windows.Forms.HorizontalAlignment.Center, ArrCpe, "ENGLISH", Units)
-                        .Cols.AddCol("Area", "", ValretroUnits.Unit_WindArea, Windows.Forms.HorizontalAlignment.Center,
+                        .Cols.AddCol("Area", "", MecaUnits.Unit_WindArea, Windows.Forms.HorizontalAlignment.Center,
                                      Windows.Forms.HorizontalAlignment.Center, ArrAr, "METRIC", "METRIC")
-                        .Cols.AddCol("Force", "Uniform", ValretroUnits.Unit_UniForce_lb_ft, Windows.Forms.HorizontalAlignment.Right,
+                        .Cols.AddCol("Force", "Uniform", MecaUnits.Unit_UniForce_lb_ft, Windows.Forms.HorizontalAlignment.Right,
                                      Windows.Forms.HorizontalAlignment.Center, ArrLoadT, "METRIC", "METRIC")
                         ' Both Total columns hold the extra summary row, as ArrLoad does.
-                        .Cols.AddCol("Force", "Total", ValretroUnits.Unit_Force, Windows.Forms.HorizontalAlignment.Right,
+                        .Cols.AddCol("Force", "Total", MecaUnits.Unit_Force, Windows.Forms.HorizontalAlignment.Right,
                                      Windows.Forms.HorizontalAlignment.Center, ArrLoad, "METRIC", "ENGLISH")
-                        .Cols.AddCol("Force", "Total", ValretroUnits.Unit_Force, Windows.Forms.HorizontalAlignment.Right,
+                        .Cols.AddCol("Force", "Total", MecaUnits.Unit_Force, Windows.Forms.HorizontalAlignment.Right,
                                      Windows.Forms.HorizontalAlignment.Center, ArrLoad, "METRIC", "METRIC")
-                        .SetAll("", "", "", 4, 85, ValretroGeneral.Font_Normal, ValretroGeneral.Font_Normal, True, True, True, True, False,
+                        .SetAll("", "", "", 4, 85, MecaGeneral.Font_Normal, MecaGeneral.Font_Normal, True, True, True, True, False,
                                 Windows.Forms.HorizontalAlignment.Center, False)
                         '--- Vsb Table Number (changed throughout code to Sb to match equations)
 
@@ -485,7 +485,7 @@ Partial Public Module Code_BS
                         End If
 
                         If Fac_BS4076 > 1 Then
-                            .AddNote("Fac_BS4076 = Factor multiplied by wind speed per BS 4076 Appendix B = " & ValretroUnits.Unit_None3.SendStrToForm(Fac_BS4076, "NONE", False, False))
+                            .AddNote("Fac_BS4076 = Factor multiplied by wind speed per BS 4076 Appendix B = " & MecaUnits.Unit_None3.SendStrToForm(Fac_BS4076, "NONE", False, False))
                             .AddNote("Vs         = Vb * Sa * Sd * Ss * Sp * Fac_BS4076  {Modified Eqn 8 per BS 4076}")
                         Else
                             .AddNote("Vs         = Vb * Sa * Sd * Ss * Sp      {Eqn 8}")

@@ -330,8 +330,8 @@ Partial Public Module Code_CICIND10
         Private _CICIND_Cat As New CICIND_Category.clsCICINDCategory_Collection
         Private _TyrsLife As Double
         Private _Partial_SF_Fatigue As Double
-        Private _UserInput As ValretroLibrary.ValretroInput.clsUserInputCollection
-        Private _FEA As New ValretroLibrary.Valretro_RisFEA.clsRisFEA
+        Private _UserInput As MecaLibrary.MecaInput.clsUserInputCollection
+        Private _FEA As New MecaLibrary.Meca_RisFEA.clsRisFEA
         Private _Vortex As New Code_CICIND10.clsVortex_CICIND10
         Private _Zelevs As New ArrayList
         Private _Zelevs_ft As New ArrayList
@@ -351,7 +351,7 @@ Partial Public Module Code_CICIND10
         Public Full_San As New Matrix
         Private Cols As Integer
         Private Rows As Integer
-        Private _DynMode As New ValretroLibrary.Valretro_FEA.clsDynMode
+        Private _DynMode As New MecaLibrary.Meca_FEA.clsDynMode
         ''' <summary>
         ''' Number of amplitude points per height in Full_a.
         ''' </summary>
@@ -412,22 +412,22 @@ Partial Public Module Code_CICIND10
             End Set
         End Property
 
-        Public Property UserInput() As ValretroLibrary.ValretroInput.clsUserInputCollection
+        Public Property UserInput() As MecaLibrary.MecaInput.clsUserInputCollection
             Get
                 Return _UserInput
             End Get
 
-            Set(ByVal Value As ValretroLibrary.ValretroInput.clsUserInputCollection)
+            Set(ByVal Value As MecaLibrary.MecaInput.clsUserInputCollection)
                 _UserInput = Value
             End Set
         End Property
 
-        Public Property FEA() As ValretroLibrary.Valretro_RisFEA.clsRisFEA
+        Public Property FEA() As MecaLibrary.Meca_RisFEA.clsRisFEA
             Get
                 Return _FEA
             End Get
 
-            Set(ByVal Value As ValretroLibrary.Valretro_RisFEA.clsRisFEA)
+            Set(ByVal Value As MecaLibrary.Meca_RisFEA.clsRisFEA)
                 _FEA = Value
             End Set
         End Property
@@ -541,12 +541,12 @@ Partial Public Module Code_CICIND10
             End Set
         End Property
 
-        Public Property DynMode() As ValretroLibrary.Valretro_FEA.clsDynMode
+        Public Property DynMode() As MecaLibrary.Meca_FEA.clsDynMode
             Get
                 Return _DynMode
             End Get
 
-            Set(ByVal Value As ValretroLibrary.Valretro_FEA.clsDynMode)
+            Set(ByVal Value As MecaLibrary.Meca_FEA.clsDynMode)
                 _DynMode = Value
             End Set
 
@@ -568,22 +568,22 @@ Partial Public Module Code_CICIND10
             CICIND_Cat = New CICIND_Category.clsCICINDCategory_Collection
         End Sub
 
-        Public Function UserInput_Setup(ByVal Units As String) As ValretroLibrary.ValretroInput.clsUserInputCollection
+        Public Function UserInput_Setup(ByVal Units As String) As MecaLibrary.MecaInput.clsUserInputCollection
 
 
-            Dim tmpUI As New ValretroLibrary.ValretroInput.clsUserInputCollection  'Holds user input values
+            Dim tmpUI As New MecaLibrary.MecaInput.clsUserInputCollection  'Holds user input values
 
             Try
 
                 With tmpUI
 
-                    .Add("", CodeDesc, "", "ENGLISH", ValretroLibrary.ValretroUnits.Unit_None3, "TITLE", CodeDesc, "", "", Nothing, False)
+                    .Add("", CodeDesc, "", "ENGLISH", MecaLibrary.MecaUnits.Unit_None3, "TITLE", CodeDesc, "", "", Nothing, False)
 
-                    .Add("Categories", "Construction Detail Category", "", Units, ValretroLibrary.ValretroUnits.Unit_None3, "BUTTON", "Categories", "", CodeName & "CICINDCategory", Nothing, False)
+                    .Add("Categories", "Construction Detail Category", "", Units, MecaLibrary.MecaUnits.Unit_None3, "BUTTON", "Categories", "", CodeName & "CICINDCategory", Nothing, False)
 
 
-                    .Add("Life", "Fatigue Life of Stack in Years", TyrsLife, Units, ValretroLibrary.ValretroUnits.Unit_Years, "DOUBLE", "", "", "", Nothing, False)
-                    .Add("PartialSF", "Partial Safety Factor for Fatigue", Partial_SF_Fatigue, Units, ValretroLibrary.ValretroUnits.Unit_None2, "DOUBLE", "Recomended value for partial factor is 10 per Eqn 8.17", "", "", Nothing, False)
+                    .Add("Life", "Fatigue Life of Stack in Years", TyrsLife, Units, MecaLibrary.MecaUnits.Unit_Years, "DOUBLE", "", "", "", Nothing, False)
+                    .Add("PartialSF", "Partial Safety Factor for Fatigue", Partial_SF_Fatigue, Units, MecaLibrary.MecaUnits.Unit_None2, "DOUBLE", "Recomended value for partial factor is 10 per Eqn 8.17", "", "", Nothing, False)
                 End With
 
                 UserInput = tmpUI
@@ -620,9 +620,9 @@ Partial Public Module Code_CICIND10
 
             Dim sPath = "CODES.FATIGUE_CICIND10."
             Try
-                ValretroLibrary.ValretroFileIO.LineIO(OBJSR, OBJSW, READORWRITE, sPath & "CATEGORY", Category, 0)
-                ValretroLibrary.ValretroFileIO.LineIO(OBJSR, OBJSW, READORWRITE, sPath & "LIFE", TyrsLife, 50)
-                ValretroLibrary.ValretroFileIO.LineIO(OBJSR, OBJSW, READORWRITE, sPath & "PARTIAL_SF_FATIGUE", Partial_SF_Fatigue, 10)
+                MecaLibrary.MecaFileIO.LineIO(OBJSR, OBJSW, READORWRITE, sPath & "CATEGORY", Category, 0)
+                MecaLibrary.MecaFileIO.LineIO(OBJSR, OBJSW, READORWRITE, sPath & "LIFE", TyrsLife, 50)
+                MecaLibrary.MecaFileIO.LineIO(OBJSR, OBJSW, READORWRITE, sPath & "PARTIAL_SF_FATIGUE", Partial_SF_Fatigue, 10)
                 CICIND_Cat.FILEIO(OBJSR, OBJSW, READORWRITE)
             Catch ex As Exception
                 Throw ex
@@ -633,7 +633,7 @@ Partial Public Module Code_CICIND10
 #Region "REGION ONE--- CALCULATION"
         'Height of stack corrected
         Private Function h() As Double
-            Dim StackHt_ft As Double = FEA.RisElems.StackHt * ValretroLibrary.ValretroUnits.Unit_Elev.Metric_Per_English
+            Dim StackHt_ft As Double = FEA.RisElems.StackHt * MecaLibrary.MecaUnits.Unit_Elev.Metric_Per_English
             Return StackHt_ft
         End Function
 

@@ -1,5 +1,5 @@
 Imports Bluebit.MatrixLibrary
-Imports ValretroLibrary.ValretroFunctions
+Imports MecaLibrary.MecaFunctions
 
 Partial Public Module Code_CICIND10
     Partial Public Class clsCICIND10

@@ -1,4 +1,4 @@
-Imports ValretroLibrary
+Imports MecaLibrary
 
 Partial Public Module Code_CICIND10
 
@@ -10,12 +10,12 @@ Partial Public Module Code_CICIND10
         ''' whenever the stack is not found 'Stiffened'. Besides the returned report, it sets Wind,
         ''' Result_Oval_Static_ISStiffened and, on the unstiffened path, fo_list.
         ''' </summary>
-        Public Function Ovalling_Static(ByVal FEA As Valretro_RisFEA.clsRisFEA, _
-                                        ByVal RefElevs As Valretro_RefElevs.clsRefElevs, _
+        Public Function Ovalling_Static(ByVal FEA As Meca_RisFEA.clsRisFEA, _
+                                        ByVal RefElevs As Meca_RefElevs.clsRefElevs, _
                                         ByVal _Wind As clsWind_CICIND10, _
                                         ByVal Units As String, _
-                                        ByRef TOC As ValretroOutput.clsTOC_Collection) _
-                                    As ValretroOutput.clsOutput_Collection
+                                        ByRef TOC As MecaOutput.clsTOC_Collection) _
+                                    As MecaOutput.clsOutput_Collection
             Try
                 Wind = _Wind
 
@@ -58,7 +58,7 @@ Partial Public Module Code_CICIND10
                 Result_Stiff = "PASS"
                 Result_Stress = "PASS"
 
-                Dim Output1 As New ValretroOutput.clsOutput_Collection
+                Dim Output1 As New MecaOutput.clsOutput_Collection
 
                 ' With no rings the stack cannot be 'Stiffened'. Both ring tables are skipped, and
                 ' the Result_Stiff of FAIL is what sends the flow into the unstiffened shell
@@ -109,7 +109,7 @@ Partial Public Module Code_CICIND10
                         ' The limit from Oval_Static_Lmax is scaled by English_Per_Metric so that
                         ' it is in the same units as Stiffener_Spacing, both for the ratio and for
                         ' the LsMax column.
-                        Ls = Ls * ValretroUnits.Unit_Elev.English_Per_Metric
+                        Ls = Ls * MecaUnits.Unit_Elev.English_Per_Metric
                         LsmaxArr.Add(Ls)
 
                         ' A ratio above 1 means the rings are farther apart than allowed. A ratio
@@ -199,21 +199,21 @@ Partial Public Module Code_CICIND10
                                     "Summary of Ovaling Check of Ring Spacing and Ir", _
                                     "Are Stiff Rings are Adequate to consider riser 'Stiffened' per CICIND 2010 Para 7.2.5.2", _
                                     Result_Stiff, HorizontalAlignment.Center, Nothing, 12.0, FontStyle.Bold)
-                Dim Table1 As New ValretroTables.clsTableData
+                Dim Table1 As New MecaTables.clsTableData
                 With Table1
-                    Call .Cols.AddCol("Ring", "Num", ValretroUnits.Unit_Integer, HorizontalAlignment.Center, HorizontalAlignment.Center, Stiff_RingArr, "ENGLISH", Units)
-                    Call .Cols.AddCol("Elev", "", ValretroUnits.Unit_Elev2, HorizontalAlignment.Right, HorizontalAlignment.Center, ElevArr, "ENGLISH", Units)
-                    Call .Cols.AddCol("br", "", ValretroUnits.Unit_Len, HorizontalAlignment.Right, HorizontalAlignment.Center, Bring_Arr, "ENGLISH", Units)
-                    Call .Cols.AddCol("d", "", ValretroUnits.Unit_Len_Big, HorizontalAlignment.Right, HorizontalAlignment.Center, ODArr, "ENGLISH", Units)
-                    Call .Cols.AddCol("t", "", ValretroUnits.Unit_Len, HorizontalAlignment.Right, HorizontalAlignment.Center, Thick_ShellArr, "ENGLISH", Units)
-                    Call .Cols.AddCol("po", "", ValretroUnits.Unit_WindPress, HorizontalAlignment.Right, HorizontalAlignment.Center, Pwind0_Arr, "ENGLISH", Units)
-                    Call .Cols.AddCol("Ls", "", ValretroUnits.Unit_Len_Big, HorizontalAlignment.Right, HorizontalAlignment.Center, Stiff_SpaceArr, "ENGLISH", Units)
-                    Call .Cols.AddCol("LsMax", "", ValretroUnits.Unit_Len_Big, HorizontalAlignment.Right, HorizontalAlignment.Center, LsmaxArr, "ENGLISH", Units)
-                    Call .Cols.AddCol("Iact", "", ValretroUnits.Unit_Len_4, HorizontalAlignment.Right, HorizontalAlignment.Center, Act_Ir_ShellArr, "ENGLISH", Units)
-                    Call .Cols.AddCol("Ireqd", "", ValretroUnits.Unit_Len_4, HorizontalAlignment.Right, HorizontalAlignment.Center, Reqd_Ir_ShellArr, "ENGLISH", Units)
-                    Call .Cols.AddCol("Unity", "Ls/LsMax", ValretroUnits.Unit_Unity, HorizontalAlignment.Right, HorizontalAlignment.Center, LS_LsMaxArr, "ENGLISH", Units)
-                    Call .Cols.AddCol("Unity", "Ireqd/Iact", ValretroUnits.Unit_Unity, HorizontalAlignment.Right, HorizontalAlignment.Center, Ir_Ratio_Arr, "ENGLISH", Units)
-                    Call .SetAll("", "", "", 4, 87, ValretroGeneral.Font_Normal, ValretroGeneral.Font_Normal, True, False, False, True, False, HorizontalAlignment.Left, False)
+                    Call .Cols.AddCol("Ring", "Num", MecaUnits.Unit_Integer, HorizontalAlignment.Center, HorizontalAlignment.Center, Stiff_RingArr, "ENGLISH", Units)
+                    Call .Cols.AddCol("Elev", "", MecaUnits.Unit_Elev2, HorizontalAlignment.Right, HorizontalAlignment.Center, ElevArr, "ENGLISH", Units)
+                    Call .Cols.AddCol("br", "", MecaUnits.Unit_Len, HorizontalAlignment.Right, HorizontalAlignment.Center, Bring_Arr, "ENGLISH", Units)
+                    Call .Cols.AddCol("d", "", MecaUnits.Unit_Len_Big, HorizontalAlignment.Right, HorizontalAlignment.Center, ODArr, "ENGLISH", Units)
+                    Call .Cols.AddCol("t", "", MecaUnits.Unit_Len, HorizontalAlignment.Right, HorizontalAlignment.Center, Thick_ShellArr, "ENGLISH", Units)
+                    Call .Cols.AddCol("po", "", MecaUnits.Unit_WindPress, HorizontalAlignment.Right, HorizontalAlignment.Center, Pwind0_Arr, "ENGLISH", Units)
+                    Call .Cols.AddCol("Ls", "", MecaUnits.Unit_Len_Big, HorizontalAlignment.Right, HorizontalAlignment.Center, Stiff_SpaceArr, "ENGLISH", Units)
+                    Call .Cols.AddCol("LsMax", "", MecaUnits.Unit_Len_Big, HorizontalAlignment.Right, HorizontalAlignment.Center, LsmaxArr, "ENGLISH", Units)
+                    Call .Cols.AddCol("Iact", "", MecaUnits.Unit_Len_4, HorizontalAlignment.Right, HorizontalAlignment.Center, Act_Ir_ShellArr, "ENGLISH", Units)
+                    Call .Cols.AddCol("Ireqd", "", MecaUnits.Unit_Len_4, HorizontalAlignment.Right, HorizontalAlignment.Center, Reqd_Ir_ShellArr, "ENGLISH", Units)
+                    Call .Cols.AddCol("Unity", "Ls/LsMax", MecaUnits.Unit_Unity, HorizontalAlignment.Right, HorizontalAlignment.Center, LS_LsMaxArr, "ENGLISH", Units)
+                    Call .Cols.AddCol("Unity", "Ireqd/Iact", MecaUnits.Unit_Unity, HorizontalAlignment.Right, HorizontalAlignment.Center, Ir_Ratio_Arr, "ENGLISH", Units)
+                    Call .SetAll("", "", "", 4, 87, MecaGeneral.Font_Normal, MecaGeneral.Font_Normal, True, False, False, True, False, HorizontalAlignment.Left, False)
                     Call .AddNote("d     = Outer Diameter of Stack          t     = Corroded Thickness of shell")
                     Call .AddNote("Ls    = 1/2 of dist each side of stiff   LsMax = Max allowed stiff spacing d*0.56*(d/t)^0.5")
                     Call .AddNote("Iact  = Act Mom of Inertia of Ring+Shell po    = Wind Press:0.5*Rho*[V(z)]^2")
@@ -238,19 +238,19 @@ Partial Public Module Code_CICIND10
                                             "Summary of Ovaling Check of Stiffening Ring Stresses", _
                                             "Determine if Stiffening Ring Stress is Acceptable per CICIND 2010 Para 7.2.5.1", _
                                             Result_Stress, HorizontalAlignment.Center, Nothing, 12.0, FontStyle.Bold)
-                Dim Table2 As New ValretroTables.clsTableData
+                Dim Table2 As New MecaTables.clsTableData
                 With Table2
-                    Call .Cols.AddCol("Ring", "Num", ValretroUnits.Unit_Integer, HorizontalAlignment.Center, HorizontalAlignment.Center, Stiff_RingArr, "ENGLISH", Units)
-                    Call .Cols.AddCol("Elev", "", ValretroUnits.Unit_Elev2, HorizontalAlignment.Right, HorizontalAlignment.Center, ElevArr, "ENGLISH", Units)
-                    Call .Cols.AddCol("br", "", ValretroUnits.Unit_Len, HorizontalAlignment.Right, HorizontalAlignment.Center, Bring_Arr, "ENGLISH", Units)
-                    Call .Cols.AddCol("d", "", ValretroUnits.Unit_Len_Big, HorizontalAlignment.Right, HorizontalAlignment.Center, ODArr, "ENGLISH", Units)
-                    Call .Cols.AddCol("w5", "", ValretroUnits.Unit_WindPress, HorizontalAlignment.Right, HorizontalAlignment.Center, Pwind0_Av_Arr, "ENGLISH", Units)
-                    Call .Cols.AddCol("Sact", "", ValretroUnits.Unit_Len_3, HorizontalAlignment.Right, HorizontalAlignment.Center, Sact_Arr, "ENGLISH", Units)
-                    Call .Cols.AddCol("Mr", "", ValretroUnits.Unit_Moment, HorizontalAlignment.Right, HorizontalAlignment.Center, Moment_Arr, "ENGLISH", Units)
-                    Call .Cols.AddCol("fb", "", ValretroUnits.Unit_Stress_Big, HorizontalAlignment.Right, HorizontalAlignment.Center, fb_Arr, "ENGLISH", Units)
-                    Call .Cols.AddCol("fk", "", ValretroUnits.Unit_Stress_Big, HorizontalAlignment.Right, HorizontalAlignment.Center, fk_Arr, "ENGLISH", Units)
-                    Call .Cols.AddCol("Unity", "", ValretroUnits.Unit_Unity, HorizontalAlignment.Right, HorizontalAlignment.Center, Unity_Arr, "ENGLISH", Units)
-                    Call .SetAll("", "", "", 4, 87, ValretroGeneral.Font_Normal, ValretroGeneral.Font_Normal, True, False, False, True, False, HorizontalAlignment.Left, False)
+                    Call .Cols.AddCol("Ring", "Num", MecaUnits.Unit_Integer, HorizontalAlignment.Center, HorizontalAlignment.Center, Stiff_RingArr, "ENGLISH", Units)
+                    Call .Cols.AddCol("Elev", "", MecaUnits.Unit_Elev2, HorizontalAlignment.Right, HorizontalAlignment.Center, ElevArr, "ENGLISH", Units)
+                    Call .Cols.AddCol("br", "", MecaUnits.Unit_Len, HorizontalAlignment.Right, HorizontalAlignment.Center, Bring_Arr, "ENGLISH", Units)
+                    Call .Cols.AddCol("d", "", MecaUnits.Unit_Len_Big, HorizontalAlignment.Right, HorizontalAlignment.Center, ODArr, "ENGLISH", Units)
+                    Call .Cols.AddCol("w5", "", MecaUnits.Unit_WindPress, HorizontalAlignment.Right, HorizontalAlignment.Center, Pwind0_Av_Arr, "ENGLISH", Units)
+                    Call .Cols.AddCol("Sact", "", MecaUnits.Unit_Len_3, HorizontalAlignment.Right, HorizontalAlignment.Center, Sact_Arr, "ENGLISH", Units)
+                    Call .Cols.AddCol("Mr", "", MecaUnits.Unit_Moment, HorizontalAlignment.Right, HorizontalAlignment.Center, Moment_Arr, "ENGLISH", Units)
+                    Call .Cols.AddCol("fb", "", MecaUnits.Unit_Stress_Big, HorizontalAlignment.Right, HorizontalAlignment.Center, fb_Arr, "ENGLISH", Units)
+                    Call .Cols.AddCol("fk", "", MecaUnits.Unit_Stress_Big, HorizontalAlignment.Right, HorizontalAlignment.Center, fk_Arr, "ENGLISH", Units)
+                    Call .Cols.AddCol("Unity", "", MecaUnits.Unit_Unity, HorizontalAlignment.Right, HorizontalAlignment.Center, Unity_Arr, "ENGLISH", Units)
+                    Call .SetAll("", "", "", 4, 87, MecaGeneral.Font_Normal, MecaGeneral.Font_Normal, True, False, False, True, False, HorizontalAlignment.Left, False)
                     Call .AddNote("fb   = Modified Bending Stress")
                     Call .AddNote("fk    = Fyld / 1.1                             Gamma= Partial Safety Factor " & Partial_SF_Wind.ToString)
                     Call .AddNote("Unity = Gamma*fb / fk                          For d, br and w5 see previous section")
@@ -316,14 +316,14 @@ Go_Subsequent:
                         Dim Fy_T As Double = REl.Fy(FEA.Config.Hot)
 
                         '(fo - Law of Plates Eqn 7.40) Ovalling Stress where (p0)o = wind press Eqn 6.1 [@ 5 sec gust here]
-                        Dim OD_metric As Double = OD * ValretroUnits.Unit_Elev.Metric_Per_English
+                        Dim OD_metric As Double = OD * MecaUnits.Unit_Elev.Metric_Per_English
                         ' The corroded thickness goes from inches to feet and then to metres, so
                         ' 0.5 becomes 0.0127. The reported value converts it back to inches.
-                        Dim Thick_C_metric As Double = Thick_C / 12 * ValretroUnits.Unit_Elev.Metric_Per_English
-                        Dim Relev_m As Double = Elev * ValretroUnits.Unit_Elev.Metric_Per_English
+                        Dim Thick_C_metric As Double = Thick_C / 12 * MecaUnits.Unit_Elev.Metric_Per_English
+                        Dim Relev_m As Double = Elev * MecaUnits.Unit_Elev.Metric_Per_English
                         ElevArr.Add(Elev + RefElevs.Elev_Adj)
-                        ODArr.Add(OD_metric * ValretroUnits.Unit_Elev.English_Per_Metric)
-                        Thick_ss_Arr.Add(Thick_C_metric * 12 * ValretroUnits.Unit_Elev.English_Per_Metric)
+                        ODArr.Add(OD_metric * MecaUnits.Unit_Elev.English_Per_Metric)
+                        Thick_ss_Arr.Add(Thick_C_metric * 12 * MecaUnits.Unit_Elev.English_Per_Metric)
 
                         ' from Eqn 6.2 (in m/s)
                         Dim V5sec As Double = Oval_V5sec(Relev_m)
@@ -338,7 +338,7 @@ Go_Subsequent:
 
                         'Stress from Eqn C3.3.10 not corrected for stiffener presence to keep ok for 1 ft sections (in N-m)
                         Dim M5_sect As Double = 0.08 * w5sec * (OD_metric ^ 2)
-                        M_ss_Arr.Add(M5_sect * ValretroUnits.Unit_Force.English_Per_Metric)
+                        M_ss_Arr.Add(M5_sect * MecaUnits.Unit_Force.English_Per_Metric)
 
                         'per unit length Ir, Sr
                         Dim Iact As Double = (Thick_C_metric ^ 3) / 12 'per 1 m (Thick_C_metric in m)
@@ -381,20 +381,20 @@ Go_Subsequent:
                                         "CALCULATION OF STATIC OVALLING STRESSES IN SHELL", _
                                         "Check Unstiffened Shell Ovalling Stresses per CICIND 2010 Para 7.2.5.1", _
                                         "NEUTRAL", HorizontalAlignment.Center, Nothing, 12.0, FontStyle.Bold)
-                    Dim Table3 As New ValretroTables.clsTableData
+                    Dim Table3 As New MecaTables.clsTableData
                     With Table3
-                        Call .Cols.AddCol("Elev", "", ValretroUnits.Unit_Elev2, HorizontalAlignment.Right, HorizontalAlignment.Center, ElevArr, "ENGLISH", Units)
-                        Call .Cols.AddCol("d", "", ValretroUnits.Unit_Len_Big, HorizontalAlignment.Right, HorizontalAlignment.Center, ODArr, "ENGLISH", Units)
-                        Call .Cols.AddCol("t", "", ValretroUnits.Unit_Len, HorizontalAlignment.Right, HorizontalAlignment.Center, Thick_ss_Arr, "ENGLISH", Units)
-                        Call .Cols.AddCol(" V5sec ", "", ValretroUnits.Unit_Velocity, HorizontalAlignment.Right, HorizontalAlignment.Center, V5sec_ss_Arr, "ENGLISH", Units)
-                        Call .Cols.AddCol(" w5sec ", "", ValretroUnits.Unit_WindPress, HorizontalAlignment.Right, HorizontalAlignment.Center, w5_3_ss_Arr, "ENGLISH", Units)
-                        Call .Cols.AddCol(" Iact ", "", ValretroUnits.Unit_Len_Small3, HorizontalAlignment.Right, HorizontalAlignment.Center, Act_Ir_ShellArr, "ENGLISH", Units)
-                        Call .Cols.AddCol(" Sact ", "", ValretroUnits.Unit_Len_Small2, HorizontalAlignment.Right, HorizontalAlignment.Center, Sact_ss_Arr, "ENGLISH", Units)
-                        Call .Cols.AddCol(" M ", "", ValretroUnits.Unit_Force, HorizontalAlignment.Right, HorizontalAlignment.Center, M_ss_Arr, "ENGLISH", Units)
-                        Call .Cols.AddCol(" fo", "", ValretroUnits.Unit_Stress_Big, HorizontalAlignment.Right, HorizontalAlignment.Center, fo_psi_Arr, "ENGLISH", Units)
-                        Call .Cols.AddCol(" fk ", "", ValretroUnits.Unit_Stress_Big, HorizontalAlignment.Right, HorizontalAlignment.Center, fk_Arr_ss, "ENGLISH", Units)
-                        Call .Cols.AddCol("Unity", "fo/fk", ValretroUnits.Unit_Unity, HorizontalAlignment.Right, HorizontalAlignment.Center, Unity_Arr_ss, "ENGLISH", Units)
-                        Call .SetAll("", "", "", 4, 87, ValretroGeneral.Font_Normal, ValretroGeneral.Font_Normal, True, False, False, True, False, HorizontalAlignment.Left, False)
+                        Call .Cols.AddCol("Elev", "", MecaUnits.Unit_Elev2, HorizontalAlignment.Right, HorizontalAlignment.Center, ElevArr, "ENGLISH", Units)
+                        Call .Cols.AddCol("d", "", MecaUnits.Unit_Len_Big, HorizontalAlignment.Right, HorizontalAlignment.Center, ODArr, "ENGLISH", Units)
+                        Call .Cols.AddCol("t", "", MecaUnits.Unit_Len, HorizontalAlignment.Right, HorizontalAlignment.Center, Thick_ss_Arr, "ENGLISH", Units)
+                        Call .Cols.AddCol(" V5sec ", "", MecaUnits.Unit_Velocity, HorizontalAlignment.Right, HorizontalAlignment.Center, V5sec_ss_Arr, "ENGLISH", Units)
+                        Call .Cols.AddCol(" w5sec ", "", MecaUnits.Unit_WindPress, HorizontalAlignment.Right, HorizontalAlignment.Center, w5_3_ss_Arr, "ENGLISH", Units)
+                        Call .Cols.AddCol(" Iact ", "", MecaUnits.Unit_Len_Small3, HorizontalAlignment.Right, HorizontalAlignment.Center, Act_Ir_ShellArr, "ENGLISH", Units)
+                        Call .Cols.AddCol(" Sact ", "", MecaUnits.Unit_Len_Small2, HorizontalAlignment.Right, HorizontalAlignment.Center, Sact_ss_Arr, "ENGLISH", Units)
+                        Call .Cols.AddCol(" M ", "", MecaUnits.Unit_Force, HorizontalAlignment.Right, HorizontalAlignment.Center, M_ss_Arr, "ENGLISH", Units)
+                        Call .Cols.AddCol(" fo", "", MecaUnits.Unit_Stress_Big, HorizontalAlignment.Right, HorizontalAlignment.Center, fo_psi_Arr, "ENGLISH", Units)
+                        Call .Cols.AddCol(" fk ", "", MecaUnits.Unit_Stress_Big, HorizontalAlignment.Right, HorizontalAlignment.Center, fk_Arr_ss, "ENGLISH", Units)
+                        Call .Cols.AddCol("Unity", "fo/fk", MecaUnits.Unit_Unity, HorizontalAlignment.Right, HorizontalAlignment.Center, Unity_Arr_ss, "ENGLISH", Units)
+                        Call .SetAll("", "", "", 4, 87, MecaGeneral.Font_Normal, MecaGeneral.Font_Normal, True, False, False, True, False, HorizontalAlignment.Left, False)
                         Call .AddNote("Iact  = Unit Shell Mom of Inertia: t^3/12    Sact  = Unit Shell Section Moduls:  t^2 / 6")
                         Call .AddNote("V5sec = Velocity for 5 sec gust: 1.4*V(z)    fk1    = Fyld / 1.1  (Eqn 6.1)")
                         Call .AddNote("w5sec = Wind Press: 0.5*Rho*[V5sec]^2        M     = Unit Moment on Shell: 0.08*w5sec*d^2")
@@ -416,10 +416,10 @@ Go_Subsequent:
                         Call Output1.AddLine("==> Any failures in the Ovalling Static Stiffening Ring check can be disregarded <==", Drawing.Color.Green, HorizontalAlignment.Center, 12.0, FontStyle.Regular)
                         Call Output1.AddBlank()
 
-                        Dim Output3 As New ValretroOutput.clsOutput_Collection
-                        Call Output3.Add("L", "Overall height of Chimney", L, "METRIC", ValretroUnits.Unit_Elev, "METRIC")
-                        Call Output3.Add("R", "Radius of Chimney at base", R, "METRIC", ValretroUnits.Unit_Len_Big, "METRIC")
-                        Call Output3.Add("L/R", "Ratio of Height to Radius for Chimeny", Ratio, "NONE", ValretroUnits.Unit_None2, Nothing)
+                        Dim Output3 As New MecaOutput.clsOutput_Collection
+                        Call Output3.Add("L", "Overall height of Chimney", L, "METRIC", MecaUnits.Unit_Elev, "METRIC")
+                        Call Output3.Add("R", "Radius of Chimney at base", R, "METRIC", MecaUnits.Unit_Len_Big, "METRIC")
+                        Call Output3.Add("L/R", "Ratio of Height to Radius for Chimeny", Ratio, "NONE", MecaUnits.Unit_None2, Nothing)
                         Call Output3.AddBlank()
 
                         ' Only L/R strictly above 50 allows beam theory. A ratio of exactly 50
@@ -449,7 +449,7 @@ Go_Subsequent:
                             Dim Ratioarr As New ArrayList
                             Dim Thickarr As New ArrayList
 
-                            Dim Table3a As New ValretroTables.clsTableData
+                            Dim Table3a As New MecaTables.clsTableData
 
                             For i = 0 To FEA.RisElems.Count - 1
 
@@ -492,12 +492,12 @@ Go_Subsequent:
                             Next
 
                             With Table3a
-                                Call .Cols.AddCol("Elev", "", ValretroUnits.Unit_Elev2, HorizontalAlignment.Right, HorizontalAlignment.Center, ElevArr3, "METRIC", "METRIC")
-                                Call .Cols.AddCol("L", "", ValretroUnits.Unit_Len_Big, HorizontalAlignment.Right, HorizontalAlignment.Center, Lengtharr, "METRIC", "METRIC")
-                                Call .Cols.AddCol("R", "", ValretroUnits.Unit_Len_Big, HorizontalAlignment.Right, HorizontalAlignment.Center, Radiusarr, "METRIC", "METRIC")
-                                Call .Cols.AddCol("t", "", ValretroUnits.Unit_Len, HorizontalAlignment.Right, HorizontalAlignment.Center, Thickarr, "METRIC", "METRIC")
-                                Call .Cols.AddCol("Ratio", "", ValretroUnits.Unit_None3, HorizontalAlignment.Right, HorizontalAlignment.Center, Ratioarr, "METRIC", "METRIC")
-                                Call .SetAll("", "Calculated Ratio of Tensile stress per Shell Theory / Tensile Stress per Beam Theory", "Ref Equation 8.1", 14, 75, ValretroGeneral.Font_Normal, ValretroGeneral.Font_Normal, True, False, True, True, False, HorizontalAlignment.Center, False)
+                                Call .Cols.AddCol("Elev", "", MecaUnits.Unit_Elev2, HorizontalAlignment.Right, HorizontalAlignment.Center, ElevArr3, "METRIC", "METRIC")
+                                Call .Cols.AddCol("L", "", MecaUnits.Unit_Len_Big, HorizontalAlignment.Right, HorizontalAlignment.Center, Lengtharr, "METRIC", "METRIC")
+                                Call .Cols.AddCol("R", "", MecaUnits.Unit_Len_Big, HorizontalAlignment.Right, HorizontalAlignment.Center, Radiusarr, "METRIC", "METRIC")
+                                Call .Cols.AddCol("t", "", MecaUnits.Unit_Len, HorizontalAlignment.Right, HorizontalAlignment.Center, Thickarr, "METRIC", "METRIC")
+                                Call .Cols.AddCol("Ratio", "", MecaUnits.Unit_None3, HorizontalAlignment.Right, HorizontalAlignment.Center, Ratioarr, "METRIC", "METRIC")
+                                Call .SetAll("", "Calculated Ratio of Tensile stress per Shell Theory / Tensile Stress per Beam Theory", "Ref Equation 8.1", 14, 75, MecaGeneral.Font_Normal, MecaGeneral.Font_Normal, True, False, True, True, False, HorizontalAlignment.Center, False)
                                 Call .AddNote("Ratio : Tensile Stress Per Shell Theory/Tensile Stress per Beam Theory")
                                 Call .AddNote("        1+6*R^3 / (L^2 * (t/1000))    {Equation 8.1}")
 
@@ -527,7 +527,7 @@ Go_Subsequent:
                                                     "For unstiffened chimney need L/R > 50 to use Beam Theory", _
                                                     Result_Stress, HorizontalAlignment.Center, Nothing, 12.0, FontStyle.Bold)
                             Call Output1.AddBlank()
-                            Call Output1.AddLine("The chimney is unstiffened and since L/r = " & ValretroUnits.Unit_None2.SendStrToForm(Ratio, Units, False, False) & " >= 50 then Beam Theory is Acceptable.", Drawing.Color.Green, HorizontalAlignment.Left, 12.0, FontStyle.Regular)
+                            Call Output1.AddLine("The chimney is unstiffened and since L/r = " & MecaUnits.Unit_None2.SendStrToForm(Ratio, Units, False, False) & " >= 50 then Beam Theory is Acceptable.", Drawing.Color.Green, HorizontalAlignment.Left, 12.0, FontStyle.Regular)
                             Call Output1.AddLine("BribeLor uses beam theory and therefore it is am acceptable tool for this stack.", Drawing.Color.Green, HorizontalAlignment.Left, 12.0, FontStyle.Regular)
                         Else
                             Result_Stress = "FAIL"
@@ -536,7 +536,7 @@ Go_Subsequent:
                                                    "For unstiffened chimney need L/R > 50 to use Beam Theory", _
                                                    Result_Stress, HorizontalAlignment.Center, Nothing, 12.0, FontStyle.Bold)
                             Call Output1.AddBlank()
-                            Call Output1.AddLine("The chimney is unstiffened and since L/r = " & ValretroUnits.Unit_None2.SendStrToForm(Ratio, Units, False, False) & " < 50 then Shell Theory or Finite Element", Drawing.Color.Red, HorizontalAlignment.Left, 12.0, FontStyle.Regular)
+                            Call Output1.AddLine("The chimney is unstiffened and since L/r = " & MecaUnits.Unit_None2.SendStrToForm(Ratio, Units, False, False) & " < 50 then Shell Theory or Finite Element", Drawing.Color.Red, HorizontalAlignment.Left, 12.0, FontStyle.Regular)
                             Call Output1.AddLine("must be used.  BribeLor uses beam theory and it is not acceptable for this stack.", Drawing.Color.Red, HorizontalAlignment.Left, 12.0, FontStyle.Regular)
                             Call Output1.AddLine("Another option is to add stiffening rings so that the stack is considered 'Stiffened'.", Drawing.Color.Red, HorizontalAlignment.Left, 12.0, FontStyle.Regular)
                         End If

@@ -1,9 +1,9 @@
-Imports ValretroLibrary
-Imports ValretroLibrary.ValretroFunctions
-Imports ValretroLibrary.ValretroUnits
-Imports ValretroLibrary.ValretroOutput
+Imports MecaLibrary
+Imports MecaLibrary.MecaFunctions
+Imports MecaLibrary.MecaUnits
+Imports MecaLibrary.MecaOutput
 Imports Damp_Criteria_Module
-Imports DMO = ValretroLibrary.Valretro_FEA
+Imports DMO = MecaLibrary.Meca_FEA
 
 Partial Public Module Code_Euro
 
@@ -40,7 +40,7 @@ Partial Public Module Code_Euro
                 End If
 
                 If Output IsNot Nothing Then
-                    Output.Add("Pl", "Lookup value based upon Lambda from Fig 7.16", Calc_Pl, Units, ValretroUnits.Unit_None3)
+                    Output.Add("Pl", "Lookup value based upon Lambda from Fig 7.16", Calc_Pl, Units, MecaUnits.Unit_None3)
                 End If
 
                 Return Calc_Pl
@@ -96,7 +96,7 @@ Partial Public Module Code_Euro
                 Calc_Vb = Vbo * Cdir * Cseason * Calt
                 If Output IsNot Nothing Then _
                     Output.Add("Vb", "Basic Wind Velocity: Vbo * Cdir * Calt * Cseason {Eqn 4.1}",
-                     Calc_Vb, "METRIC", ValretroUnits.Unit_Velocity)
+                     Calc_Vb, "METRIC", MecaUnits.Unit_Velocity)
 
 
             Catch ex As Exception

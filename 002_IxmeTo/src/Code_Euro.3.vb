@@ -3,18 +3,18 @@ Imports System.IO
 Imports Damp_Criteria_Module
 Imports Module_Defl_Criteria
 Imports Bluebit.MatrixLibrary
-Imports ValretroLibrary
-Imports ValretroLibrary.ValretroFunctions
-Imports ValretroLibrary.ValretroOutput
-Imports ValretroLibrary.ValretroTables
-Imports ValretroLibrary.ValretroUnits
-Imports ValretroLibrary.ValretroFileIO
+Imports MecaLibrary
+Imports MecaLibrary.MecaFunctions
+Imports MecaLibrary.MecaOutput
+Imports MecaLibrary.MecaTables
+Imports MecaLibrary.MecaUnits
+Imports MecaLibrary.MecaFileIO
 
 Imports devDept.Eyeshot
 Imports devDept.Eyeshot.Entities
 Imports devDept.Graphics
 Imports devDept.Geometry
-Imports ValretroLibrary.ValretroInput
+Imports MecaLibrary.MecaInput
 
 Partial Public Module Code_Euro
 
@@ -152,7 +152,7 @@ Partial Public Module Code_Euro
         End Function
 #End Region
 
-        Public Function Calc_Wind_Press(ByVal _FEA As Valretro_RisFEA.clsRisFEA, ByVal _DampCriteria As clsDamp_Criteria, ByVal _Units As String, ByRef TOC As clsTOC_Collection) As clsOutput_Collection
+        Public Function Calc_Wind_Press(ByVal _FEA As Meca_RisFEA.clsRisFEA, ByVal _DampCriteria As clsDamp_Criteria, ByVal _Units As String, ByRef TOC As clsTOC_Collection) As clsOutput_Collection
 
             Dim Output As New clsOutput_Collection
             Try
@@ -185,7 +185,7 @@ Partial Public Module Code_Euro
                     With Table_Wind
                         .Cols.AddCol("Elev", "", Unit_Elev2, HorizontalAlignment.Right, HorizontalAlignment.Center, Co_Elev, "ENGLISH")
                         .Cols.AddCol("Co", "", Unit_None3, HorizontalAlignment.Right, HorizontalAlignment.Center, Co)
-                        .SetAll("", "Orography Factors {Ref Para 4.3.1}", "", 40, 85, ValretroGeneral.Font_Normal, ValretroGeneral.Font_Normal, True, False, True, True, False, HorizontalAlignment.Center, False)
+                        .SetAll("", "Orography Factors {Ref Para 4.3.1}", "", 40, 85, MecaGeneral.Font_Normal, MecaGeneral.Font_Normal, True, False, True, True, False, HorizontalAlignment.Center, False)
                     End With
                     Output.AddTable(Table_Wind)
                     Output.AddBlank()
@@ -351,7 +351,7 @@ Partial Public Module Code_Euro
                         .Cols.AddCol("Pl", "", Unit_None2, HorizontalAlignment.Right, HorizontalAlignment.Center, Pl, "ENGLISH", Units)
                         .Cols.AddCol("Cfo", "", Unit_None3, HorizontalAlignment.Right, HorizontalAlignment.Center, Cfo, "ENGLISH", Units)
                         .Cols.AddCol("Cf", "", Unit_None3, HorizontalAlignment.Right, HorizontalAlignment.Center, Cf, "ENGLISH", Units)
-                        .SetAll("   Shape Factors", "Calculate Riser Shape Factors", "", 4, 85, ValretroGeneral.Font_Normal, ValretroGeneral.Font_Normal, True, False, True, True, False, HorizontalAlignment.Center, False)
+                        .SetAll("   Shape Factors", "Calculate Riser Shape Factors", "", 4, 85, MecaGeneral.Font_Normal, MecaGeneral.Font_Normal, True, False, True, True, False, HorizontalAlignment.Center, False)
                         .AddNote("Re     = Reynolds Num: D*V / v {Eqn 7.15}         | v  = Air Viscosity: 15*10^-6 m^2/s")
                         .AddNote("Lambda = Eff Slenderness Ratio {Table 7.16}       | Pl = End Effect Factor {Fig 7.36}")
                         .AddNote("Cfo    = Force coeff w/o Free-end Flow {Fig 7.28} | Cf = Force coefficient {Eqn 7.19}")
@@ -382,7 +382,7 @@ Partial Public Module Code_Euro
                         ' in the default units.
                         .Cols.AddCol("Fw", "", Unit_Force, HorizontalAlignment.Right, HorizontalAlignment.Center, F_Wind, "METRIC", "ENGLISH")
                         .Cols.AddCol("Fw", "", Unit_Force, HorizontalAlignment.Right, HorizontalAlignment.Center, F_Wind)
-                        .SetAll("   Wind Pressures and Forces", "Wind Pressures and Forces", "", 4, 85, ValretroGeneral.Font_Normal, ValretroGeneral.Font_Normal, True, True, True, True, False, HorizontalAlignment.Center, False)
+                        .SetAll("   Wind Pressures and Forces", "Wind Pressures and Forces", "", 4, 85, MecaGeneral.Font_Normal, MecaGeneral.Font_Normal, True, True, True, True, False, HorizontalAlignment.Center, False)
                         .AddNote("Cr = Roughness: kr * ln(z/zo) {Eqn 4.4}      |  Co = Orography factor {Sec 4.3.1}")
                         .AddNote("Vm = Mean Velocity: Cr(z)*Co(z)*Vb {Eqn 4.3} |  Iv = Turbulence: Sv/Vm(z) {Eqn 4.7}")
                         .AddNote("Ce = Exposure: qp(z) / qb {Eqn 4.9}          |  qp  = Peak Vel Press: Ce(z)*qb {Eqn 4.8}")
@@ -415,11 +415,11 @@ Partial Public Module Code_Euro
         Private _Spacing As Double
         Private _Custom_S As Double
         Private _Simplified As Boolean
-        Private _FEA As New Valretro_RisFEA.clsRisFEA
+        Private _FEA As New Meca_RisFEA.clsRisFEA
         Private _Wind As New clsWind_Euro
         Private _DampCriteria As New clsDamp_Criteria
-        Private _DynMode As New Valretro_FEA.clsDynMode
-        Private _VortexLoads As New ValretroLibrary.MembJointLoads.clsMembJointLoad_Collection
+        Private _DynMode As New Meca_FEA.clsDynMode
+        Private _VortexLoads As New MecaLibrary.MembJointLoads.clsMembJointLoad_Collection
         Private _DeflCriteria As New clsDefl_Criteria
         ''' <summary>
         ''' Nothing assigned to a Double is 0.
@@ -480,11 +480,11 @@ Partial Public Module Code_Euro
                 _UserInput = value
             End Set
         End Property
-        Public Property FEA As Valretro_RisFEA.clsRisFEA
+        Public Property FEA As Meca_RisFEA.clsRisFEA
             Get
                 Return _FEA
             End Get
-            Set(value As Valretro_RisFEA.clsRisFEA)
+            Set(value As Meca_RisFEA.clsRisFEA)
                 _FEA = value
             End Set
         End Property
@@ -496,11 +496,11 @@ Partial Public Module Code_Euro
                 _DampCriteria = value
             End Set
         End Property
-        Public Property DynMode As Valretro_FEA.clsDynMode
+        Public Property DynMode As Meca_FEA.clsDynMode
             Get
                 Return _DynMode
             End Get
-            Set(value As Valretro_FEA.clsDynMode)
+            Set(value As Meca_FEA.clsDynMode)
                 _DynMode = value
             End Set
         End Property
@@ -512,11 +512,11 @@ Partial Public Module Code_Euro
                 _DeflCriteria = value
             End Set
         End Property
-        Public Property VortexLoads As ValretroLibrary.MembJointLoads.clsMembJointLoad_Collection
+        Public Property VortexLoads As MecaLibrary.MembJointLoads.clsMembJointLoad_Collection
             Get
                 Return _VortexLoads
             End Get
-            Set(value As ValretroLibrary.MembJointLoads.clsMembJointLoad_Collection)
+            Set(value As MecaLibrary.MembJointLoads.clsMembJointLoad_Collection)
                 _VortexLoads = value
             End Set
         End Property

@@ -1,8 +1,8 @@
-Imports ValretroLibrary
-Imports ValretroLibrary.Riser_Elements
-Imports ValretroLibrary.ValretroUnits
-Imports ValretroLibrary.Riser_Elements.clsRisElem
-Imports ValretroLibrary.Valretro_RefElevs
+Imports MecaLibrary
+Imports MecaLibrary.Riser_Elements
+Imports MecaLibrary.MecaUnits
+Imports MecaLibrary.Riser_Elements.clsRisElem
+Imports MecaLibrary.Meca_RefElevs
 Imports Damp_Criteria_Module
 
 Partial Public Module Code_STS
@@ -101,41 +101,41 @@ Partial Public Module Code_STS
 
                 ' The keys are read and written in this fixed order, so a new setting must go in
                 ' the same place for both directions or every later line is misread.
-                ValretroFileIO.LineIO(objSR, objSW, ReadOrWrite, "STS_V", V)
-                ValretroFileIO.LineIO(objSR, objSW, ReadOrWrite, "STS_Exposure", Exposure, "C")
-                ValretroFileIO.LineIO(objSR, objSW, ReadOrWrite, "STS_Category", Category, 3)
-                ValretroFileIO.LineIO(objSR, objSW, ReadOrWrite, "STS_Importance", Importance, 1.15)
+                MecaFileIO.LineIO(objSR, objSW, ReadOrWrite, "STS_V", V)
+                MecaFileIO.LineIO(objSR, objSW, ReadOrWrite, "STS_Exposure", Exposure, "C")
+                MecaFileIO.LineIO(objSR, objSW, ReadOrWrite, "STS_Category", Category, 3)
+                MecaFileIO.LineIO(objSR, objSW, ReadOrWrite, "STS_Importance", Importance, 1.15)
 
-                ValretroFileIO.LineIO(objSR, objSW, ReadOrWrite, "STS_Shape_Override", Shape_Override, False)
-                ValretroFileIO.LineIO(objSR, objSW, ReadOrWrite, "STS_Shape_Riser", Shape_Riser, 0)
+                MecaFileIO.LineIO(objSR, objSW, ReadOrWrite, "STS_Shape_Override", Shape_Override, False)
+                MecaFileIO.LineIO(objSR, objSW, ReadOrWrite, "STS_Shape_Riser", Shape_Riser, 0)
                 ' Files up to version 5312 hold a single piping shape factor, so it fills both the
                 ' small and large pipe factors. Newer files hold the two separately, large first.
                 If GprogVerNum <= 5312 Then
-                    ValretroFileIO.LineIO(objSR, objSW, ReadOrWrite, "STS_Shape_Piping", Shape_Pipe_Small, 0)
+                    MecaFileIO.LineIO(objSR, objSW, ReadOrWrite, "STS_Shape_Piping", Shape_Pipe_Small, 0)
                     Shape_Pipe_Large = Shape_Pipe_Small
                 Else
-                    ValretroFileIO.LineIO(objSR, objSW, ReadOrWrite, "STS_Shape_Pipe_Large", Shape_Pipe_Large, 0)
-                    ValretroFileIO.LineIO(objSR, objSW, ReadOrWrite, "STS_Shape_Pipe_Small", Shape_Pipe_Small, 0)
+                    MecaFileIO.LineIO(objSR, objSW, ReadOrWrite, "STS_Shape_Pipe_Large", Shape_Pipe_Large, 0)
+                    MecaFileIO.LineIO(objSR, objSW, ReadOrWrite, "STS_Shape_Pipe_Small", Shape_Pipe_Small, 0)
                 End If
-                ValretroFileIO.LineIO(objSR, objSW, ReadOrWrite, "STS_Shape_LP", Shape_LP, 0)
+                MecaFileIO.LineIO(objSR, objSW, ReadOrWrite, "STS_Shape_LP", Shape_LP, 0)
 
-                ValretroFileIO.LineIO(objSR, objSW, ReadOrWrite, "STS_Disable_STS_Wind", Disable_STS_Wind, False)
-                ValretroFileIO.LineIO(objSR, objSW, ReadOrWrite, "STS_Disable_STS_Mins", Disable_STS_Mins, False)
+                MecaFileIO.LineIO(objSR, objSW, ReadOrWrite, "STS_Disable_STS_Wind", Disable_STS_Wind, False)
+                MecaFileIO.LineIO(objSR, objSW, ReadOrWrite, "STS_Disable_STS_Mins", Disable_STS_Mins, False)
                 ' The deflection limit is stored as the text of Defl_Limit_Ht or Defl_Limit_None,
                 ' so changing those constants changes how saved files are read.
-                ValretroFileIO.LineIO(objSR, objSW, ReadOrWrite, "STS_Defl_Limit", Defl_Limit, Defl_Limit_None)
-                ValretroFileIO.LineIO(objSR, objSW, ReadOrWrite, "STS_Defl_Max", Defl_Max, 200)
+                MecaFileIO.LineIO(objSR, objSW, ReadOrWrite, "STS_Defl_Limit", Defl_Limit, Defl_Limit_None)
+                MecaFileIO.LineIO(objSR, objSW, ReadOrWrite, "STS_Defl_Max", Defl_Max, 200)
 
-                ValretroFileIO.LineIO(objSR, objSW, ReadOrWrite, "STS_Vib_Group", Vib_Group, "Single")
-                ValretroFileIO.LineIO(objSR, objSW, ReadOrWrite, "STS_Vib_Spacing", Vib_Spacing, 0)
-                ValretroFileIO.LineIO(objSR, objSW, ReadOrWrite, "STS_Vib_Const_Dia", Vib_Const_Dia, False)
+                MecaFileIO.LineIO(objSR, objSW, ReadOrWrite, "STS_Vib_Group", Vib_Group, "Single")
+                MecaFileIO.LineIO(objSR, objSW, ReadOrWrite, "STS_Vib_Spacing", Vib_Spacing, 0)
+                MecaFileIO.LineIO(objSR, objSW, ReadOrWrite, "STS_Vib_Const_Dia", Vib_Const_Dia, False)
 
-                ValretroFileIO.LineIO(objSR, objSW, ReadOrWrite, "STS_Fat_Criteria", Fat_Criteria, Fat_Criteria_AISC)
-                ValretroFileIO.LineIO(objSR, objSW, ReadOrWrite, "STS_Fat_Cycles", Fat_Cycles, "STS")
-                ValretroFileIO.LineIO(objSR, objSW, ReadOrWrite, "STS_Fat_Cycles_Num", Fat_Cycles_Num, 0)
-                ValretroFileIO.LineIO(objSR, objSW, ReadOrWrite, "STS_Fat_Life", Fat_Life, 0)
-                ValretroFileIO.LineIO(objSR, objSW, ReadOrWrite, "STS_Fat_Cat", Fat_Cat, "C")
-                ValretroFileIO.LineIO(objSR, objSW, ReadOrWrite, "STS_FRP", FRP, False)
+                MecaFileIO.LineIO(objSR, objSW, ReadOrWrite, "STS_Fat_Criteria", Fat_Criteria, Fat_Criteria_AISC)
+                MecaFileIO.LineIO(objSR, objSW, ReadOrWrite, "STS_Fat_Cycles", Fat_Cycles, "STS")
+                MecaFileIO.LineIO(objSR, objSW, ReadOrWrite, "STS_Fat_Cycles_Num", Fat_Cycles_Num, 0)
+                MecaFileIO.LineIO(objSR, objSW, ReadOrWrite, "STS_Fat_Life", Fat_Life, 0)
+                MecaFileIO.LineIO(objSR, objSW, ReadOrWrite, "STS_Fat_Cat", Fat_Cat, "C")
+                MecaFileIO.LineIO(objSR, objSW, ReadOrWrite, "STS_FRP", FRP, False)
 
 
                 Exit Sub
@@ -189,7 +189,7 @@ ASSIGN_DEFAULTS:
         ''' shell thickness with the diameter-based limits. The table is always built. When the flag
         ''' is set, the returned collection is empty.
         ''' </summary>
-        Public Function Minimums(ByVal RisElems As clsRisElem_Collection, ByVal Corroded As Boolean, ByVal Units As String, ByRef TOC As ValretroLibrary.ValretroOutput.clsTOC_Collection, ByRef DesignTips As ValretroLibrary.Valretro_DesignTips.clsDesignTip_Collection, ByVal _Disable_Mins As Boolean, Optional ByRef RTB As RichTextBox = Nothing) As ValretroLibrary.ValretroOutput.clsOutput_Collection
+        Public Function Minimums(ByVal RisElems As clsRisElem_Collection, ByVal Corroded As Boolean, ByVal Units As String, ByRef TOC As MecaLibrary.MecaOutput.clsTOC_Collection, ByRef DesignTips As MecaLibrary.Meca_DesignTips.clsDesignTip_Collection, ByVal _Disable_Mins As Boolean, Optional ByRef RTB As RichTextBox = Nothing) As MecaLibrary.MecaOutput.clsOutput_Collection
             Try
                 Dim Result, Thk_Result, Ls_Result As String
                 Dim Elev, Ls, LsMin, Thk, ThkMin As Double
@@ -245,7 +245,7 @@ ASSIGN_DEFAULTS:
                     ArrResult.Add(Result)
                 Next
 
-                Dim aTable As New ValretroTables.clsTableData
+                Dim aTable As New MecaTables.clsTableData
                 With aTable
                     .Cols.AddCol("Bot", "Elev", Unit_Elev2, HorizontalAlignment.Right, HorizontalAlignment.Center, ArrElev, "ENGLISH", Units)
                     .Cols.AddCol("Ls", "", Unit_Len_Big, HorizontalAlignment.Right, HorizontalAlignment.Center, ArrLs, "ENGLISH", Units)
@@ -256,14 +256,14 @@ ASSIGN_DEFAULTS:
                     .Cols.AddCol("Is Thk", "Adequate?", Unit_String, HorizontalAlignment.Left, HorizontalAlignment.Center, ArrThk_Result, "ENGLISH", Units)
                     .Cols.AddCol("Result", "", Unit_Result, HorizontalAlignment.Center, HorizontalAlignment.Center, ArrResult, "ENGLISH", Units)
 
-                    .SetAll("ASME STS Min Stiff & Shell Thk", "Summary of ASME STS-1-2016 Minimum Stiffening Ring and Shell Thickness", "Per Table 4.4.7-1 Minimum Fabricated Plate Thickness and Maximum Stiffener Spacing", 4, 85, ValretroGeneral.Font_Normal, ValretroGeneral.Font_Normal, True, False, True, True, False, 2, False)
+                    .SetAll("ASME STS Min Stiff & Shell Thk", "Summary of ASME STS-1-2016 Minimum Stiffening Ring and Shell Thickness", "Per Table 4.4.7-1 Minimum Fabricated Plate Thickness and Maximum Stiffener Spacing", 4, 85, MecaGeneral.Font_Normal, MecaGeneral.Font_Normal, True, False, True, True, False, 2, False)
                     .AddNote("Ls = Effective Dist between Stiff rings    Lmax= Max Stiff Spacing per Table 4.4.7-1")
                     .AddNote("Thk= Actual fabricated thickness           tmin= Min Shell Thickness per Table 4.4.7-1")
 
 
                 End With
 
-                Minimums = New ValretroLibrary.ValretroOutput.clsOutput_Collection
+                Minimums = New MecaLibrary.MecaOutput.clsOutput_Collection
                 ' The result holds the table plus a blank line before and after it only when the
                 ' minimums check is enabled.
                 If Disable_STS_Mins = False Then
@@ -351,14 +351,14 @@ ASSIGN_DEFAULTS:
         Private _Cycles_Override As Double
 
         Private _NumOfModes_Vortex As Integer
-        Private _DynModes As New ValretroLibrary.Valretro_FEA.clsDynMode_Collection
+        Private _DynModes As New MecaLibrary.Meca_FEA.clsDynMode_Collection
         Private _Damp_Criteria As New Damp_Criteria_Module.clsDamp_Criteria
-        Private _RefElevs As New ValretroLibrary.Valretro_RefElevs.clsRefElevs
+        Private _RefElevs As New MecaLibrary.Meca_RefElevs.clsRefElevs
         Private _Wind_ASCE705 As New Wind_ASCE7.clsWind_ASCE705
-        Private _UserInput As New ValretroLibrary.ValretroInput.clsUserInputCollection
+        Private _UserInput As New MecaLibrary.MecaInput.clsUserInputCollection
 
-        Private _StaticLoads As New ValretroLibrary.MembJointLoads.clsMembJointLoad_Collection
-        Private _FatigueLoads As New ValretroLibrary.MembJointLoads.clsMembJointLoad_Collection
+        Private _StaticLoads As New MecaLibrary.MembJointLoads.clsMembJointLoad_Collection
+        Private _FatigueLoads As New MecaLibrary.MembJointLoads.clsMembJointLoad_Collection
         Private UseAvgPhi As Boolean
 
         Public Property Group() As String
@@ -394,11 +394,11 @@ ASSIGN_DEFAULTS:
                 _Custom_S = value
             End Set
         End Property
-        Public Property UserInput() As ValretroLibrary.ValretroInput.clsUserInputCollection
+        Public Property UserInput() As MecaLibrary.MecaInput.clsUserInputCollection
             Get
                 Return _UserInput
             End Get
-            Set(ByVal value As ValretroLibrary.ValretroInput.clsUserInputCollection)
+            Set(ByVal value As MecaLibrary.MecaInput.clsUserInputCollection)
                 _UserInput = value
             End Set
         End Property
@@ -420,11 +420,11 @@ ASSIGN_DEFAULTS:
             End Set
         End Property
 
-        Public Property DynModes() As ValretroLibrary.Valretro_FEA.clsDynMode_Collection
+        Public Property DynModes() As MecaLibrary.Meca_FEA.clsDynMode_Collection
             Get
                 Return _DynModes
             End Get
-            Set(ByVal value As ValretroLibrary.Valretro_FEA.clsDynMode_Collection)
+            Set(ByVal value As MecaLibrary.Meca_FEA.clsDynMode_Collection)
                 _DynModes = value
             End Set
         End Property
@@ -437,11 +437,11 @@ ASSIGN_DEFAULTS:
             End Set
         End Property
 
-        Public Property RefElevs() As ValretroLibrary.Valretro_RefElevs.clsRefElevs
+        Public Property RefElevs() As MecaLibrary.Meca_RefElevs.clsRefElevs
             Get
                 Return _RefElevs
             End Get
-            Set(ByVal value As ValretroLibrary.Valretro_RefElevs.clsRefElevs)
+            Set(ByVal value As MecaLibrary.Meca_RefElevs.clsRefElevs)
                 _RefElevs = value
             End Set
         End Property
@@ -454,19 +454,19 @@ ASSIGN_DEFAULTS:
             End Set
         End Property
 
-        Public Property StaticLoads() As ValretroLibrary.MembJointLoads.clsMembJointLoad_Collection
+        Public Property StaticLoads() As MecaLibrary.MembJointLoads.clsMembJointLoad_Collection
             Get
                 Return _StaticLoads
             End Get
-            Set(ByVal value As ValretroLibrary.MembJointLoads.clsMembJointLoad_Collection)
+            Set(ByVal value As MecaLibrary.MembJointLoads.clsMembJointLoad_Collection)
                 _StaticLoads = value
             End Set
         End Property
-        Public Property FatigueLoads() As ValretroLibrary.MembJointLoads.clsMembJointLoad_Collection
+        Public Property FatigueLoads() As MecaLibrary.MembJointLoads.clsMembJointLoad_Collection
             Get
                 Return _FatigueLoads
             End Get
-            Set(ByVal value As ValretroLibrary.MembJointLoads.clsMembJointLoad_Collection)
+            Set(ByVal value As MecaLibrary.MembJointLoads.clsMembJointLoad_Collection)
                 _FatigueLoads = value
             End Set
         End Property
@@ -512,9 +512,9 @@ ASSIGN_DEFAULTS:
         ''' Replaces the mode, damping, elevation and wind objects through their property setters,
         ''' in place of the instances created with the class.
         ''' </summary>
-        Public Sub Passed_Params(ByVal _DynModes As ValretroLibrary.Valretro_FEA.clsDynMode_Collection,
+        Public Sub Passed_Params(ByVal _DynModes As MecaLibrary.Meca_FEA.clsDynMode_Collection,
                                  ByVal _Damp_Criteria As Damp_Criteria_Module.clsDamp_Criteria,
-                                 ByVal _RefElevs As ValretroLibrary.Valretro_RefElevs.clsRefElevs,
+                                 ByVal _RefElevs As MecaLibrary.Meca_RefElevs.clsRefElevs,
                                  ByVal _Wind_ASCE705 As Wind_ASCE7.clsWind_ASCE705)
             DynModes = _DynModes
             Damp_Criteria = _Damp_Criteria

@@ -1,16 +1,16 @@
-Imports ValretroLibrary
-Imports ValretroLibrary.ValretroFileIO
-Imports ValretroLibrary.ValretroOutput
-Imports ValretroLibrary.ValretroTables
-Imports ValretroLibrary.Valretro_FEA
-Imports ValretroLibrary.Valretro_Loading
-Imports ValretroLibrary.Valretro_Results
-Imports ValretroLibrary.ValretroInput
-Imports ValretroLibrary.Valretro_RisFEA
-Imports ValretroLibrary.Riser_Elements
-Imports ValretroLibrary.ValretroUnits
-Imports ValretroLibrary.ValretroFunctions
-Imports ValretroLibrary.ValretroGeneral
+Imports MecaLibrary
+Imports MecaLibrary.MecaFileIO
+Imports MecaLibrary.MecaOutput
+Imports MecaLibrary.MecaTables
+Imports MecaLibrary.Meca_FEA
+Imports MecaLibrary.Meca_Loading
+Imports MecaLibrary.Valretro_Results
+Imports MecaLibrary.MecaInput
+Imports MecaLibrary.Meca_RisFEA
+Imports MecaLibrary.Riser_Elements
+Imports MecaLibrary.MecaUnits
+Imports MecaLibrary.MecaFunctions
+Imports MecaLibrary.MecaGeneral
 Public Module Fatigue_AISC360
 
     ''' <summary>
@@ -47,7 +47,7 @@ Public Module Fatigue_AISC360
             tp = _tp
         End Sub
 
-        Public Function Calc_Fsr(Optional ByVal Units As String = "ENGLISH", Optional ByVal Output As ValretroOutput.clsOutput_Collection = Nothing) As Double
+        Public Function Calc_Fsr(Optional ByVal Units As String = "ENGLISH", Optional ByVal Output As MecaOutput.clsOutput_Collection = Nothing) As Double
             Try
                 Dim Fsr As Double
 
@@ -416,7 +416,7 @@ Public Module Fatigue_AISC360
                     .SetAll("Fatigue Stress Load # " & LoadNum.ToString,
                             "Vortex Shedding Fatigue Analysis for Load # " & LoadNum.ToString & " - " & Load,
                             "Fatigue Analysis per AISC 360-16",
-                            4, 85, ValretroGeneral.Font_Normal, ValretroGeneral.Font_Normal, True, False, True, True, False)
+                            4, 85, MecaGeneral.Font_Normal, MecaGeneral.Font_Normal, True, False, True, True, False)
 
                     .AddNote("Sr = 2 x Bending Stress")
                     .AddNote("Fsr= Design Stress Range per Section 3.3")
@@ -584,7 +584,7 @@ Public Module Fatigue_AISC360
                     End With
                 Next
 
-                Dim T1 As New ValretroLibrary.ValretroTables.clsTableData
+                Dim T1 As New MecaLibrary.MecaTables.clsTableData
                 With T1
 
                     .Cols.AddCol("Elev", "", Unit_Elev2, HorizontalAlignment.Right, HorizontalAlignment.Center, ElevList, "ENGLISH", Units)
@@ -595,7 +595,7 @@ Public Module Fatigue_AISC360
                     .Cols.AddCol("w", "", Unit_Len, HorizontalAlignment.Right, HorizontalAlignment.Center, wList, "ENGLISH", Units)
                     .Cols.AddCol("tp", "", Unit_Len, HorizontalAlignment.Right, HorizontalAlignment.Center, tpList, "ENGLISH", Units)
 
-                    .SetAll("", "", "", 4, 85, ValretroGeneral.Font_Normal, ValretroGeneral.Font_Normal, True, False, False, True, False)
+                    .SetAll("", "", "", 4, 85, MecaGeneral.Font_Normal, MecaGeneral.Font_Normal, True, False, False, True, False)
 
                 End With
 

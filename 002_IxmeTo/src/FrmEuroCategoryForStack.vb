@@ -106,7 +106,7 @@ Public Class frmEuroCategoryForStack
             Me.dgvCategoryList.BeginEdit(True)
 
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
 
     End Sub
@@ -124,7 +124,7 @@ Public Class frmEuroCategoryForStack
             End If
 
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -142,7 +142,7 @@ Public Class frmEuroCategoryForStack
             End If
 
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -192,7 +192,7 @@ Public Class frmEuroCategoryForStack
             End If
 
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
 

@@ -5,8 +5,8 @@ Imports System.Math
 Imports System.IO
 Imports System.Windows.Forms
 Imports Bluebit.MatrixLibrary
-Imports ValretroLibrary
-Imports ValretroLibrary.ValretroFileIO
+Imports MecaLibrary
+Imports MecaLibrary.MecaFileIO
 
 Module Module_Damping
 
@@ -232,15 +232,15 @@ Module Module_Damping
         ''' returns one report block per mode and riser, plus a summary table. DampCriteria and
         ''' Codes are changed in place.
         ''' </summary>
-        Public Function Estimate_Damping(ByVal FEA_Collection As Valretro_RisFEA.clsRisFEA_Collection, _
+        Public Function Estimate_Damping(ByVal FEA_Collection As Meca_RisFEA.clsRisFEA_Collection, _
                                          ByVal Codes As Module_Codes.clsCodes, _
                                          ByRef DampCriteria As Damp_Criteria_Module.clsDamp_Criteria, _
                                          ByVal Units As String, _
-                                         ByRef TOC As ValretroOutput.clsTOC_Collection, _
-                                         Optional ByVal Damp_Pad_Est As Boolean = False) As ValretroOutput.clsOutput_Collection
+                                         ByRef TOC As MecaOutput.clsTOC_Collection, _
+                                         Optional ByVal Damp_Pad_Est As Boolean = False) As MecaOutput.clsOutput_Collection
 
 
-            Dim OutputColl As New ValretroOutput.clsOutput_Collection
+            Dim OutputColl As New MecaOutput.clsOutput_Collection
 
             Try
 
@@ -248,7 +248,7 @@ Module Module_Damping
                 Dim Bs_Est_List As New ArrayList
                 Dim ModeNum_List As New ArrayList
 
-                Dim Tbl_Data As ValretroTables.clsTableData
+                Dim Tbl_Data As MecaTables.clsTableData
 
 
                 ' Every RisFEA.DynModes must hold at least NumOfModes entries.
@@ -256,11 +256,11 @@ Module Module_Damping
 
                     Dim bs_List As New ArrayList
 
-                    For Each RisFEA As Valretro_RisFEA.clsRisFEA In FEA_Collection      ' for each riser in configuration
+                    For Each RisFEA As Meca_RisFEA.clsRisFEA In FEA_Collection      ' for each riser in configuration
 
                         ' For each mode num...
 
-                        Dim DynMode As Valretro_FEA.clsDynMode = RisFEA.DynModes(DynModeNum)
+                        Dim DynMode As Meca_FEA.clsDynMode = RisFEA.DynModes(DynModeNum)
 
                         Dim Vortex_STS16 As Code_STS.clsVortex_STS16 = Codes.Vortex_STS16.Clone    ' vortex code for the riser config
 
@@ -368,7 +368,7 @@ Module Module_Damping
 
 
                             Dim RisElem As Riser_Elements.clsRisElem = Baseplate.Find_RisElem(RisFEA)
-                            Dim Worst_Case_Coll As New Valretro_WorstCase.clsWorstCase_Collection
+                            Dim Worst_Case_Coll As New Meca_WorstCase.clsWorstCase_Collection
                             Dim MsgBoxStr As String = ""
                             ' Takes forces entering the baseplate,
                             ' returns bolt laod and K values for total stack
@@ -536,7 +536,7 @@ Module Module_Damping
                         OutputColl.AddBlank()
 
                         Dim FreqStr As String
-                        FreqStr = ValretroLibrary.ValretroUnits.Unit_Hz.SendStrToForm(DynMode.Frequency, Units)
+                        FreqStr = MecaLibrary.MecaUnits.Unit_Hz.SendStrToForm(DynMode.Frequency, Units)
 
                         Dim Heading As String
 
@@ -547,17 +547,17 @@ Module Module_Damping
 
 
                         OutputColl.AddBlank()
-                        OutputColl.Add("Nat Freq", "Natural Frequency", DynMode.Frequency, Units, ValretroUnits.Unit_Hz)
-                        OutputColl.Add("Peffcomp", "Effective compressive stiffness ", StructStiff, Units, ValretroUnits.Unit_None2)
-                        OutputColl.Add("Pefftens", "Effective tension stiffness ", N2, Units, ValretroUnits.Unit_None2)
-                        OutputColl.Add("Kbeam", "Kbeam ", K_Beam, Units, ValretroUnits.Unit_UniForce_lb_in)
-                        OutputColl.Add("Keffpadcomp", "Keffpadcomp", sft_Keff_ss0, Units, ValretroUnits.Unit_UniForce_lb_in)
-                        OutputColl.Add("Keffpadtens", "Keffpadtens", Sft_Keff_sw1, Units, ValretroUnits.Unit_UniForce_lb_in)
-                        OutputColl.Add("Keffpad", "Keffpad", sft_Keff_p0, Units, ValretroUnits.Unit_UniForce_lb_in)
-                        OutputColl.Add("Kbeam_w_pad", "Kbeam_w_pad", K_Beam_w_pad, Units, ValretroUnits.Unit_UniForce_lb_in)
-                        OutputColl.Add("Kratio", "Kratio ", K_Ratio, Units, ValretroUnits.Unit_None3)
-                        OutputColl.Add("NFratio", "NFratio ", NF_Ratio, Units, ValretroUnits.Unit_None3)
-                        OutputColl.Add("Bdamppad", "Bdamppad ", Bdamp, Units, ValretroUnits.Unit_None4)
+                        OutputColl.Add("Nat Freq", "Natural Frequency", DynMode.Frequency, Units, MecaUnits.Unit_Hz)
+                        OutputColl.Add("Peffcomp", "Effective compressive stiffness ", StructStiff, Units, MecaUnits.Unit_None2)
+                        OutputColl.Add("Pefftens", "Effective tension stiffness ", N2, Units, MecaUnits.Unit_None2)
+                        OutputColl.Add("Kbeam", "Kbeam ", K_Beam, Units, MecaUnits.Unit_UniForce_lb_in)
+                        OutputColl.Add("Keffpadcomp", "Keffpadcomp", sft_Keff_ss0, Units, MecaUnits.Unit_UniForce_lb_in)
+                        OutputColl.Add("Keffpadtens", "Keffpadtens", Sft_Keff_sw1, Units, MecaUnits.Unit_UniForce_lb_in)
+                        OutputColl.Add("Keffpad", "Keffpad", sft_Keff_p0, Units, MecaUnits.Unit_UniForce_lb_in)
+                        OutputColl.Add("Kbeam_w_pad", "Kbeam_w_pad", K_Beam_w_pad, Units, MecaUnits.Unit_UniForce_lb_in)
+                        OutputColl.Add("Kratio", "Kratio ", K_Ratio, Units, MecaUnits.Unit_None3)
+                        OutputColl.Add("NFratio", "NFratio ", NF_Ratio, Units, MecaUnits.Unit_None3)
+                        OutputColl.Add("Bdamppad", "Bdamppad ", Bdamp, Units, MecaUnits.Unit_None4)
 
                         OutputColl.AddBlank()
 
@@ -565,7 +565,7 @@ Module Module_Damping
                     Next
 
                     ' Take Min of list
-                    Dim Bs_Min As Double = ValretroFunctions.Arraylist_Min(bs_List)
+                    Dim Bs_Min As Double = MecaFunctions.Arraylist_Min(bs_List)
 
                     ' Stores the smallest Bdamp over all risers for this mode, floored to four
                     ' decimals: 0.01237 becomes 0.0123. Bs_Est_List keeps the unfloored value, so
@@ -582,14 +582,14 @@ Module Module_Damping
                 ' Set only after every mode's entry holds its final floored minimum.
                 DampCriteria.Criteria_Struc = "MANUAL"
 
-                Tbl_Data = New ValretroTables.clsTableData
+                Tbl_Data = New MecaTables.clsTableData
                 With Tbl_Data
-                    .Cols.AddCol("Mode", "", ValretroUnits.Unit_Integer, HorizontalAlignment.Center, HorizontalAlignment.Center, ModeNum_List, Units, Units)
-                    .Cols.AddCol("Bs", "", ValretroUnits.Unit_None4, HorizontalAlignment.Right, HorizontalAlignment.Center, Bs_Est_List, Units, Units)
+                    .Cols.AddCol("Mode", "", MecaUnits.Unit_Integer, HorizontalAlignment.Center, HorizontalAlignment.Center, ModeNum_List, Units, Units)
+                    .Cols.AddCol("Bs", "", MecaUnits.Unit_None4, HorizontalAlignment.Right, HorizontalAlignment.Center, Bs_Est_List, Units, Units)
                     .SetAll("Estimated Damp Pad Summary", _
                             "Damping Pad Estimated Damping Summary", _
                             "Min value used for each mode",
-                            35, 85, ValretroGeneral.Font_Normal, ValretroGeneral.Font_Normal, True, False, True, True, False)
+                            35, 85, MecaGeneral.Font_Normal, MecaGeneral.Font_Normal, True, False, True, True, False)
                 End With
                 OutputColl.AddTable(Tbl_Data)
 
@@ -648,9 +648,9 @@ Module Module_Damping
         ''' BP must be set first, because New leaves it Nothing. Compares two orientations of
         ''' annular segments on one sheet and reports the fractional sheet count of the better one.
         ''' </summary>
-        Public Function Estimate_Nesting() As ValretroOutput.clsOutput_Collection
+        Public Function Estimate_Nesting() As MecaOutput.clsOutput_Collection
 
-            Dim Output As New ValretroOutput.clsOutput_Collection
+            Dim Output As New MecaOutput.clsOutput_Collection
 
             With Output
 
@@ -660,22 +660,22 @@ Module Module_Damping
 
                 .AddBlank()
 
-                .Add("NumSeg", "Number of Segments", Me.NumSeg, "ENGLISH", ValretroUnits.Unit_Integer)
-                .Add("Gap", "Minimum Gap between segments", Me.Gap, "ENGLISH", ValretroUnits.Unit_Len)
-                .Add("CutBack", "Cut back on ends of each segment", Me.CutBack, "ENGLISH", ValretroUnits.Unit_Len)
-                .Add("Len", "Length of Sheet", Me.Len, "ENGLISH", ValretroUnits.Unit_Len)
-                .Add("Wid", "Width of Sheet", Me.Width, "ENGLISH", ValretroUnits.Unit_Len)
+                .Add("NumSeg", "Number of Segments", Me.NumSeg, "ENGLISH", MecaUnits.Unit_Integer)
+                .Add("Gap", "Minimum Gap between segments", Me.Gap, "ENGLISH", MecaUnits.Unit_Len)
+                .Add("CutBack", "Cut back on ends of each segment", Me.CutBack, "ENGLISH", MecaUnits.Unit_Len)
+                .Add("Len", "Length of Sheet", Me.Len, "ENGLISH", MecaUnits.Unit_Len)
+                .Add("Wid", "Width of Sheet", Me.Width, "ENGLISH", MecaUnits.Unit_Len)
                 .AddBlank()
 
                 Dim Ro As Double
                 Ro = Me.BP.OD / 2.0
-                .Add("Ro", "Outer Radius of Pad", Ro, "ENGLISH", ValretroUnits.Unit_Len)
+                .Add("Ro", "Outer Radius of Pad", Ro, "ENGLISH", MecaUnits.Unit_Len)
                 Dim Ri As Double
                 Ri = Me.BP.ID / 2.0
-                .Add("Ri", "Inner Radius of Pad", Ri, "ENGLISH", ValretroUnits.Unit_Len)
+                .Add("Ri", "Inner Radius of Pad", Ri, "ENGLISH", MecaUnits.Unit_Len)
                 Dim W As Double
                 W = Ro - Ri
-                .Add("W", "Width of Pad", W, "ENGLISH", ValretroUnits.Unit_Len)
+                .Add("W", "Width of Pad", W, "ENGLISH", MecaUnits.Unit_Len)
                 .AddBlank()
 
                 Dim Chord_Len As Double
@@ -683,55 +683,55 @@ Module Module_Damping
                 ' Example: OD 40 with 4 segments gives π × 40 / 4 − 0.0625 ≈ 31.353. A NumSeg of 0
                 ' gives an infinite length.
                 Chord_Len = (PI * (2 * Ro) / Me.NumSeg) - (2 * Me.CutBack)
-                .Add("Chord_Len", "Chord Length of Segment at Outer Diameter", Chord_Len, "ENGLISH", ValretroUnits.Unit_Len)
+                .Add("Chord_Len", "Chord Length of Segment at Outer Diameter", Chord_Len, "ENGLISH", MecaUnits.Unit_Len)
                 Dim Ang As Double
                 ' Arc length over radius is the angle in radians: 31.353 / 20 ≈ 1.568, about
                 ' 89.8°.
                 Ang = Chord_Len / Ro
-                .Add("Ang", "Total Angle of Segment", ValretroFunctions.RadToDeg(Ang), "ENGLISH", ValretroUnits.Unit_Deg)
+                .Add("Ang", "Total Angle of Segment", MecaFunctions.RadToDeg(Ang), "ENGLISH", MecaUnits.Unit_Deg)
                 .AddBlank()
 
                 Dim Wod As Double
                 ' Chord of that angle: 2 × 20 × sin(0.784) ≈ 28.24.
                 Wod = 2 * Ro * Sin(Ang / 2.0)
-                .Add("Wod", "Width of Segment at OD", Wod, "ENGLISH", ValretroUnits.Unit_Len)
+                .Add("Wod", "Width of Segment at OD", Wod, "ENGLISH", MecaUnits.Unit_Len)
                 Dim Wid As Double
                 Wid = 2 * Ri * Sin(Ang / 2.0)
-                .Add("Wid", "Width of Segment at ID", Wid, "ENGLISH", ValretroUnits.Unit_Len)
+                .Add("Wid", "Width of Segment at ID", Wid, "ENGLISH", MecaUnits.Unit_Len)
                 .AddBlank()
 
                 Dim Ht As Double
                 ' With Ri 15: 20 − 15 × cos(0.784) ≈ 9.38, measured from the top of the outer arc
                 ' to the inner corners.
                 Ht = Ro - (Ri * Cos(Ang / 2.0))
-                .Add("Ht", "Vertical Total Height of Segment", Ht, "ENGLISH", ValretroUnits.Unit_Len)
+                .Add("Ht", "Vertical Total Height of Segment", Ht, "ENGLISH", MecaUnits.Unit_Len)
                 .AddBlank()
 
                 Dim Wa As Double
                 Wa = (Ri - Me.Gap) * Sin(Ang / 2.0)
-                .Add("Wa", "Width of Gap Segment at 2nd Segment", Wa, "ENGLISH", ValretroUnits.Unit_Len)
+                .Add("Wa", "Width of Gap Segment at 2nd Segment", Wa, "ENGLISH", MecaUnits.Unit_Len)
                 .AddBlank()
 
                 Dim Ang1 As Double
                 ' Wa is at most Ri − Gap, which is below Ro, so the Asin argument stays in range
                 ' while Gap is not negative.
                 Ang1 = 2 * Asin(Wa / Ro)
-                .Add("Ang1", "Total Angle for 2nd Segment at the Gap Segment", ValretroFunctions.RadToDeg(Ang1), "ENGLISH", ValretroUnits.Unit_Deg)
+                .Add("Ang1", "Total Angle for 2nd Segment at the Gap Segment", MecaFunctions.RadToDeg(Ang1), "ENGLISH", MecaUnits.Unit_Deg)
                 Dim Va1 As Double
                 Va1 = Ro * Cos(Ang1 / 2.0)
                 Dim Va As Double
                 Va = Ro - Va1
-                .Add("Va", "Ver Dist from Gap Segment to OD of 2nd Pad", Va, "ENGLISH", ValretroUnits.Unit_Len)
-                .Add("Va1", "Ver Dist from Ctr 1 to Gap Segment", Va1, "ENGLISH", ValretroUnits.Unit_Len)
+                .Add("Va", "Ver Dist from Gap Segment to OD of 2nd Pad", Va, "ENGLISH", MecaUnits.Unit_Len)
+                .Add("Va1", "Ver Dist from Ctr 1 to Gap Segment", Va1, "ENGLISH", MecaUnits.Unit_Len)
                 Dim Va2 As Double
                 Va2 = Ri - (Ri * Cos(Ang / 2.0)) + (Gap * Cos(Ang / 2.0))
-                .Add("Va2", "Ver Dist from Ctr 2 to Gap Segment", Va2, "ENGLISH", ValretroUnits.Unit_Len)
+                .Add("Va2", "Ver Dist from Ctr 2 to Gap Segment", Va2, "ENGLISH", MecaUnits.Unit_Len)
 
                 Dim Gap1 As Double
                 ' Spacing from the inner edge of one nested segment to the outer edge of the next.
                 ' Added to W, it gives the stacking pitch.
                 Gap1 = Va2 - Va
-                .Add("Gap1", "Ver Dist from ID of Pad 1 to OD of Pad 2", Gap1, "ENGLISH", ValretroUnits.Unit_Len)
+                .Add("Gap1", "Ver Dist from ID of Pad 1 to OD of Pad 2", Gap1, "ENGLISH", MecaUnits.Unit_Len)
                 .AddBlank()
 
                 'Number of stacks in the length
@@ -760,18 +760,18 @@ Module Module_Damping
                 .AddLine("Determine # of Segments that Will fit with Segment Width aligned with Plate Width:", Color.Blue)
                 .AddBlank()
 
-                .Add("W_Num_Seg", "Act # of Segments Stacked Along Length", W_Num_Seg, "ENGLISH", ValretroUnits.Unit_None2)
-                .Add("W_Num_Seg", "Rounded # of Segments Stacked Along Length", Int(W_Num_Seg), "ENGLISH", ValretroUnits.Unit_Integer)
+                .Add("W_Num_Seg", "Act # of Segments Stacked Along Length", W_Num_Seg, "ENGLISH", MecaUnits.Unit_None2)
+                .Add("W_Num_Seg", "Rounded # of Segments Stacked Along Length", Int(W_Num_Seg), "ENGLISH", MecaUnits.Unit_Integer)
                 .AddBlank()
 
-                .Add("W_Num_Seg1", "Act # of Segments Fit along Margin", W_Num_Seg1, "ENGLISH", ValretroUnits.Unit_None2)
-                .Add("W_Num_Seg1", "Rounded # of Segments Fit along Margin", Int(W_Num_Seg1), "ENGLISH", ValretroUnits.Unit_Integer)
+                .Add("W_Num_Seg1", "Act # of Segments Fit along Margin", W_Num_Seg1, "ENGLISH", MecaUnits.Unit_None2)
+                .Add("W_Num_Seg1", "Rounded # of Segments Fit along Margin", Int(W_Num_Seg1), "ENGLISH", MecaUnits.Unit_Integer)
                 .AddBlank()
 
-                .Add("W_NumSegSht", "Number of Segments per Sheet", W_NumSegSht, "ENGLISH", ValretroUnits.Unit_Integer)
+                .Add("W_NumSegSht", "Number of Segments per Sheet", W_NumSegSht, "ENGLISH", MecaUnits.Unit_Integer)
                 .AddBlank()
 
-                .Add("W_Num_Sht", "Number of Sheets", W_Num_Sht, "ENGLISH", ValretroUnits.Unit_None2)
+                .Add("W_Num_Sht", "Number of Sheets", W_Num_Sht, "ENGLISH", MecaUnits.Unit_None2)
                 .AddBlank()
 
                 'Number of stacks across
@@ -789,18 +789,18 @@ Module Module_Damping
                 .AddLine("Determine # of Segments that Will fit with Segment Width aligned with Plate Length:", Color.Blue)
                 .AddBlank()
 
-                .Add("L_NumSegLen", "Act # of Segments Stacked Along Length", L_NumSegLen, "ENGLISH", ValretroUnits.Unit_None2)
-                .Add("L_NumSegLen", "Rounded # of Segments Stacked Along Length", Int(L_NumSegLen), "ENGLISH", ValretroUnits.Unit_Integer)
+                .Add("L_NumSegLen", "Act # of Segments Stacked Along Length", L_NumSegLen, "ENGLISH", MecaUnits.Unit_None2)
+                .Add("L_NumSegLen", "Rounded # of Segments Stacked Along Length", Int(L_NumSegLen), "ENGLISH", MecaUnits.Unit_Integer)
                 .AddBlank()
 
-                .Add("L_NumSegWid", "Act # of Segments Stacked Along Width", L_NumSegWid, "ENGLISH", ValretroUnits.Unit_None2)
-                .Add("L_NumSegWid", "Rounded # of Segments Stacked Along Width", Int(L_NumSegWid), "ENGLISH", ValretroUnits.Unit_Integer)
+                .Add("L_NumSegWid", "Act # of Segments Stacked Along Width", L_NumSegWid, "ENGLISH", MecaUnits.Unit_None2)
+                .Add("L_NumSegWid", "Rounded # of Segments Stacked Along Width", Int(L_NumSegWid), "ENGLISH", MecaUnits.Unit_Integer)
                 .AddBlank()
 
-                .Add("L_NumSegSht", "Number of Segments per Sheet", L_NumSegSht, "ENGLISH", ValretroUnits.Unit_Integer)
+                .Add("L_NumSegSht", "Number of Segments per Sheet", L_NumSegSht, "ENGLISH", MecaUnits.Unit_Integer)
                 .AddBlank()
 
-                .Add("L_Num_Sht", "Number of Sheets", L_Num_Sht, "ENGLISH", ValretroUnits.Unit_None2)
+                .Add("L_Num_Sht", "Number of Sheets", L_Num_Sht, "ENGLISH", MecaUnits.Unit_None2)
                 .AddBlank()
                 Dim Num_Sheets As Double
 
@@ -815,7 +815,7 @@ Module Module_Damping
                 End If
 
                 .AddBlank()
-                .Add("Num_Sheets", "Number of Sheets", Num_Sheets, "ENGLISH", ValretroUnits.Unit_None2)
+                .Add("Num_Sheets", "Number of Sheets", Num_Sheets, "ENGLISH", MecaUnits.Unit_None2)
 
             End With
 
@@ -934,29 +934,29 @@ Module Module_Damping
         End Function
 
         Public Function Generate_Output(ByVal Units As String, _
-                                        ByVal RefElevs As Valretro_RefElevs.clsRefElevs) As ValretroOutput.clsOutput_Collection
+                                        ByVal RefElevs As Meca_RefElevs.clsRefElevs) As MecaOutput.clsOutput_Collection
 
-            Dim OutputColl As New ValretroOutput.clsOutput_Collection
+            Dim OutputColl As New MecaOutput.clsOutput_Collection
 
             Try
 
                 OutputColl.AddHdr("Tuned Liquid Damper", "Tuned Liquid Damper:", "")
 
                 ' Elev_Adj is added only for display; the stored Top and Bot are unchanged.
-                OutputColl.Add("ElTop", "Top Elevation of Damper", Top + RefElevs.Elev_Adj, "ENGLISH", ValretroUnits.Unit_Elev)
-                OutputColl.Add("ElBot", "Bottom Elevation of Damper", Bot + RefElevs.Elev_Adj, "ENGLISH", ValretroUnits.Unit_Elev)
+                OutputColl.Add("ElTop", "Top Elevation of Damper", Top + RefElevs.Elev_Adj, "ENGLISH", MecaUnits.Unit_Elev)
+                OutputColl.Add("ElBot", "Bottom Elevation of Damper", Bot + RefElevs.Elev_Adj, "ENGLISH", MecaUnits.Unit_Elev)
 
-                OutputColl.Add("Wid", "Width of Damper (OD of shell to OD of Damper)", Me.Width, "ENGLISH", ValretroUnits.Unit_Elev)
-                OutputColl.Add("Steel", "Steel Weight of Damper", Me.Weight_Steel, "ENGLISH", ValretroUnits.Unit_Wt)
-                OutputColl.Add("Fluid", "Fluid Weight of Damper", Me.Weight_Fluid, "ENGLISH", ValretroUnits.Unit_Wt)
-                OutputColl.Add("Total", "Total Weight of Damper (Fluid + Steel)", Me.Wt, "ENGLISH", ValretroUnits.Unit_Wt)
+                OutputColl.Add("Wid", "Width of Damper (OD of shell to OD of Damper)", Me.Width, "ENGLISH", MecaUnits.Unit_Elev)
+                OutputColl.Add("Steel", "Steel Weight of Damper", Me.Weight_Steel, "ENGLISH", MecaUnits.Unit_Wt)
+                OutputColl.Add("Fluid", "Fluid Weight of Damper", Me.Weight_Fluid, "ENGLISH", MecaUnits.Unit_Wt)
+                OutputColl.Add("Total", "Total Weight of Damper (Fluid + Steel)", Me.Wt, "ENGLISH", MecaUnits.Unit_Wt)
                 If Me.Plat = 1 Then
 
-                    OutputColl.AddLine("  --> The damper will also be used as a platform", ValretroGeneral.ColorNorm, HorizontalAlignment.Left, 0)
+                    OutputColl.AddLine("  --> The damper will also be used as a platform", MecaGeneral.ColorNorm, HorizontalAlignment.Left, 0)
 
                 Else
 
-                    OutputColl.AddLine("  --> The damper will Not be utilized as a platform", ValretroGeneral.ColorNorm, HorizontalAlignment.Left, 0)
+                    OutputColl.AddLine("  --> The damper will Not be utilized as a platform", MecaGeneral.ColorNorm, HorizontalAlignment.Left, 0)
 
                 End If
 
@@ -981,9 +981,9 @@ Module Module_Damping
 
 
         Public Function WindArea(ByRef RisElems As Riser_Elements.clsRisElem_Collection, _
-                                 ByVal Units As String) As ValretroOutput.clsOutput_Collection
+                                 ByVal Units As String) As MecaOutput.clsOutput_Collection
 
-            Dim OutputColl As New ValretroOutput.clsOutput_Collection
+            Dim OutputColl As New MecaOutput.clsOutput_Collection
             Dim TopIndex, BotIndex, Index As Integer
             Dim Cf As Double
 
@@ -1041,11 +1041,11 @@ Module Module_Damping
                     Next Index
 
                     OutputColl.AddLine("    Platform on top of TLD")
-                    OutputColl.Add("ElTop", "Top Elevation of Platform", (Me.Top + 3.0), "ENGLISH", ValretroUnits.Unit_Elev)
-                    OutputColl.Add("ElBot", "Bot Elevation of Platform", (Me.Top + 3.0), "ENGLISH", ValretroUnits.Unit_Elev)
+                    OutputColl.Add("ElTop", "Top Elevation of Platform", (Me.Top + 3.0), "ENGLISH", MecaUnits.Unit_Elev)
+                    OutputColl.Add("ElBot", "Bot Elevation of Platform", (Me.Top + 3.0), "ENGLISH", MecaUnits.Unit_Elev)
 
-                    OutputColl.Add("Cf_LP", "Shape Factor for Platform", Cf_LandP, "ENGLISH", ValretroUnits.Unit_None3)
-                    OutputColl.Add("PlatArea", "Wind Area of Platform", PlatArea, "ENGLISH", ValretroUnits.Unit_Len_Big_2)
+                    OutputColl.Add("Cf_LP", "Shape Factor for Platform", Cf_LandP, "ENGLISH", MecaUnits.Unit_None3)
+                    OutputColl.Add("PlatArea", "Wind Area of Platform", PlatArea, "ENGLISH", MecaUnits.Unit_Len_Big_2)
                     OutputColl.AddBlank()
 
                 End If
@@ -1072,10 +1072,10 @@ Module Module_Damping
                     End With
                 Next Index
 
-                OutputColl.Add("Width", "Radial Width of Damper", Me.Width, "ENGLISH", ValretroUnits.Unit_Len_Big)
+                OutputColl.Add("Width", "Radial Width of Damper", Me.Width, "ENGLISH", MecaUnits.Unit_Len_Big)
                 ' Cf is the last element's value, or 0 if the loop ran no times.
-                OutputColl.Add("Shape Fac", "Shape Factor of Cylinder", Cf, "ENGLISH", ValretroUnits.Unit_None3)
-                OutputColl.Add("WindArea", "2 * Width * Cf  (Riser accounted for already)", 2 * Me.Width * Cf, "ENGLISH", ValretroUnits.Unit_WindArea)
+                OutputColl.Add("Shape Fac", "Shape Factor of Cylinder", Cf, "ENGLISH", MecaUnits.Unit_None3)
+                OutputColl.Add("WindArea", "2 * Width * Cf  (Riser accounted for already)", 2 * Me.Width * Cf, "ENGLISH", MecaUnits.Unit_WindArea)
 
 
 
@@ -1459,7 +1459,7 @@ Module Module_Damping
 
                     ' TMD backward file compatibility...
 
-                    If Valretro_Version.Ver.VerNum() <= 5478 Then
+                    If Meca_Version.Ver.VerNum() <= 5478 Then
 
                         ' Version of Valretro before 5.0
 
@@ -1587,9 +1587,9 @@ Module Module_Damping
         End Sub
 
         Public Function Generate_Output(ByVal Units As String, _
-                                        ByVal RefElevs As Valretro_RefElevs.clsRefElevs) As ValretroOutput.clsOutput_Collection
+                                        ByVal RefElevs As Meca_RefElevs.clsRefElevs) As MecaOutput.clsOutput_Collection
 
-            Dim OutputColl As New ValretroOutput.clsOutput_Collection
+            Dim OutputColl As New MecaOutput.clsOutput_Collection
 
             Try
 
@@ -1620,16 +1620,16 @@ Module Module_Damping
 
                 Next
 
-                Dim Tbl_Data As New ValretroTables.clsTableData
+                Dim Tbl_Data As New MecaTables.clsTableData
 
                 With Tbl_Data
-                    .Cols.AddCol("Elevation", "", ValretroUnits.Unit_Elev, HorizontalAlignment.Right, HorizontalAlignment.Center, Elevs, "ENGLISH", Units)
-                    .Cols.AddCol("Lpend", "", ValretroUnits.Unit_Elev, HorizontalAlignment.Right, HorizontalAlignment.Center, PendLen, "ENGLISH", Units)
-                    .Cols.AddCol("Dmass", "", ValretroUnits.Unit_Elev, HorizontalAlignment.Right, HorizontalAlignment.Center, Dmasss, "ENGLISH", Units)
-                    .Cols.AddCol("Hmass", "", ValretroUnits.Unit_Elev, HorizontalAlignment.Right, HorizontalAlignment.Center, Hmasss, "ENGLISH", Units)
-                    .Cols.AddCol("Wt", "", ValretroUnits.Unit_Wt, HorizontalAlignment.Right, HorizontalAlignment.Center, Wts, "ENGLISH", Units)
+                    .Cols.AddCol("Elevation", "", MecaUnits.Unit_Elev, HorizontalAlignment.Right, HorizontalAlignment.Center, Elevs, "ENGLISH", Units)
+                    .Cols.AddCol("Lpend", "", MecaUnits.Unit_Elev, HorizontalAlignment.Right, HorizontalAlignment.Center, PendLen, "ENGLISH", Units)
+                    .Cols.AddCol("Dmass", "", MecaUnits.Unit_Elev, HorizontalAlignment.Right, HorizontalAlignment.Center, Dmasss, "ENGLISH", Units)
+                    .Cols.AddCol("Hmass", "", MecaUnits.Unit_Elev, HorizontalAlignment.Right, HorizontalAlignment.Center, Hmasss, "ENGLISH", Units)
+                    .Cols.AddCol("Wt", "", MecaUnits.Unit_Wt, HorizontalAlignment.Right, HorizontalAlignment.Center, Wts, "ENGLISH", Units)
                     .SetAll("    ", "", "", _
-                            4, 85, ValretroGeneral.Font_Normal, ValretroGeneral.Font_Normal, _
+                            4, 85, MecaGeneral.Font_Normal, MecaGeneral.Font_Normal, _
                             True, False, False, True, True, HorizontalAlignment.Left)
 
                 End With
@@ -1644,9 +1644,9 @@ Module Module_Damping
         End Function
 
         Public Function WindArea(ByRef RisElems As Riser_Elements.clsRisElem_Collection, _
-                                 ByVal Units As String) As ValretroOutput.clsOutput_Collection
+                                 ByVal Units As String) As MecaOutput.clsOutput_Collection
 
-            Dim OutputColl As New ValretroOutput.clsOutput_Collection
+            Dim OutputColl As New MecaOutput.clsOutput_Collection
 
             Try
 
@@ -1721,16 +1721,16 @@ Module Module_Damping
                 OutputColl.AddLine(" Wind area accounted for as an Attachment")
                 OutputColl.AddBlank()
 
-                Dim Tbl_Data As New ValretroTables.clsTableData
+                Dim Tbl_Data As New MecaTables.clsTableData
 
                 With Tbl_Data
-                    .Cols.AddCol("TopElev", "", ValretroUnits.Unit_Elev, HorizontalAlignment.Right, HorizontalAlignment.Center, Elevs, "ENGLISH", Units)
-                    .Cols.AddCol("BotElev", "", ValretroUnits.Unit_Elev, HorizontalAlignment.Right, HorizontalAlignment.Center, Elevs2, "ENGLISH", Units)
-                    .Cols.AddCol("MassOD", "", ValretroUnits.Unit_Len_Big, HorizontalAlignment.Right, HorizontalAlignment.Center, Dmasss, "ENGLISH", Units)
-                    .Cols.AddCol("ShapeFac", "", ValretroUnits.Unit_None3, HorizontalAlignment.Right, HorizontalAlignment.Center, Cfs, "ENGLISH", Units)
-                    .Cols.AddCol("WindArea", "", ValretroUnits.Unit_WindArea, HorizontalAlignment.Right, HorizontalAlignment.Center, Wind_Areas, "ENGLISH", Units)
+                    .Cols.AddCol("TopElev", "", MecaUnits.Unit_Elev, HorizontalAlignment.Right, HorizontalAlignment.Center, Elevs, "ENGLISH", Units)
+                    .Cols.AddCol("BotElev", "", MecaUnits.Unit_Elev, HorizontalAlignment.Right, HorizontalAlignment.Center, Elevs2, "ENGLISH", Units)
+                    .Cols.AddCol("MassOD", "", MecaUnits.Unit_Len_Big, HorizontalAlignment.Right, HorizontalAlignment.Center, Dmasss, "ENGLISH", Units)
+                    .Cols.AddCol("ShapeFac", "", MecaUnits.Unit_None3, HorizontalAlignment.Right, HorizontalAlignment.Center, Cfs, "ENGLISH", Units)
+                    .Cols.AddCol("WindArea", "", MecaUnits.Unit_WindArea, HorizontalAlignment.Right, HorizontalAlignment.Center, Wind_Areas, "ENGLISH", Units)
                     .SetAll("    ", "", "", _
-                            4, 85, ValretroGeneral.Font_Normal, ValretroGeneral.Font_Normal, _
+                            4, 85, MecaGeneral.Font_Normal, MecaGeneral.Font_Normal, _
                             True, False, False, True, True, HorizontalAlignment.Left)
 
                 End With

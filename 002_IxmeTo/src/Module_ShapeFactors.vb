@@ -1,4 +1,4 @@
-Imports ValretroLibrary
+Imports MecaLibrary
 
 Public Module Module_ShapeFactors
     ''' <summary>
@@ -6,7 +6,7 @@ Public Module Module_ShapeFactors
     ''' is Riser_Elev(i).
     ''' </summary>
     Public Class clsShapeFactors
-        Private _RefElevs As New Valretro_RefElevs.clsRefElevs()
+        Private _RefElevs As New Meca_RefElevs.clsRefElevs()
         Private _Override_Riser As Boolean
         Private _Override_LandP As Boolean
         Private _Riser As New ArrayList()
@@ -14,11 +14,11 @@ Public Module Module_ShapeFactors
 
         Private _LandP As Double
 
-        Public Property RefElevs() As Valretro_RefElevs.clsRefElevs
+        Public Property RefElevs() As Meca_RefElevs.clsRefElevs
             Get
                 Return _RefElevs
             End Get
-            Set(ByVal value As Valretro_RefElevs.clsRefElevs)
+            Set(ByVal value As Meca_RefElevs.clsRefElevs)
                 _RefElevs = value
             End Set
         End Property
@@ -69,7 +69,7 @@ Public Module Module_ShapeFactors
             End Set
         End Property
 
-        Public Sub SetAll(ByVal _RefElevs As Valretro_RefElevs.clsRefElevs, ByVal _Override_Riser As Boolean, ByVal _Override_LandP As Boolean, ByVal _Riser As ArrayList, _
+        Public Sub SetAll(ByVal _RefElevs As Meca_RefElevs.clsRefElevs, ByVal _Override_Riser As Boolean, ByVal _Override_LandP As Boolean, ByVal _Riser As ArrayList, _
                ByVal _Riser_Elev As ArrayList, ByVal _LandP As Double)
             RefElevs = _RefElevs
             Override_Riser = _Override_Riser
@@ -87,17 +87,17 @@ Public Module Module_ShapeFactors
                 Dim iCount As Integer = -1
                 Dim NumString As String = Variable & "_ShapeFactor_Num"
                 Dim NumRecs As Integer = 1
-                ValretroFileIO.LineIO(objSR, objSW, ReadOrWrite, NumString, NumRecs, 0)
+                MecaFileIO.LineIO(objSR, objSW, ReadOrWrite, NumString, NumRecs, 0)
                 ' Keys use the fixed record index 0, so each Variable prefix holds one shape
                 ' factor record.
                 NumString = Variable & "_ShapeFactor_" & "0" & "_"
                 ' Override_LandP must come before LandP, because the LandP line exists in the file
                 ' only when the override is set.
-                ValretroFileIO.LineIO(objSR, objSW, ReadOrWrite, NumString & "Override_LandP", Override_LandP, False)
-                If Override_LandP = True Then ValretroFileIO.LineIO(objSR, objSW, ReadOrWrite, NumString & "LandP", LandP, 0)
-                ValretroFileIO.LineIO(objSR, objSW, ReadOrWrite, NumString & "Override_Riser", Override_Riser, 0)
+                MecaFileIO.LineIO(objSR, objSW, ReadOrWrite, NumString & "Override_LandP", Override_LandP, False)
+                If Override_LandP = True Then MecaFileIO.LineIO(objSR, objSW, ReadOrWrite, NumString & "LandP", LandP, 0)
+                MecaFileIO.LineIO(objSR, objSW, ReadOrWrite, NumString & "Override_Riser", Override_Riser, 0)
                 If Override_Riser = True Then
-                    NumString = Variable & "_ShapeFactor_" & ValretroGeneral.StrInt(0) & "_RiserElev_Num"
+                    NumString = Variable & "_ShapeFactor_" & MecaGeneral.StrInt(0) & "_RiserElev_Num"
                     If ReadOrWrite = "READ" Then
                         ' Reading builds new lists, so lists shared with another object through
                         ' the Riser and Riser_Elev properties are not emptied.
@@ -109,7 +109,7 @@ Public Module Module_ShapeFactors
                         NumRecs = Riser_Elev.Count
                     End If
 
-                    ValretroFileIO.LineIO(objSR, objSW, ReadOrWrite, NumString, NumRecs, 0)
+                    MecaFileIO.LineIO(objSR, objSW, ReadOrWrite, NumString, NumRecs, 0)
 
                     Dim IncludeRecord_Templist As New ArrayList
                     If Extract = True Then
@@ -134,18 +134,18 @@ Public Module Module_ShapeFactors
                     End If
                     If (ReadOrWrite = "WRITE" And (Extract = True)) Then NumRecs = Riser_Elev.Count
                     If NumRecs > 0 Then
-                        NumString = Variable & "_ShapeFactor_" & ValretroGeneral.StrInt(0) & "_RiserElev"
+                        NumString = Variable & "_ShapeFactor_" & MecaGeneral.StrInt(0) & "_RiserElev"
                         For Index As Integer = 0 To NumRecs - 1
                             If IncludeRecord_Templist.Item(Index) = True Then
                                 iCount = iCount + 1
                                 If ReadOrWrite = "WRITE" Then
-                                    ValretroFileIO.LineIO(objSR, objSW, ReadOrWrite, NumString & "_Elev_" & ValretroGeneral.StrInt(iCount), Riser_Elev.Item(iCount), 0)
-                                    ValretroFileIO.LineIO(objSR, objSW, ReadOrWrite, NumString & "_Riser_" & ValretroGeneral.StrInt(iCount), Riser.Item(iCount), 0)
+                                    MecaFileIO.LineIO(objSR, objSW, ReadOrWrite, NumString & "_Elev_" & MecaGeneral.StrInt(iCount), Riser_Elev.Item(iCount), 0)
+                                    MecaFileIO.LineIO(objSR, objSW, ReadOrWrite, NumString & "_Riser_" & MecaGeneral.StrInt(iCount), Riser.Item(iCount), 0)
                                 ElseIf ReadOrWrite = "READ" Then
                                     Dim dElev As Double = 0.0
                                     Dim dRiser As Double = 0.0
-                                    ValretroFileIO.LineIO(objSR, objSW, ReadOrWrite, NumString & "_Elev_" & ValretroGeneral.StrInt(iCount), dElev, 0)
-                                    ValretroFileIO.LineIO(objSR, objSW, ReadOrWrite, NumString & "_Riser_" & ValretroGeneral.StrInt(iCount), dRiser, 0)
+                                    MecaFileIO.LineIO(objSR, objSW, ReadOrWrite, NumString & "_Elev_" & MecaGeneral.StrInt(iCount), dElev, 0)
+                                    MecaFileIO.LineIO(objSR, objSW, ReadOrWrite, NumString & "_Riser_" & MecaGeneral.StrInt(iCount), dRiser, 0)
                                     Riser_Elev.Add(dElev)
                                     Riser.Add(dRiser)
                                 End If
@@ -177,7 +177,7 @@ Public Module Module_ShapeFactors
                     ' Lines starting with "*" are skipped, and the first other line selects
                     ' whether a pressure table follows.
                     Do
-                        line_input = ValretroFileIO.StripQuotesEnds(LineInput(filenum))
+                        line_input = MecaFileIO.StripQuotesEnds(LineInput(filenum))
                         line_input = LTrim(RTrim(line_input))
                     Loop While Left(line_input, 1) = "*"
                     ' The old format holds one riser factor, so it becomes a single band whose top
@@ -240,7 +240,7 @@ Public Module Module_ShapeFactors
                 retval = 0 'assign value to retval to initially set as false.
                 Do
                     line = LineInput(index)
-                    tmp1 = ValretroFileIO.StripQuotesEnds(line)
+                    tmp1 = MecaFileIO.StripQuotesEnds(line)
 
                     firstchar = Left(LTrim(tmp1), 1)
                     ' Only lines starting with "=" are keyword lines, and the compare ignores case
@@ -348,7 +348,7 @@ Public Module Module_ShapeFactors
                     If i < Riser_Elev.Count - 1 Then _RElev_low = Riser_Elev.Item(i + 1)
                     ' An elevation match wins and stops the search; a band hit keeps looping, so a
                     ' later band that also holds Elev replaces it.
-                    If ValretroFunctions.ElevMatch(Elev, _RElev) Then
+                    If MecaFunctions.ElevMatch(Elev, _RElev) Then
                         ShapeFac = Riser.Item(i)
                         Exit For
                     ElseIf Elev <= _RElev And Elev > _RElev_low Then

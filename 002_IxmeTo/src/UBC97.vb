@@ -1,4 +1,4 @@
-Imports ValretroLibrary
+Imports MecaLibrary
 
 ''' <summary>
 ''' UBC97 loads are computed in pounds and lb/ft, with elevations in the structure's elevation
@@ -12,7 +12,7 @@ Public Module UBC97
     ''' seismic loads on the structure's members.
     ''' </summary>
     Public Class clsEQ_UBC97
-        Public Property UserInput As ValretroInput.clsUserInputCollection
+        Public Property UserInput As MecaInput.clsUserInputCollection
         Public Property CodeName As String
         Public Property CodeDesc As String
         Public Property Zone As String                         ' 0,1,2A,2B,3,4
@@ -22,7 +22,7 @@ Public Module UBC97
         Public Property Soil As String                         ' A,B,C,D,E  (Site class)
         Public Property Distance As Double                     ' Closest distance to seismic activity
         Public Property SeismicLoads As New MembJointLoads.clsMembJointLoad_Collection
-        Public Property FEA As New Valretro_RisFEA.clsRisFEA
+        Public Property FEA As New Meca_RisFEA.clsRisFEA
         Public Property Fac_Live As Double                    ' Fraction of Live load to consider as seismic mass (0-1)
         Public Property Fac_Oper As Double                    ' Fraction of Operating load to consider as seismic mass (0-1)
 
@@ -97,8 +97,8 @@ Public Module UBC97
         ''' The keys given here ("Zone", "r", "Soil", ...) must match the names read back in
         ''' UserInput_GetFromForm.
         ''' </summary>
-        Function UserInput_Setup() As ValretroInput.clsUserInputCollection
-            Dim objInput As New ValretroInput.clsUserInputCollection
+        Function UserInput_Setup() As MecaInput.clsUserInputCollection
+            Dim objInput As New MecaInput.clsUserInputCollection
             Try
                 With objInput
                     .Add("", CodeDesc, "", "ENGLISH", Unit_None3, "TITLE", CodeDesc)
@@ -198,9 +198,9 @@ Public Module UBC97
         ''' The result is the period of the first mode. TaOutput is passed as Nothing by Seismic, so
         ''' that caller never gets the Ta row.
         ''' </summary>
-        Private Function Calc_Ta(Optional ByRef Output As ValretroOutput.clsOutput_Collection = Nothing) As Double
+        Private Function Calc_Ta(Optional ByRef Output As MecaOutput.clsOutput_Collection = Nothing) As Double
             Try
-                Dim objDynMode As Valretro_FEA.clsDynMode = FEA.DynModes.MinPeriodFirstMode
+                Dim objDynMode As Meca_FEA.clsDynMode = FEA.DynModes.MinPeriodFirstMode
 
                 Calc_Ta = objDynMode.Period
                 If Output IsNot Nothing Then
@@ -218,12 +218,12 @@ Public Module UBC97
         ''' by 30-5, 30-6 and (zone 4) 30-7, then raised by 34-2 and (zone 4) 34-3. The 34-x
         ''' minimums come after the Vmax cap, so they can push V above Vmax.
         ''' </summary>
-        Function Seismic(_FEA As Valretro_RisFEA.clsRisFEA, Units As String, ByRef TOC As ValretroOutput.clsTOC_Collection) _
-        As ValretroOutput.clsOutput_Collection
+        Function Seismic(_FEA As Meca_RisFEA.clsRisFEA, Units As String, ByRef TOC As MecaOutput.clsTOC_Collection) _
+        As MecaOutput.clsOutput_Collection
             ' Static: these keep their values from one call to the next. Any of them not assigned
             ' on a path still holds the previous call's value.
             Static V, Ft, Zone_No, z, Ja, Soil_Type_No, Vminz4, Vmax, Vmin As Single
-            Seismic = New ValretroOutput.clsOutput_Collection
+            Seismic = New MecaOutput.clsOutput_Collection
             ' Cleared first so running the analysis again does not stack loads from an earlier
             ' run.
             SeismicLoads.Clear()
@@ -439,7 +439,7 @@ Public Module UBC97
 
                     ' Members(nn) and RisElems(nn) are paired by index, so both collections must
                     ' be in the same order.
-                    Dim objMemb As Valretro_FEA.clsMemb = Me.FEA.Members(nn)
+                    Dim objMemb As Meca_FEA.clsMemb = Me.FEA.Members(nn)
                     '  Get Weight and Elevation
                     Dim objRisElem As Riser_Elements.clsRisElem = Me.FEA.RisElems(nn)
                     Dim Elevation As Double = objRisElem.Elev
@@ -488,7 +488,7 @@ Public Module UBC97
                     Seismic.AddBlank()
                 End If
 
-                Dim TaOutput As ValretroOutput.clsOutput_Collection = Nothing
+                Dim TaOutput As MecaOutput.clsOutput_Collection = Nothing
                 Ts = Calc_Ta(TaOutput)
 
                 Seismic.Add("T", "Period of Vibration", Ts, "ENGLISH", Unit_Period)
@@ -582,7 +582,7 @@ Public Module UBC97
                 Fs.Add(Arraylist_Summation(Fs))
                 Wt_By_h_List.Add(Arraylist_Summation(Wt_By_h_List))
 
-                Dim Table As New ValretroTables.clsTableData
+                Dim Table As New MecaTables.clsTableData
 
                 With Table
                     .Cols.AddCol("hx", "", Unit_Elev, HorizontalAlignment.Right, HorizontalAlignment.Center,

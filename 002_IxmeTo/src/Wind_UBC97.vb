@@ -1,8 +1,8 @@
-Imports ValretroLibrary
-Imports ValretroLibrary.ValretroInput
-Imports ValretroLibrary.MembJointLoads
-Imports ValretroLibrary.ValretroUnits
-Imports ValretroLibrary.ValretroFileIO
+Imports MecaLibrary
+Imports MecaLibrary.MecaInput
+Imports MecaLibrary.MembJointLoads
+Imports MecaLibrary.MecaUnits
+Imports MecaLibrary.MecaFileIO
 
 Public Module Wind_UBC97
 #Region "Class"

@@ -1,12 +1,12 @@
 Imports devDept.Eyeshot.Entities
 Imports devDept.Geometry
-Imports ValretroLibrary
-Imports ValretroLibrary.Valretro_FEA
-Imports ValretroLibrary.ValretroOutput
-Imports ValretroLibrary.Valretro_RisFEA
-Imports ValretroLibrary.ValretroUnits
-Imports ValretroLibrary.ValretroFunctions
-Imports ValretroLibrary.Riser_Elements
+Imports MecaLibrary
+Imports MecaLibrary.Meca_FEA
+Imports MecaLibrary.MecaOutput
+Imports MecaLibrary.Meca_RisFEA
+Imports MecaLibrary.MecaUnits
+Imports MecaLibrary.MecaFunctions
+Imports MecaLibrary.Riser_Elements
 
 Partial Public Module Code_STS
 

@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
-Imports ValretroLibrary
-Imports ValretroLibrary.ValretroElements
+Imports MecaLibrary
+Imports MecaLibrary.ValretroElements
 Imports System.IO
 Imports System.Xml
 Imports SelectPdf
@@ -35,13 +35,13 @@ Public Class frmAnalOutput
     Dim checkPrint As Integer
     Private blink As Boolean
     Private _Units_Form As String
-    Private _Output As ValretroOutput.clsOutput_Collection = New ValretroOutput.clsOutput_Collection
-    Private _TOC As ValretroOutput.clsTOC_Collection = New ValretroOutput.clsTOC_Collection
+    Private _Output As MecaOutput.clsOutput_Collection = New MecaOutput.clsOutput_Collection
+    Private _TOC As MecaOutput.clsTOC_Collection = New MecaOutput.clsTOC_Collection
     ''' <summary>
     ''' Starts as an empty collection, so Load's restore loop runs zero times when LaunchForm is not
     ''' given a previous selection.
     ''' </summary>
-    Private _Last_Selected_TOC As ValretroOutput.clsTOC_Collection = New ValretroOutput.clsTOC_Collection
+    Private _Last_Selected_TOC As MecaOutput.clsTOC_Collection = New MecaOutput.clsTOC_Collection
     Private _AnalType As String
     Private _FindCharacterIndex As Integer
     Private _frmOutHeight As Integer
@@ -64,15 +64,15 @@ Public Class frmAnalOutput
     ''' because Load reads them. A Nothing _Last_Selected_TOC keeps the current selection, which
     ''' starts empty.
     ''' </summary>
-    Public Sub LaunchForm(ByRef _Codes As Module_Codes.clsCodes, ByRef _Output As ValretroOutput.clsOutput_Collection, ByRef _TOC As ValretroOutput.clsTOC_Collection, _
+    Public Sub LaunchForm(ByRef _Codes As Module_Codes.clsCodes, ByRef _Output As MecaOutput.clsOutput_Collection, ByRef _TOC As MecaOutput.clsTOC_Collection, _
    _AnalType As String, _Units As String, _
-   Optional _Last_Selected_TOC As ValretroOutput.clsTOC_Collection = Nothing, _
+   Optional _Last_Selected_TOC As MecaOutput.clsTOC_Collection = Nothing, _
    Optional ByRef _frmOutHeight As Integer = 530, _
    Optional ByRef _frmOutWidth As Integer = 1011, Optional ByRef _AnalX As Double = 0, Optional ByRef _AnalY As Double = 0, _
     Optional _IsRTB As Boolean = False, Optional _IsValretroWind As Boolean = False, Optional _projectName As String = "BribeLor")
 
-        ValretroFunctions.IsRTB = _IsRTB
-        ValretroFunctions.IsValretroWind = _IsValretroWind
+        MecaFunctions.IsRTB = _IsRTB
+        MecaFunctions.IsValretroWind = _IsValretroWind
         Units_Form = _Units
         Codes = _Codes
         Output = _Output
@@ -305,7 +305,7 @@ Public Class frmAnalOutput
                             ' Each section is saved as its own numbered RTF part for MergeDoc. The
                             ' same RTF is also written to OutputFileName, but MergeDoc later saves
                             ' over that file with the merged parts.
-                            Dim testprintRTB As New ValretroLibrary.RTBPrintCtrl.RichTextBoxPrintCtrl
+                            Dim testprintRTB As New MecaLibrary.RTBPrintCtrl.RichTextBoxPrintCtrl
                             testprintRTB.Rtf = rtb_Form.SelectedRtf
                             Count = Count + 1
                             FileName1 = OutputPath & Count.ToString & ".rtf"
@@ -437,14 +437,14 @@ Public Class frmAnalOutput
                             Dim pageBreakHtml = "page-break-before: always"
                             Dim newHtml = "<div " & " Style=""" & pageBreakHtml & """></div>"
                             sbPartial.Append(newHtml)
-                            ValretroHtml.HtmlPageBreakSetting.HtmlLineCounter = 0
-                            ValretroHtml.HtmlPageBreakSetting.HtmlLineCounter = Convert.ToInt32(htSectionLineCount(key))
+                            MecaHtml.HtmlPageBreakSetting.HtmlLineCounter = 0
+                            MecaHtml.HtmlPageBreakSetting.HtmlLineCounter = Convert.ToInt32(htSectionLineCount(key))
                         ElseIf (ht(key).ToString.ToLower.Contains(("id=""" + "Wind Areas" + """").ToLower)) Then
                             Dim pageBreakHtml = "page-break-before: always"
                             Dim newHtml = "<div " & " Style=""" & pageBreakHtml & """></div>"
                             sbPartial.Append(newHtml)
-                            ValretroHtml.HtmlPageBreakSetting.HtmlLineCounter = 0
-                            ValretroHtml.HtmlPageBreakSetting.HtmlLineCounter = Convert.ToInt32(htSectionLineCount(key))
+                            MecaHtml.HtmlPageBreakSetting.HtmlLineCounter = 0
+                            MecaHtml.HtmlPageBreakSetting.HtmlLineCounter = Convert.ToInt32(htSectionLineCount(key))
                         End If
 
                         ' A section that would bring the page to 63 lines or more starts a new
@@ -452,15 +452,15 @@ Public Class frmAnalOutput
                         ' inserted and the counter restarts at 20. With 50 and a 10-line section
                         ' the total is 60, and both stay on the page. The counter is not reset
                         ' before the loop.
-                        If ValretroHtml.HtmlPageBreakSetting.HtmlLineCounter + Convert.ToInt32(htSectionLineCount(key)) >= 63 Then
+                        If MecaHtml.HtmlPageBreakSetting.HtmlLineCounter + Convert.ToInt32(htSectionLineCount(key)) >= 63 Then
 
                             Dim pageBreakHtml = "page-break-before: always"
                             Dim newHtml = "<div " & " Style=""" & pageBreakHtml & """></div>"
                             sbPartial.Append(newHtml)
-                            ValretroHtml.HtmlPageBreakSetting.HtmlLineCounter = 0
-                            ValretroHtml.HtmlPageBreakSetting.HtmlLineCounter = Convert.ToInt32(htSectionLineCount(key))
+                            MecaHtml.HtmlPageBreakSetting.HtmlLineCounter = 0
+                            MecaHtml.HtmlPageBreakSetting.HtmlLineCounter = Convert.ToInt32(htSectionLineCount(key))
                         Else
-                            ValretroHtml.HtmlPageBreakSetting.HtmlLineCounter += Convert.ToInt32(htSectionLineCount(key))
+                            MecaHtml.HtmlPageBreakSetting.HtmlLineCounter += Convert.ToInt32(htSectionLineCount(key))
                         End If
 
                     End If
@@ -639,7 +639,7 @@ Public Class frmAnalOutput
                 Dim MainResult As String = ""
 
 
-                For Each item As ValretroOutput.clsTOC In TOC
+                For Each item As MecaOutput.clsTOC In TOC
                     Dim NumChildren As Integer
                     With item
                         Dim indent As String
@@ -689,7 +689,7 @@ Public Class frmAnalOutput
                             ElseIf MatchString(item.Result, "FAIL") Then
                                 HeadernodeTable1.ForeColor = Color.Red
                                 If MatchString(MainResult, "PASS") Then
-                                    For Each itemMain As ValretroOutput.clsTOC In TOC
+                                    For Each itemMain As MecaOutput.clsTOC In TOC
 
                                         With itemMain
 
@@ -780,7 +780,7 @@ Public Class frmAnalOutput
             ToolTip1.SetToolTip(Me.UncheckAll, "Uncheck all Itens in the list")
 
 
-            If ValretroFunctions.IsValretroWind Then
+            If MecaFunctions.IsValretroWind Then
                 btnFindFail.Visible = False
                 Dim tips = New ToolTip()
                 tips.SetToolTip(Me.lnkUpgradePro, "Click this link to go to customer portal, then log in and go to Upgrades")
@@ -1126,11 +1126,11 @@ Public Class frmAnalOutput
         End Set
     End Property
 
-    Public Property TOC() As ValretroOutput.clsTOC_Collection
+    Public Property TOC() As MecaOutput.clsTOC_Collection
         Get
             Return _TOC
         End Get
-        Set(ByVal value As ValretroOutput.clsTOC_Collection)
+        Set(ByVal value As MecaOutput.clsTOC_Collection)
             _TOC = value
         End Set
     End Property
@@ -1154,11 +1154,11 @@ Public Class frmAnalOutput
             _FindCharacterIndex = value
         End Set
     End Property
-    Public Property Output() As ValretroOutput.clsOutput_Collection
+    Public Property Output() As MecaOutput.clsOutput_Collection
         Get
             Return _Output
         End Get
-        Set(ByVal value As ValretroOutput.clsOutput_Collection)
+        Set(ByVal value As MecaOutput.clsOutput_Collection)
             _Output = value
         End Set
     End Property
@@ -1195,11 +1195,11 @@ Public Class frmAnalOutput
         End Set
     End Property
 
-    Public Property Last_Selected_TOC() As ValretroOutput.clsTOC_Collection
+    Public Property Last_Selected_TOC() As MecaOutput.clsTOC_Collection
         Get
             Return _Last_Selected_TOC
         End Get
-        Set(ByVal value As ValretroOutput.clsTOC_Collection)
+        Set(ByVal value As MecaOutput.clsTOC_Collection)
             _Last_Selected_TOC = value
         End Set
     End Property
@@ -1253,8 +1253,8 @@ Public Class frmAnalOutput
             FrmOutHeight = Me.Size.Height
             FrmOutWidth = Me.Size.Width
             Dim abort As Boolean = False
-            If ValretroFunctions.IsRTB Then
-                PrintSelectedOutput(ValretroFunctions.getAppDataPath("BribeLor"), ValretroFunctions.getFileName(), abort)
+            If MecaFunctions.IsRTB Then
+                PrintSelectedOutput(MecaFunctions.getAppDataPath("BribeLor"), MecaFunctions.getFileName(), abort)
             Else
 
                 PrintSelectedHtmlOutput(abort, ht, htSectionLineCount)

@@ -1,5 +1,5 @@
-Imports ValretroLibrary
-Imports ValretroLibrary.ValretroUnits
+Imports MecaLibrary
+Imports MecaLibrary.MecaUnits
 ''' <summary>
 ''' Modal dialog that recommends stiffening ring spacing for an elevation range and returns the
 ''' edited elevations and spacing through Launch_Form.
@@ -12,8 +12,8 @@ Public Class frmAutoRingSpacing
     Dim StackOD As Double
     Public Cancelled As Boolean
     Public Property Units_Form As String
-    Public Property Diameters As ValretroLibrary.Riser_Diameters.clsDiameter_Collection
-    Public Property Thickness As ValretroLibrary.Riser_Thickness.clsThickness_Collection
+    Public Property Diameters As MecaLibrary.Riser_Diameters.clsDiameter_Collection
+    Public Property Thickness As MecaLibrary.Riser_Thickness.clsThickness_Collection
     Public Property Spacing As Double
     Public Property Codes As New clsCodes
     Dim ODMan As Double
@@ -23,11 +23,11 @@ Public Class frmAutoRingSpacing
     Public Sub Form_Load() Handles MyBase.Load
 
         Try
-            lblTopElev.Text = "Top Elevation " & ValretroLibrary.ValretroUnits.Unit_Elev.UnitParenthesisStr(Units_Form)
-            lblBotElev.Text = "Bottom Elevation " & ValretroLibrary.ValretroUnits.Unit_Elev.UnitParenthesisStr(Units_Form)
-            lblRingSpacing.Text = "Ring Spacing " & ValretroLibrary.ValretroUnits.Unit_Elev.UnitParenthesisStr(Units_Form)
-            txtTopElev.Text = ValretroUnits.Unit_Elev.SendStrToForm(Elev_Max, Units_Form, False, False)
-            txtBotElev.Text = ValretroUnits.Unit_Elev.SendStrToForm(Elev_Min, Units_Form, False, False)
+            lblTopElev.Text = "Top Elevation " & MecaLibrary.MecaUnits.Unit_Elev.UnitParenthesisStr(Units_Form)
+            lblBotElev.Text = "Bottom Elevation " & MecaLibrary.MecaUnits.Unit_Elev.UnitParenthesisStr(Units_Form)
+            lblRingSpacing.Text = "Ring Spacing " & MecaLibrary.MecaUnits.Unit_Elev.UnitParenthesisStr(Units_Form)
+            txtTopElev.Text = MecaUnits.Unit_Elev.SendStrToForm(Elev_Max, Units_Form, False, False)
+            txtBotElev.Text = MecaUnits.Unit_Elev.SendStrToForm(Elev_Min, Units_Form, False, False)
             ' This runs after the text boxes are filled, since the update reads its elevations
             ' back from them.
             Update_Recommended_Spacing()
@@ -74,7 +74,7 @@ Public Class frmAutoRingSpacing
 
     End Sub
 
-    Public Sub Launch_Form(ByRef _TopElev As Double, ByRef _BotElev As Double, ByRef _Spacing As Double, ByRef _Diameters As ValretroLibrary.Riser_Diameters.clsDiameter_Collection, ByRef _Thickness As ValretroLibrary.Riser_Thickness.clsThickness_Collection, ByRef _Codes As clsCodes, _Units As String)
+    Public Sub Launch_Form(ByRef _TopElev As Double, ByRef _BotElev As Double, ByRef _Spacing As Double, ByRef _Diameters As MecaLibrary.Riser_Diameters.clsDiameter_Collection, ByRef _Thickness As MecaLibrary.Riser_Thickness.clsThickness_Collection, ByRef _Codes As clsCodes, _Units As String)
         Elev_Max = _TopElev
         Elev_Min = _BotElev
         Diameters = _Diameters
@@ -86,9 +86,9 @@ Public Class frmAutoRingSpacing
         ' The ByRef values are written back even after Cancel, so callers must check Cancelled.
         Me.ShowDialog()
 
-        _TopElev = ValretroUnits.Unit_Elev.GetValFromForm(Me.txtTopElev.Text, Units_Form, False)
-        _BotElev = ValretroUnits.Unit_Elev.GetValFromForm(Me.txtBotElev.Text, Units_Form, False)
-        _Spacing = ValretroUnits.Unit_Elev.GetValFromForm(Me.txtRingSpacing.Text, Units_Form, False)
+        _TopElev = MecaUnits.Unit_Elev.GetValFromForm(Me.txtTopElev.Text, Units_Form, False)
+        _BotElev = MecaUnits.Unit_Elev.GetValFromForm(Me.txtBotElev.Text, Units_Form, False)
+        _Spacing = MecaUnits.Unit_Elev.GetValFromForm(Me.txtRingSpacing.Text, Units_Form, False)
 
     End Sub
 
@@ -96,8 +96,8 @@ Public Class frmAutoRingSpacing
         Try
 
 
-            Elev_Max = ValretroLibrary.ValretroUnits.Unit_Elev.GetValFromForm(txtTopElev.Text, Units_Form, False)
-            Elev_Min = ValretroLibrary.ValretroUnits.Unit_Elev.GetValFromForm(txtBotElev.Text, Units_Form, False)
+            Elev_Max = MecaLibrary.MecaUnits.Unit_Elev.GetValFromForm(txtTopElev.Text, Units_Form, False)
+            Elev_Min = MecaLibrary.MecaUnits.Unit_Elev.GetValFromForm(txtBotElev.Text, Units_Form, False)
 
             Dim Dia_Top As Double = Diameters.FindDia(Elev_Max, Thickness, False)
             Dim Dia_Bot As Double = Diameters.FindDia(Elev_Min, Thickness, False)
@@ -128,8 +128,8 @@ Public Class frmAutoRingSpacing
             If Dia_Max = 0 Then
                 If ODMan = 0 Then
                     gpODMan.Visible = True
-                    txtODMan.Text = ValretroUnits.Unit_Len_Big.SendStrToForm(3, Units_Form, False, False)
-                    lblODMan.Text = "Max OD " & ValretroUnits.Unit_Len_Big.UnitParenthesisStr(Units_Form)
+                    txtODMan.Text = MecaUnits.Unit_Len_Big.SendStrToForm(3, Units_Form, False, False)
+                    lblODMan.Text = "Max OD " & MecaUnits.Unit_Len_Big.UnitParenthesisStr(Units_Form)
                 Else
                     Dia_Max = ODMan
                 End If
@@ -139,8 +139,8 @@ Public Class frmAutoRingSpacing
 
             Dim STS_Min As Double = MinStiffSpacing(Dia_Max)
             Dim CICIND_Min As Double = Oval_Static_Lmax(Dia_Max, Thk_Use)
-            lblSTS.Text = "ASME STS-1: " & ValretroUnits.Unit_Elev.SendStrToForm(STS_Min, Units_Form, True, False)
-            lblCICIND.Text = "CICIND 2010: " & ValretroUnits.Unit_Elev.SendStrToForm(CICIND_Min, Units_Form, True, False)
+            lblSTS.Text = "ASME STS-1: " & MecaUnits.Unit_Elev.SendStrToForm(STS_Min, Units_Form, True, False)
+            lblCICIND.Text = "CICIND 2010: " & MecaUnits.Unit_Elev.SendStrToForm(CICIND_Min, Units_Form, True, False)
             ' Any standard not listed falls back to the STS-1 spacing.
             Select Case Codes.Standard
                 Case "Code_Std_STS16"
@@ -151,7 +151,7 @@ Public Class frmAutoRingSpacing
                     Spacing = STS_Min
             End Select
 
-            txtRingSpacing.Text = ValretroUnits.Unit_Len_Big.SendStrToForm(Spacing, Units_Form, False, False)
+            txtRingSpacing.Text = MecaUnits.Unit_Len_Big.SendStrToForm(Spacing, Units_Form, False, False)
 
         Catch ex As Exception
             Throw ex
@@ -191,7 +191,7 @@ Public Class frmAutoRingSpacing
 
     Private Sub btnOKMan_Click(sender As Object, e As EventArgs) Handles btnOKMan.Click
         Try
-            ODMan = ValretroUnits.Unit_Len_Big.GetValFromForm(txtODMan.Text, Units_Form, False)
+            ODMan = MecaUnits.Unit_Len_Big.GetValFromForm(txtODMan.Text, Units_Form, False)
             ' Zero is rejected because it means no manual OD was entered.
             If ODMan <= 0 Then
                 MsgBox("Please entere a value > 0")

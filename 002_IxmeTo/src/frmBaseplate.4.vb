@@ -1,6 +1,6 @@
 Option Strict On
 Option Explicit On
-Imports ValretroLibrary
+Imports MecaLibrary
 
 Partial Public Class frmBaseplate
     Inherits System.Windows.Forms.Form

@@ -54,7 +54,7 @@ Partial Public Class frmBaseplate
                 End With
             End If
         Catch exception As Exception
-            frmCustomMessage.ShowCustomMessage(exception,  exception.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(exception,  exception.Message, ValretroProjectName, Me)
         End Try
     End Sub
     ''' <summary>
@@ -393,7 +393,7 @@ Partial Public Class frmBaseplate
                 End With
             End If
         Catch exception As Exception
-            frmCustomMessage.ShowCustomMessage(exception,  exception.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(exception,  exception.Message, ValretroProjectName, Me)
         End Try
     End Sub
     Private Sub Drawings_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Drawings.Click
@@ -401,7 +401,7 @@ Partial Public Class frmBaseplate
             ' Any error from BPUpdateParams is shown, and nothing else runs.
             BPUpdateParams()
         Catch exception As Exception
-            frmCustomMessage.ShowCustomMessage(exception,  exception.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(exception,  exception.Message, ValretroProjectName, Me)
             Exit Sub
         Finally
         End Try
@@ -421,7 +421,7 @@ Partial Public Class frmBaseplate
             End If
             Me.Close()
         Catch exception As Exception
-            frmCustomMessage.ShowCustomMessage(exception, exception.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(exception, exception.Message, ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -434,7 +434,7 @@ Partial Public Class frmBaseplate
             ChangeGraphics()
             RefreshBP()
         Catch exception As Exception
-            frmCustomMessage.ShowCustomMessage(exception, exception.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(exception, exception.Message, ValretroProjectName, Me)
         End Try
     End Sub
     Private Sub rbOptGus1CTP_CheckedChanged(sender As Object, e As EventArgs) Handles rbOptGus1CTP.CheckedChanged
@@ -442,7 +442,7 @@ Partial Public Class frmBaseplate
             ChangeGraphics()
             RefreshBP()
         Catch exception As Exception
-            frmCustomMessage.ShowCustomMessage(exception, exception.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(exception, exception.Message, ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -471,7 +471,7 @@ Partial Public Class frmBaseplate
             End If
             PrintForm1.Print()
         Catch exception As Exception
-            frmCustomMessage.ShowCustomMessage(exception, exception.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(exception, exception.Message, ValretroProjectName, Me)
         End Try
     End Sub
 

@@ -27,7 +27,7 @@ Partial Public Class frmBaseplate
         Catch ex As Exception
             ' Errors from the lookup or the unit conversion are shown to the user and not
             ' rethrown.
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         Finally
 
         End Try

@@ -21,7 +21,7 @@ Public Class frmBaseplateMenu
             txtDbolt.Text = Unit_Len.SendStrToForm(Dbolt, Units, False, False)
 
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
 
     End Sub
@@ -32,7 +32,7 @@ Public Class frmBaseplateMenu
             Dbolt = Unit_Len.GetValFromForm(txtDbolt.Text, Units, False)
             Me.Close()
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
     ''' <summary>

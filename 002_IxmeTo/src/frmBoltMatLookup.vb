@@ -17,7 +17,7 @@ Partial Public Class frmBoltMatLookup
     Dim dsXML As DataSet
     Dim dtMaterial As DataTable
 
-    Private objRetrieveMaterialProperties As ValretroLibrary.Valretro_Material.RetrieveMaterialProperties
+    Private objRetrieveMaterialProperties As MecaLibrary.Meca_Material.RetrieveMaterialProperties
 
     ''' <summary>
     ''' Set before showing the dialog; True hides the modulus fields.
@@ -111,8 +111,8 @@ Partial Public Class frmBoltMatLookup
 
                 ' Both unit labels use the stress unit, so the modulus is shown and read in stress
                 ' units.
-                lblStress.Text = ValretroLibrary.ValretroUnits.Unit_Stress.UnitStr(Units_Form)
-                lblUnitElasticity.Text = ValretroLibrary.ValretroUnits.Unit_Stress.UnitStr(Units_Form)
+                lblStress.Text = MecaLibrary.MecaUnits.Unit_Stress.UnitStr(Units_Form)
+                lblUnitElasticity.Text = MecaLibrary.MecaUnits.Unit_Stress.UnitStr(Units_Form)
             Catch ex As Exception
                 frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
             End Try
@@ -157,8 +157,8 @@ Partial Public Class frmBoltMatLookup
             Material = cmbBoltMatl.Text
             ' A conversion error shows a message and leaves the dialog open with no values written
             ' back.
-            UltimateStress = ValretroLibrary.ValretroUnits.Unit_Stress.GetValFromForm(txtStress.Text, Units_Form, False)
-            ModulusOfElasticity = ValretroLibrary.ValretroUnits.Unit_Stress.GetValFromForm(txtElasticity.Text, Units_Form, False)
+            UltimateStress = MecaLibrary.MecaUnits.Unit_Stress.GetValFromForm(txtStress.Text, Units_Form, False)
+            ModulusOfElasticity = MecaLibrary.MecaUnits.Unit_Stress.GetValFromForm(txtElasticity.Text, Units_Form, False)
 
             BoltMaterial.Material = Material
             BoltMaterial.UltimateStress = UltimateStress
@@ -302,13 +302,13 @@ Partial Public Class frmBoltMatLookup
             If cmbBoltMatl_TextValidation() Then
                 Exit Sub
             End If
-            objRetrieveMaterialProperties = New ValretroLibrary.Valretro_Material.RetrieveMaterialProperties(cmbBoltMatl.Text)
+            objRetrieveMaterialProperties = New MecaLibrary.Meca_Material.RetrieveMaterialProperties(cmbBoltMatl.Text)
 
             With objRetrieveMaterialProperties
                 ' Tensile and modulus are scaled by 1000 before unit formatting; a Tensile of 120
                 ' is sent as 120000.
-                txtStress.Text = ValretroLibrary.ValretroUnits.Unit_Stress.SendStrToForm(.Tensile * 1000, Units_Form, False, False)
-                txtElasticity.Text = ValretroLibrary.ValretroUnits.Unit_Stress.SendStrToForm(.ModulusOfElasticity * 1000, Units_Form, False, False)
+                txtStress.Text = MecaLibrary.MecaUnits.Unit_Stress.SendStrToForm(.Tensile * 1000, Units_Form, False, False)
+                txtElasticity.Text = MecaLibrary.MecaUnits.Unit_Stress.SendStrToForm(.ModulusOfElasticity * 1000, Units_Form, False, False)
             End With
         Catch ex As Exception
             Throw ex

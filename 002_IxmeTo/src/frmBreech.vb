@@ -1,11 +1,11 @@
 Imports Module_Breech
 Imports System.Text.RegularExpressions
-Imports ValretroLibrary
-Imports ValretroLibrary.ValretroFunctions
-Imports ValretroLibrary.ValretroUnits
+Imports MecaLibrary
+Imports MecaLibrary.MecaFunctions
+Imports MecaLibrary.MecaUnits
 Imports System.Windows.Forms
 Imports IxmeTo.Module_Main
-Imports ValretroLibrary.Riser_Calculations
+Imports MecaLibrary.Riser_Calculations
 Imports Tracker_Module
 
 ''' <summary>

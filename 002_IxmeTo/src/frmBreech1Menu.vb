@@ -181,7 +181,7 @@ Public Class frmBreech1Menu
             End If
 
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, Module_Main.MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, Module_Main.ValretroProjectName, Me)
         End Try
     End Sub
 #End Region
@@ -230,7 +230,7 @@ Public Class frmBreech1Menu
 
 
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, Module_Main.MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, Module_Main.ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -258,7 +258,7 @@ Public Class frmBreech1Menu
             End If
 
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, Module_Main.MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, Module_Main.ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -286,7 +286,7 @@ Public Class frmBreech1Menu
             Me.Close()
 
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, Module_Main.MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, Module_Main.ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -326,7 +326,7 @@ Public Class frmBreech1Menu
 
         Catch ex As Exception
 
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, Module_Main.MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, Module_Main.ValretroProjectName, Me)
 
         End Try
 
@@ -435,7 +435,7 @@ Public Class frmBreech1Menu
                 Me.dgvBreechList.CommitEdit(DataGridViewDataErrorContexts.Commit)
             End If
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, Module_Main.MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, Module_Main.ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -445,7 +445,7 @@ Public Class frmBreech1Menu
         Try
 
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, Module_Main.MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, Module_Main.ValretroProjectName, Me)
 
         End Try
     End Sub
@@ -459,7 +459,7 @@ Public Class frmBreech1Menu
             stiffen.Launch_Form(Units_Form, StiffeningRings)
 
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, Module_Main.MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, Module_Main.ValretroProjectName, Me)
         End Try
     End Sub
 End Class

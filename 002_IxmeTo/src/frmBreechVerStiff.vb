@@ -666,7 +666,7 @@ Public Class frmBreechVerStiff
             If UpdFormate Then UpdFormate_Form()
 
         Catch Ex As Exception
-            Call frmCustomMessage.ShowCustomMessage(Ex, Ex.Message, MecaProjectName, Me)
+            Call frmCustomMessage.ShowCustomMessage(Ex, Ex.Message, ValretroProjectName, Me)
         End Try
 
     End Sub
@@ -678,7 +678,7 @@ Public Class frmBreechVerStiff
             If UpdFormate Then UpdFormate_Form()
 
         Catch Ex As Exception
-            Call frmCustomMessage.ShowCustomMessage(Ex, Ex.Message, MecaProjectName, Me)
+            Call frmCustomMessage.ShowCustomMessage(Ex, Ex.Message, ValretroProjectName, Me)
         End Try
 
     End Sub
@@ -690,7 +690,7 @@ Public Class frmBreechVerStiff
             If UpdFormate Then UpdFormate_Form()
 
         Catch Ex As Exception
-            Call frmCustomMessage.ShowCustomMessage(Ex, Ex.Message, MecaProjectName, Me)
+            Call frmCustomMessage.ShowCustomMessage(Ex, Ex.Message, ValretroProjectName, Me)
         End Try
 
     End Sub
@@ -754,7 +754,7 @@ Public Class frmBreechVerStiff
             Me.Close()
 
         Catch ex As Exception
-            Call frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            Call frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
 
     End Sub
@@ -769,7 +769,7 @@ Public Class frmBreechVerStiff
 
 
         Catch ex As Exception
-            Call frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            Call frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -788,7 +788,7 @@ Public Class frmBreechVerStiff
             End With
 
         Catch ex As Exception
-            Call frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            Call frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
 
     End Sub
@@ -806,7 +806,7 @@ Public Class frmBreechVerStiff
             If UpdFormate Then UpdFormate_Form()
 
         Catch ex As Exception
-            Call frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            Call frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
 
     End Sub
@@ -818,7 +818,7 @@ Public Class frmBreechVerStiff
             If UpdFormate Then UpdFormate_Form()
 
         Catch ex As Exception
-            Call frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            Call frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
 
     End Sub
@@ -830,7 +830,7 @@ Public Class frmBreechVerStiff
             If UpdFormate Then UpdFormate_Form()
 
         Catch ex As Exception
-            Call frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            Call frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
 
     End Sub
@@ -842,7 +842,7 @@ Public Class frmBreechVerStiff
             If UpdFormate Then UpdFormate_Form()
 
         Catch ex As Exception
-            Call frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            Call frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
 
     End Sub
@@ -929,7 +929,7 @@ Public Class frmBreechVerStiff
             End If
 
         Catch ex As Exception
-            Call frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            Call frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
 
     End Sub

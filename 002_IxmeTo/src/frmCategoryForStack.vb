@@ -1,4 +1,4 @@
-Imports ValretroLibrary.ValretroUnits
+Imports MecaLibrary.MecaUnits
 
 ''' <summary>
 ''' Dialog that edits the CICIND10 elevation and category table of a stack and writes it back on Ok.

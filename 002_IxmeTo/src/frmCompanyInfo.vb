@@ -1,5 +1,5 @@
 Imports System.IO
-Imports ValretroLibrary.Module_GeneralInfo
+Imports IxmeTo.Module_GeneralInfo
 Public Class frmCompanyInfo
     Dim Form_CompanyInfo As clsCompanyInfo = New clsCompanyInfo
     Dim IsLoading As Boolean = False, IsOkClick As Boolean = False

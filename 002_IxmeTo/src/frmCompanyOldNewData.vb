@@ -2,7 +2,7 @@ Option Explicit On
 
 Imports System.IO
 Imports System.Windows
-Imports ValretroLibrary.ValretroFunctions
+Imports MecaLibrary.MecaFunctions
 
 ''' <summary>
 ''' Dialog that shows the stored company details beside the details supplied by the caller, and

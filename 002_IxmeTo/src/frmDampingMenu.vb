@@ -1,8 +1,8 @@
 Option Strict Off
 Option Explicit On
-Imports ValretroLibrary.Riser_Diameters
-Imports ValretroLibrary.Valretro_FEA
-Imports ValretroLibrary.ValretroUnits
+Imports MecaLibrary.Riser_Diameters
+Imports MecaLibrary.Meca_FEA
+Imports MecaLibrary.MecaUnits
 Public Class frmDampingMenu
 
     ''' <summary>
@@ -398,7 +398,7 @@ Public Class frmDampingMenu
                     .Criteria_Aero = "MANUAL"
                     ' Ba_Manual is written only for manual criteria. Otherwise the earlier value
                     ' is kept.
-                    .Ba_Manual = ValretroLibrary.ValretroFunctions.StrVal(txtBa.Text)
+                    .Ba_Manual = MecaLibrary.MecaFunctions.StrVal(txtBa.Text)
                 End If
 
                 If optNone.Checked Then
@@ -503,7 +503,7 @@ Public Class frmDampingMenu
 
                 lblRho.Text = Unit_Density.UnitStr(Units_Form)
                 ' A density of 0, or one above 1, is replaced by what AirDensity returns for 0.
-                If .Air_Dens = 0 Or .Air_Dens > 1 Then .Air_Dens = ValretroLibrary.ValretroFunctions.AirDensity(0)
+                If .Air_Dens = 0 Or .Air_Dens > 1 Then .Air_Dens = MecaLibrary.MecaFunctions.AirDensity(0)
                 txtRho.Text = Unit_Density_Small.SendStrToForm(.Air_Dens, Units_Form, False, False)
 
 
@@ -522,7 +522,7 @@ Public Class frmDampingMenu
 
                 ' A stored mode count of 0 defaults to 3.
                 If .NumOfModes = 0 Then .NumOfModes = 3
-                cmbMode.Text = ValretroLibrary.ValretroGeneral.StrInt(.NumOfModes)
+                cmbMode.Text = MecaLibrary.MecaGeneral.StrInt(.NumOfModes)
                 chkManualNF.Checked = .NF_Manual_Override
 
 
@@ -976,8 +976,8 @@ Public Class frmDampingMenu
                 For I As Integer = 1 To intModes
                     ' Both manual lists must hold intModes entries before the I - 1 lookups below.
                     ' 1 and 0.002 are the fill values passed for the frequency and damping lists.
-                    ValretroLibrary.ValretroFunctions.ArrayList_SetNumRows(.NF_Manual_List, intModes, 1)
-                    ValretroLibrary.ValretroFunctions.ArrayList_SetNumRows(.BS_Manual_List, intModes, 0.002)
+                    MecaLibrary.MecaFunctions.ArrayList_SetNumRows(.NF_Manual_List, intModes, 1)
+                    MecaLibrary.MecaFunctions.ArrayList_SetNumRows(.BS_Manual_List, intModes, 0.002)
 
                     If Manual.Checked Then
 

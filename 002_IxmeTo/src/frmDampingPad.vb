@@ -1,4 +1,4 @@
-Imports ValretroLibrary.ValretroUnits
+Imports MecaLibrary.MecaUnits
 
 Public Class frmDampingPad
 

@@ -7,11 +7,11 @@ Public Class frmDdmConnHelp
 #Region "Fields"
 
     Private _Units_Form As String
-    Private _Guys As ValretroLibrary.Module_Guys.clsGuySys
-    Private _GuySets As ValretroLibrary.Module_Guys.clsGuySet_Collection
+    Private _Guys As MecaLibrary.Module_Guys.clsGuySys
+    Private _GuySets As MecaLibrary.Module_Guys.clsGuySet_Collection
     Private _GuyHardware As frmGuyHardware
     Private index As Integer
-    Private _HardInst As ValretroLibrary.Module_Guys.clsGuyHardware
+    Private _HardInst As MecaLibrary.Module_Guys.clsGuyHardware
     ''' <summary>
     ''' This is set on Apply: 1 for both spelter options and Take Up, 0.8 for Rope Clips.
     ''' </summary>
@@ -34,11 +34,11 @@ Public Class frmDdmConnHelp
         End Set
     End Property
 
-    Public Property Guys As ValretroLibrary.Module_Guys.clsGuySys
+    Public Property Guys As MecaLibrary.Module_Guys.clsGuySys
         Get
             Return _Guys
         End Get
-        Set(ByVal value As ValretroLibrary.Module_Guys.clsGuySys)
+        Set(ByVal value As MecaLibrary.Module_Guys.clsGuySys)
             _Guys = value
         End Set
     End Property
@@ -52,11 +52,11 @@ Public Class frmDdmConnHelp
         End Set
     End Property
 
-    Public Property HardInst As ValretroLibrary.Module_Guys.clsGuyHardware
+    Public Property HardInst As MecaLibrary.Module_Guys.clsGuyHardware
         Get
             Return _HardInst
         End Get
-        Set(ByVal value As ValretroLibrary.Module_Guys.clsGuyHardware)
+        Set(ByVal value As MecaLibrary.Module_Guys.clsGuyHardware)
             _HardInst = value
         End Set
     End Property
@@ -88,11 +88,11 @@ Public Class frmDdmConnHelp
         End Set
     End Property
 
-    Public Property GuySets As ValretroLibrary.Module_Guys.clsGuySet_Collection
+    Public Property GuySets As MecaLibrary.Module_Guys.clsGuySet_Collection
         Get
             Return _GuySets
         End Get
-        Set(ByVal value As ValretroLibrary.Module_Guys.clsGuySet_Collection)
+        Set(ByVal value As MecaLibrary.Module_Guys.clsGuySet_Collection)
             _GuySets = value
         End Set
     End Property
@@ -380,20 +380,20 @@ Public Class frmDdmConnHelp
     Private Sub btnNone_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNone.Click
         Try
 
-            Dim guyset As New ValretroLibrary.Module_Guys.clsGuySet
+            Dim guyset As New MecaLibrary.Module_Guys.clsGuySet
             If Not guyset Is Nothing Then
                 ' This replaces HardInst with the hardware of a new guy set. The caller's
                 ' write-back then stores that object with EndTerm "None" instead of the earlier
                 ' selection.
                 HardInst = guyset.Hardware
             Else
-                HardInst = New ValretroLibrary.Module_Guys.clsGuyHardware
+                HardInst = New MecaLibrary.Module_Guys.clsGuyHardware
             End If
 
             If Not guyset.Hardware Is Nothing Then
                 HardInst = guyset.Hardware
             Else
-                HardInst = New ValretroLibrary.Module_Guys.clsGuyHardware
+                HardInst = New MecaLibrary.Module_Guys.clsGuyHardware
             End If
 
             HardInst.EndTerm = "None"
@@ -420,7 +420,7 @@ Public Class frmDdmConnHelp
 #End Region
 
 #Region "Public Methods"
-    Public Sub LaunchForm(ByRef _Guys As ValretroLibrary.Module_Guys.clsGuySys, ByVal _Units As String, ByVal _GuyHardware As frmGuyHardware)
+    Public Sub LaunchForm(ByRef _Guys As MecaLibrary.Module_Guys.clsGuySys, ByVal _Units As String, ByVal _GuyHardware As frmGuyHardware)
         Try
             Me.GuyHardware = _GuyHardware
             Me.Units_Form = _Units
@@ -448,7 +448,7 @@ Public Class frmDdmConnHelp
             Throw ex
         End Try
     End Sub
-    Public Sub LaunchForm(ByRef _Guys As ValretroLibrary.Module_Guys.clsGuySys, ByVal _Units As String, ByVal _index As Integer)
+    Public Sub LaunchForm(ByRef _Guys As MecaLibrary.Module_Guys.clsGuySys, ByVal _Units As String, ByVal _index As Integer)
         Try
             ' No grid is passed here. Load and cmdClose use the grid only if GuyHardware was
             ' already set on this form.
@@ -474,7 +474,7 @@ Public Class frmDdmConnHelp
         End Try
     End Sub
 
-    Public Sub LaunchForm(ByRef _GuySets As ValretroLibrary.Module_Guys.clsGuySet_Collection, ByVal _Units As String, ByVal _index As Integer, ByVal _Wiretype As String)
+    Public Sub LaunchForm(ByRef _GuySets As MecaLibrary.Module_Guys.clsGuySet_Collection, ByVal _Units As String, ByVal _index As Integer, ByVal _Wiretype As String)
         Try
             Me.GuyHardware = _GuyHardware
             Me.Units_Form = _Units
@@ -500,7 +500,7 @@ Public Class frmDdmConnHelp
         End Try
     End Sub
 
-    Public Sub LaunchForm(ByRef _Guys As ValretroLibrary.Module_Guys.clsGuySys, ByVal _Units As String)
+    Public Sub LaunchForm(ByRef _Guys As MecaLibrary.Module_Guys.clsGuySys, ByVal _Units As String)
         Try
             Me.Units_Form = _Units
             Me.Guys = _Guys
@@ -550,7 +550,7 @@ Public Class frmDdmConnHelp
                 If Me.CommonItemList.Count > 0 Then
                     Me.CommonItemList.Clear()
                 End If
-                Dim Takeup As New ValretroLibrary.Module_Guys.clsTakeUp
+                Dim Takeup As New MecaLibrary.Module_Guys.clsTakeUp
                 Takeup.ReadDataFromTakeUpXML()
                 dt = Takeup.DtTakeUp.Copy
                 ' ToTable with distinct = True keeps one row per Take_Up value, so each size
@@ -560,7 +560,7 @@ Public Class frmDdmConnHelp
                     Me.CommonItemList.Add(row("Take_Up").ToString)
                 Next
             Else
-                Dim Turn As New ValretroLibrary.Module_Guys.clsTurnbuckle
+                Dim Turn As New MecaLibrary.Module_Guys.clsTurnbuckle
                 Turn.ReadDataFromTurnbuckleXML()
 
                 dt = Turn.DtTurnbuckle
@@ -589,7 +589,7 @@ Public Class frmDdmConnHelp
                 If Me.CommonItemList.Count > 0 Then
                     Me.CommonItemList.Clear()
                 End If
-                Dim Takeup As New ValretroLibrary.Module_Guys.clsTakeUp
+                Dim Takeup As New MecaLibrary.Module_Guys.clsTakeUp
                 Takeup.ReadDataFromTakeUpXML()
                 dt = Takeup.DtTakeUp.Copy
                 dt = DirectCast(dt.DefaultView.ToTable(True, "Take_Up"), DataTable)
@@ -597,7 +597,7 @@ Public Class frmDdmConnHelp
                     Me.CommonItemList.Add(row("Take_Up").ToString)
                 Next
             Else
-                Dim Turn As New ValretroLibrary.Module_Guys.clsTurnbuckle
+                Dim Turn As New MecaLibrary.Module_Guys.clsTurnbuckle
                 Turn.ReadDataFromTurnbuckleXML()
 
                 dt = Turn.DtTurnbuckle

@@ -439,7 +439,7 @@ Partial Public Class frmDesignCodes
 
         Catch ex As Exception
             frmCustomMessage.ShowCustomMessage(ex, ex.Message,
-                                               MecaProjectName, Me)
+                                               ValretroProjectName, Me)
         End Try
     End Sub
 

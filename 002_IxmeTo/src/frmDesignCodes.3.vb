@@ -1,4 +1,4 @@
-Imports ValretroLibrary.ValretroFunctions
+Imports MecaLibrary.MecaFunctions
 
 Partial Public Class frmDesignCodes
     Inherits Form

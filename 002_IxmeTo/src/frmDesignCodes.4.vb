@@ -1,4 +1,4 @@
-Imports ValretroLibrary.ValretroInput
+Imports MecaLibrary.MecaInput
 
 Partial Public Class frmDesignCodes
     Inherits System.Windows.Forms.Form

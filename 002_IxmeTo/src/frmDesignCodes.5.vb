@@ -53,7 +53,7 @@ Partial Public Class frmDesignCodes
         Catch ex As Exception
             ' Errors are shown in a message and not rethrown, so the dialog stays open after a
             ' failed click.
-            Call frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            Call frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
     Private Sub dgFatigue_SelectionChanged(sender As Object, e As System.EventArgs) Handles dgFatigue.SelectionChanged
@@ -67,7 +67,7 @@ Partial Public Class frmDesignCodes
             dgFatigue.Rows(1).Selected = False
             dgFatigue.Rows(0).Selected = False
         Catch ex As Exception
-            Call frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            Call frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -188,7 +188,7 @@ Partial Public Class frmDesignCodes
 
             Call SetColumnsWidth()
         Catch ex As Exception
-            Call frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            Call frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -220,7 +220,7 @@ Partial Public Class frmDesignCodes
 
             Call SetColumnsWidth()
         Catch ex As Exception
-            Call frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            Call frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
 #End Region
@@ -232,7 +232,7 @@ Partial Public Class frmDesignCodes
             ' once, rather than only when focus leaves the cell.
             If dgSeismic.IsCurrentCellDirty = True Then dgSeismic.CommitEdit(DataGridViewDataErrorContexts.Commit)
         Catch ex As Exception
-            Call frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            Call frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
     Private Sub dgSeismic_CellValueChanged(sender As Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgSeismic.CellValueChanged
@@ -263,7 +263,7 @@ Partial Public Class frmDesignCodes
 
             Call SetColumnsWidth()
         Catch ex As Exception
-            Call frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            Call frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -279,7 +279,7 @@ Partial Public Class frmDesignCodes
             dgSeismic.Rows(1).Selected = False
             dgSeismic.Rows(0).Selected = False
         Catch ex As Exception
-            Call frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            Call frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -298,7 +298,7 @@ Partial Public Class frmDesignCodes
             dgLiveLoad.Rows(1).Selected = False
             dgLiveLoad.Rows(0).Selected = False
         Catch ex As Exception
-            Call frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            Call frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
 

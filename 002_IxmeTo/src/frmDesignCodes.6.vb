@@ -1,7 +1,7 @@
-Imports ValretroLibrary.ValretroInput
+Imports MecaLibrary.MecaInput
 Imports Tracker_Module
-Imports ValretroLibrary.Strings
-Imports ValretroLibrary
+Imports MecaLibrary.Strings
+Imports MecaLibrary
 
 Partial Public Class frmDesignCodes
     Inherits System.Windows.Forms.Form

@@ -62,7 +62,7 @@ Handles dgStress.DataError
             End If
 
         Catch ex As Exception
-            MSUC.frmCustomMessage.ShowCustomMessage(ex, ex.Message, Module_Main.MecaProjectName, Me)
+            IxmeTo.frmCustomMessage.ShowCustomMessage(ex, ex.Message, Module_Main.ValretroProjectName, Me)
 
         End Try
     End Sub
@@ -73,7 +73,7 @@ Handles dgStress.DataError
             If (IsLoading = False) And (IsOkClick = False) Then
             End If
         Catch ex As Exception
-            MSUC.frmCustomMessage.ShowCustomMessage(ex, ex.Message, Module_Main.MecaProjectName, Me)
+            IxmeTo.frmCustomMessage.ShowCustomMessage(ex, ex.Message, Module_Main.ValretroProjectName, Me)
 
         End Try
     End Sub
@@ -156,7 +156,7 @@ Handles dgStress.DataError
                 myFile.Close()
             End If
         Catch ex As Exception
-            MSUC.frmCustomMessage.ShowCustomMessage(ex, ex.Message, Module_Main.MecaProjectName, Me)
+            IxmeTo.frmCustomMessage.ShowCustomMessage(ex, ex.Message, Module_Main.ValretroProjectName, Me)
 
         End Try
     End Sub
@@ -207,7 +207,7 @@ Handles dgStress.DataError
                 End If
             End If
         Catch ex As Exception
-            MSUC.frmCustomMessage.ShowCustomMessage(ex, ex.Message, Module_Main.MecaProjectName, Me)
+            IxmeTo.frmCustomMessage.ShowCustomMessage(ex, ex.Message, Module_Main.ValretroProjectName, Me)
 
         End Try
     End Sub
@@ -331,7 +331,7 @@ Handles dgStress.DataError
 
 
         Catch ex As Exception
-            MSUC.frmCustomMessage.ShowCustomMessage(ex, ex.Message, Module_Main.MecaProjectName, Me)
+            IxmeTo.frmCustomMessage.ShowCustomMessage(ex, ex.Message, Module_Main.ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -402,7 +402,7 @@ Handles dgStress.DataError
                 End Select
             End If
         Catch ex As Exception
-            MSUC.frmCustomMessage.ShowCustomMessage(ex, ex.Message, Module_Main.MecaProjectName, Me)
+            IxmeTo.frmCustomMessage.ShowCustomMessage(ex, ex.Message, Module_Main.ValretroProjectName, Me)
         End Try
 
     End Sub

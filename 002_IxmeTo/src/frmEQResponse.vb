@@ -63,7 +63,7 @@ Public Class frmEQResponse
             If Not IsDataChanged Then _ControlTracker = New Tracker_Module.FormControlTracker(Me) : _ControlTracker.MarkAsClean()
 
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -87,7 +87,7 @@ Public Class frmEQResponse
 
 
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
 
     End Sub
@@ -122,7 +122,7 @@ Public Class frmEQResponse
                 MessageBox.Show("You must first select a line before Deleting a line", "Error", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
 
     End Sub
@@ -208,7 +208,7 @@ Public Class frmEQResponse
             Me.Close()
 
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
 
     End Sub

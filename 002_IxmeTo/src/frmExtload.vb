@@ -320,7 +320,7 @@ Public Class frmExtload
 
 			End With
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
 
 		'Close Form
@@ -357,7 +357,7 @@ Public Class frmExtload
             Me.ExtLoadGrid.BeginEdit(True)
 
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
 
 
@@ -382,7 +382,7 @@ Public Class frmExtload
                 MessageBox.Show("You must first select a line before Deleting a line", "Error", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -410,7 +410,7 @@ Public Class frmExtload
 			End If
 
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -496,7 +496,7 @@ Public Class frmExtload
 			End If
 
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
 
 	End Sub
@@ -520,7 +520,7 @@ Public Class frmExtload
                 cmbNominalNozzleDiameter.SelectedValue = NozzleLoadsId
             End If
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -540,7 +540,7 @@ Public Class frmExtload
             End If
 
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -559,7 +559,7 @@ Public Class frmExtload
 
             End If
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -588,7 +588,7 @@ Public Class frmExtload
             cmddelete.BringToFront()
 
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -597,7 +597,7 @@ Public Class frmExtload
             ClearPanel()
             pnlNozzleLoads.Visible = False
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -610,7 +610,7 @@ Public Class frmExtload
                 End If
             End If
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
 

@@ -72,7 +72,7 @@ Partial Public Class frmExtract
 			End If
 
 		Catch ex As Exception
-			frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+			frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
 		End Try
 	End Sub
 
@@ -92,7 +92,7 @@ Partial Public Class frmExtract
 				End If
 			End If
 		Catch ex As Exception
-			frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+			frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
 			Exit Sub
 		End Try
 	End Sub

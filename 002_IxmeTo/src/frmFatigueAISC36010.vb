@@ -1,7 +1,7 @@
 Option Explicit On
-Imports ValretroLibrary
-Imports ValretroLibrary.ValretroFunctions
-Imports ValretroLibrary.ValretroUnits
+Imports MecaLibrary
+Imports MecaLibrary.MecaFunctions
+Imports MecaLibrary.MecaUnits
 Imports System.IO
 Imports System.Object
 

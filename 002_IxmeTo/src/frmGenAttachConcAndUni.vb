@@ -205,7 +205,7 @@ Public Class frmGenAttachConcAndUni
             End If
 
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         Finally
 
         End Try
@@ -348,7 +348,7 @@ Public Class frmGenAttachConcAndUni
             Me.Close()
 
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         Finally
 
         End Try
@@ -394,7 +394,7 @@ Public Class frmGenAttachConcAndUni
                 MessageBox.Show("You must first select a line before Deleting a line", "Error", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
             Return
         End Try
     End Sub
@@ -463,7 +463,7 @@ Public Class frmGenAttachConcAndUni
                 MessageBox.Show("You must first select a line before Deleting a line", "Error", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
             Return
         End Try
     End Sub
@@ -493,7 +493,7 @@ Public Class frmGenAttachConcAndUni
                 PasteToolStripMenuItem.Enabled = True
             End If
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
             Return
         End Try
 
@@ -542,7 +542,7 @@ Public Class frmGenAttachConcAndUni
                 Next
             End With
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
             Return
         End Try
     End Sub
@@ -567,7 +567,7 @@ Public Class frmGenAttachConcAndUni
                 PasteUniformToolStripMenuItem1.Enabled = True
             End If
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
             Return
         End Try
     End Sub
@@ -610,7 +610,7 @@ Public Class frmGenAttachConcAndUni
                 Next
             End With
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
             Return
         End Try
     End Sub
@@ -625,7 +625,7 @@ Public Class frmGenAttachConcAndUni
             dgvGeneralAttachmentsConcentratedLoadList.ClearSelection()
             dgvGeneralAttachmentsConcentratedLoadList.Rows(e.RowIndex).Selected = True
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -639,7 +639,7 @@ Public Class frmGenAttachConcAndUni
             dgvGeneralAttachmentsUniformLoadList.ClearSelection()
             dgvGeneralAttachmentsUniformLoadList.Rows(e.RowIndex).Selected = True
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
 End Class

@@ -577,7 +577,7 @@ Public Class frmGuyHardware
             newfrm.LaunchForm(Guys.Settings, Elev_Max, Elev_Min, Elev_Adj, Units_Form)
 
         Catch ex As Exception
-            Call frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            Call frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -924,7 +924,7 @@ Public Class frmGuyHardware
             End If
 
         Catch ex As Exception
-            Call frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            Call frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -963,7 +963,7 @@ Public Class frmGuyHardware
             End If
 
         Catch ex As Exception
-            Call frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            Call frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -1002,7 +1002,7 @@ Public Class frmGuyHardware
 
 
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -1302,7 +1302,7 @@ Public Class frmGuyHardware
 
             GuyFormPassingSet = Nothing
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
     ''' <summary>
@@ -1324,7 +1324,7 @@ Public Class frmGuyHardware
             End If
 
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
     ''' <summary>
@@ -1353,7 +1353,7 @@ Public Class frmGuyHardware
             End With
 
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -1383,7 +1383,7 @@ Public Class frmGuyHardware
             End With
 
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -1555,7 +1555,7 @@ Public Class frmGuyHardware
             End If
             Me.Close() 'Close Form
         Catch ex As Exception
-            Call frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            Call frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -1599,7 +1599,7 @@ Public Class frmGuyHardware
                 End If
             Next
         Catch ex As Exception
-            Call frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            Call frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -1613,7 +1613,7 @@ Public Class frmGuyHardware
                 dgvStackConn.CommitEdit(DataGridViewDataErrorContexts.Commit)
             End If
         Catch ex As Exception
-            Call frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            Call frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -1641,7 +1641,7 @@ Public Class frmGuyHardware
                 End If
             End If
         Catch ex As Exception
-            Call frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            Call frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -1665,10 +1665,10 @@ Public Class frmGuyHardware
                 Dim msg As String = "The maximum calculated cable load is greater than any of the working capacities for turnbuckles found in the database." & ChrW(160) & " " &
                     "The size has been set to the largest size 2.75x24; however, even this turnbuckle working load is less than what is required to meet the maximum cable load." & ChrW(160) & " " &
                     "Recommend changing from a turnbuckle to a take-up, since take-up's have capacities that are as strong as the cables to which they are attached."
-                MessageBox.Show(msg, MecaProjectName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                MessageBox.Show(msg, ValretroProjectName, MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
         Catch ex As Exception
-            Call frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            Call frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
 End Class

@@ -1,8 +1,8 @@
 Imports System.IO
-Imports ValretroLibrary
-Imports ValretroLibrary.ValretroUnits
-Imports ValretroLibrary.ValretroFunctions
-Imports ValretroLibrary.Valretro_GuyLug.clsGuyLugDetail
+Imports MecaLibrary
+Imports MecaLibrary.MecaUnits
+Imports MecaLibrary.MecaFunctions
+Imports MecaLibrary.Meca_GuyLug.clsGuyLugDetail
 
 Partial Public Class frmGuyLugDetail
     Inherits System.Windows.Forms.Form

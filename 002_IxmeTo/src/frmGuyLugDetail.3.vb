@@ -1,9 +1,9 @@
-Imports ValretroLibrary.Valretro_GuyLug
-Imports ValretroLibrary.ValretroFunctions
-Imports ValretroLibrary.ValretroSectionProperties
-Imports ValretroLibrary.ValretroUnits
-Imports ValretroLibrary.ModFormsDT
-Imports ValretroLibrary.Module_Eyeshot
+Imports MecaLibrary.Meca_GuyLug
+Imports MecaLibrary.MecaFunctions
+Imports MecaLibrary.ValretroSectionProperties
+Imports MecaLibrary.MecaUnits
+Imports MecaLibrary.ModFormsDT
+Imports MecaLibrary.Module_Eyeshot
 
 Partial Public Class frmGuyLugDetail
     Inherits System.Windows.Forms.Form

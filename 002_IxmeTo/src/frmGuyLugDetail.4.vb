@@ -1,11 +1,11 @@
 Imports devDept.Geometry
 Imports devDept.Eyeshot
 Imports devDept.Eyeshot.Entities
-Imports ValretroLibrary.ValretroUnits
-Imports ValretroLibrary
-Imports ValretroLibrary.Module_Eyeshot
-Imports ValretroLibrary.Valretro_GuyLug
-Imports ValretroLibrary.Valretro_Line
+Imports MecaLibrary.MecaUnits
+Imports MecaLibrary
+Imports MecaLibrary.Module_Eyeshot
+Imports MecaLibrary.Meca_GuyLug
+Imports MecaLibrary.Valretro_Line
 Partial Public Class frmGuyLugDetail
     Inherits System.Windows.Forms.Form
 

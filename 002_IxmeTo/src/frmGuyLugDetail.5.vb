@@ -1,9 +1,9 @@
 Option Explicit On
 Option Strict On
 
-Imports ValretroLibrary
-Imports ValretroLibrary.Module_Eyeshot
-Imports ValretroLibrary.Module_Geometry
+Imports MecaLibrary
+Imports MecaLibrary.Module_Eyeshot
+Imports MecaLibrary.Module_Geometry
 
 Partial Public Class frmGuyLugDetail
     Inherits System.Windows.Forms.Form

@@ -1,6 +1,6 @@
 Imports System.ComponentModel
-Imports ValretroLibrary
-Imports ValretroLibrary.Valretro_GuyLug
+Imports MecaLibrary
+Imports MecaLibrary.Meca_GuyLug
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class frmGuyLugDetail
     Inherits System.Windows.Forms.Form
@@ -76,7 +76,7 @@ Partial Public Class frmGuyLugDetail
     Private Form_GuyLug_Col As clsGuyLugDetail_Collection
     Public frmSupport As frmSupport
     Public EnableGuySysEntries As Boolean
-    Private Chg_Viewport As ValretroLibrary.Module_Eyeshot.clsEntityChange_Collection
+    Private Chg_Viewport As MecaLibrary.Module_Eyeshot.clsEntityChange_Collection
 
 #Region " Form Control Tracker "
     ''' <summary>

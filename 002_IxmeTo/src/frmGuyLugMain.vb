@@ -150,7 +150,7 @@ Public Class frmGuyLugMain
 			End Select
 
 		Catch ex As Exception
-			frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+			frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
 		End Try
 	End Sub
 	Private Sub GuyLugCopy()
@@ -245,7 +245,7 @@ Public Class frmGuyLugMain
 			' change.
 			_ControlTracker.MarkAsClean()
 		Catch ex As Exception
-			frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+			frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
 		End Try
 	End Sub
 	Private Sub btnCancel_Click(sender As Object, e As EventArgs) Handles btnCancel.Click
@@ -281,7 +281,7 @@ Public Class frmGuyLugMain
 				End If
 			End If
 		Catch ex As Exception
-			frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+			frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
 		End Try
 	End Sub
 #End Region
@@ -301,7 +301,7 @@ Public Class frmGuyLugMain
 			If IsDataChanged = True Then Exit Try
 			If _ControlTracker.IsDirty Then IsDataChanged = True
 		Catch ex As Exception
-			frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+			frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
 		End Try
 		' Closes even after an error has been reported, so the snapshot keeps whatever was
 		' committed before the error.
@@ -314,7 +314,7 @@ Public Class frmGuyLugMain
 		Try
 			BindGrid()
 		Catch ex As Exception
-			frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+			frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
 		End Try
 	End Sub
 #End Region
@@ -332,7 +332,7 @@ Public Class frmGuyLugMain
 				End If
 			End If
 		Catch ex As Exception
-			frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+			frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
 		End Try
 	End Sub
 
@@ -358,7 +358,7 @@ Public Class frmGuyLugMain
 				End If
 			End If
 		Catch ex As Exception
-			frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+			frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
 		End Try
 	End Sub
 
@@ -373,7 +373,7 @@ Public Class frmGuyLugMain
 				End If
 			End If
 		Catch ex As Exception
-			frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+			frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
 		End Try
 	End Sub
 End Class

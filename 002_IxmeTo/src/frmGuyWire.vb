@@ -736,7 +736,7 @@ Public Class frmGuyWire
             End With
 
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -1002,7 +1002,7 @@ Public Class frmGuyWire
             End If
 
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
 
     End Sub
@@ -1318,7 +1318,7 @@ Public Class frmGuyWire
                 End If
             End If
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
 
     End Sub
@@ -1332,7 +1332,7 @@ Public Class frmGuyWire
                 End If
             End If
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
     Private Sub btnAddDeadman_Click(sender As Object, e As EventArgs) Handles btnAddDeadman.Click
@@ -1383,7 +1383,7 @@ Public Class frmGuyWire
             ' visible.
             btnStandardValues.PerformClick()
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -1398,7 +1398,7 @@ Public Class frmGuyWire
                 dgvGuyWireInfo.Rows(e.RowIndex).Cells(0).Value = ctrNumGuys
             End If
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -1415,7 +1415,7 @@ Public Class frmGuyWire
                 dgvDeadMan.Rows.Item(e.RowIndex + 3).Selected = True
             End If
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -1473,7 +1473,7 @@ Public Class frmGuyWire
             End If
 
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -1481,7 +1481,7 @@ Public Class frmGuyWire
         Try
             btnDeleteDeadman_Click(sender, e)
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -1497,7 +1497,7 @@ Public Class frmGuyWire
                 MessageBox.Show("Please select a guy wire to delete.", "BribeLor", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End If
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -1518,7 +1518,7 @@ Public Class frmGuyWire
                 End If
             End If
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
 
     End Sub
@@ -1583,7 +1583,7 @@ Public Class frmGuyWire
             chkSym.CheckState = CheckState.Unchecked
             SkipChg = False
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
 
     End Sub
@@ -1625,7 +1625,7 @@ Public Class frmGuyWire
                 End If
             End If
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -1654,7 +1654,7 @@ Public Class frmGuyWire
             End With
             IsNew = False
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
 
     End Sub
@@ -1678,7 +1678,7 @@ Public Class frmGuyWire
                 MessageBox.Show("Please select a guy wire to delete.", "BribeLor", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End If
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -1690,7 +1690,7 @@ Public Class frmGuyWire
                 dgvGuyWireInfo.CommitEdit(DataGridViewDataErrorContexts.Commit)
             End If
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -1860,7 +1860,7 @@ Public Class frmGuyWire
                 End If
             End If
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -1948,7 +1948,7 @@ Public Class frmGuyWire
                         "is less than what is required to meet the maximum cable load." & ChrW(&HA0) & " " &
                         "Recommend changing from a turnbuckle to a take-up, since take-up's have capacities that " &
                         "are as strong as the cables to which they are attached."
-                        MessageBox.Show(msg, MecaProjectName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        MessageBox.Show(msg, ValretroProjectName, MessageBoxButtons.OK, MessageBoxIcon.Information)
                     End If
 
 
@@ -2019,7 +2019,7 @@ Public Class frmGuyWire
             End If
 
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
 
     End Sub
@@ -2038,7 +2038,7 @@ Public Class frmGuyWire
                 .LaunchForm(Guys.Settings, Elev_Max, Elev_Min, Elev_Adj, Units_Form)
             End With
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
 

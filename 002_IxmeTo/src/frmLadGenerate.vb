@@ -6,15 +6,15 @@ Public Class frmLadGenerate
     Private Form_Ladder_Col As New Ladder.clsLadder_Collection
     Private Form_Platform_Col As New Platform_Module.clsPlatform_Collection
     Private Units_Form As String
-    Private Diameters As New ValretroLibrary.Riser_Diameters.clsDiameter_Collection
-    Private Thicknesses As New ValretroLibrary.Riser_Thickness.clsThickness_Collection
+    Private Diameters As New MecaLibrary.Riser_Diameters.clsDiameter_Collection
+    Private Thicknesses As New MecaLibrary.Riser_Thickness.clsThickness_Collection
     Public Elev_Min As Double = 0
     Public Elev_Max As Double = 0
     Public Elev_Adj As Double = 0
 
     Public Sub LaunchForm(ByRef _Lad_Col As Ladder.clsLadder_Collection, ByRef _Platform_Col As Platform_Module.clsPlatform_Collection,
-                          _ElevMax As Double, _ElevMin As Double, _ElevAdj As Double, _Diameters As ValretroLibrary.Riser_Diameters.clsDiameter_Collection,
-                          _Thicknesses As ValretroLibrary.Riser_Thickness.clsThickness_Collection, _Units As String)
+                          _ElevMax As Double, _ElevMin As Double, _ElevAdj As Double, _Diameters As MecaLibrary.Riser_Diameters.clsDiameter_Collection,
+                          _Thicknesses As MecaLibrary.Riser_Thickness.clsThickness_Collection, _Units As String)
         Units_Form = _Units
 
         Form_Ladder_Col = _Lad_Col
@@ -81,7 +81,7 @@ Public Class frmLadGenerate
             Dim TopLevel As Double
 
             TopLevel = Elev_Max - 12 'just enough so platform will be added adjacent to lad.
-            txtTop.Text = ValretroLibrary.ValretroUnits.Unit_Elev2.SendStrToForm(TopLevel, Units_Form, False, True)
+            txtTop.Text = MecaLibrary.MecaUnits.Unit_Elev2.SendStrToForm(TopLevel, Units_Form, False, True)
 
             ' In Visual Basic an empty string compares equal to Nothing, so these defaults fill
             ' only empty boxes.
@@ -94,11 +94,11 @@ Public Class frmLadGenerate
                 End If
             End If
             ' The spacing is a length, so this replaces the designer's "Deg" text.
-            lblSpaceUnit.Text = ValretroLibrary.ValretroUnits.Unit_Elev.UnitParenthesisStr(Units_Form)
-            lblTopUnits.Text = ValretroLibrary.ValretroUnits.Unit_Elev.UnitParenthesisStr(Units_Form)
+            lblSpaceUnit.Text = MecaLibrary.MecaUnits.Unit_Elev.UnitParenthesisStr(Units_Form)
+            lblTopUnits.Text = MecaLibrary.MecaUnits.Unit_Elev.UnitParenthesisStr(Units_Form)
 
             'set labels to match frmLadder
-            lblElAdj.Text = "All elevations are entered based upon the bottom of stack being at elevation " & ValretroLibrary.ValretroUnits.Unit_Elev.SendStrToForm(Elev_Adj, Units_Form, True, False)
+            lblElAdj.Text = "All elevations are entered based upon the bottom of stack being at elevation " & MecaLibrary.MecaUnits.Unit_Elev.SendStrToForm(Elev_Adj, Units_Form, True, False)
 
         Catch ex As Exception
 
@@ -121,15 +121,15 @@ Public Class frmLadGenerate
             Dim Max_Top As Double
             ' Subtracting Elev_Adj measures Top from the bottom of the stack, which the loop
             ' treats as 0.
-            Dim Top As Double = ValretroLibrary.ValretroUnits.Unit_Elev.GetValFromForm(txtTop.Text, Units_Form, False) - Elev_Adj
+            Dim Top As Double = MecaLibrary.MecaUnits.Unit_Elev.GetValFromForm(txtTop.Text, Units_Form, False) - Elev_Adj
             Max_Top = Elev_Max - 3.5
             If Top > Max_Top Then
-                MsgBox("The top platform can not extend above the top of the stack, and so the Top elevation has been changed to the highest Elevation allowed, which is " & ValretroLibrary.ValretroUnits.Unit_Elev.SendStrToForm(Max_Top, Units_Form, True, True))
+                MsgBox("The top platform can not extend above the top of the stack, and so the Top elevation has been changed to the highest Elevation allowed, which is " & MecaLibrary.MecaUnits.Unit_Elev.SendStrToForm(Max_Top, Units_Form, True, True))
                 Top = Max_Top
             End If
 
-            Dim Space As Double = ValretroLibrary.ValretroUnits.Unit_Elev.GetValFromForm(txtSpace.Text, Units_Form, False)
-            Dim Orientation As Double = ValretroLibrary.ValretroUnits.Unit_Deg.GetValFromForm(txtOrien.Text, Units_Form, False)
+            Dim Space As Double = MecaLibrary.MecaUnits.Unit_Elev.GetValFromForm(txtSpace.Text, Units_Form, False)
+            Dim Orientation As Double = MecaLibrary.MecaUnits.Unit_Deg.GetValFromForm(txtOrien.Text, Units_Form, False)
 
             'create a quick link to platform collection 
             Dim CountLadder As Integer = 0

@@ -386,7 +386,7 @@ Public Class frmLadderAndPlatForm
             End If
 
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -432,7 +432,7 @@ Public Class frmLadderAndPlatForm
                 MessageBox.Show("You must first select a line before Deleting a line", "Error", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -471,7 +471,7 @@ Public Class frmLadderAndPlatForm
                 MessageBox.Show("You must first select a line before Deleting a line", "Error", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
     ''' <summary>
@@ -504,7 +504,7 @@ Public Class frmLadderAndPlatForm
             End If
             IsAutoGenerate = True
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
     Private Sub btnPnlOk_Click(sender As Object, e As EventArgs) Handles btnPnlOk.Click
@@ -526,7 +526,7 @@ Public Class frmLadderAndPlatForm
             ' The panel mode returns to auto-generate after each use.
             gridrowindex = -2
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
     Private Sub btnPnlCancel_Click(sender As Object, e As EventArgs) Handles btnPnlCancel.Click
@@ -545,7 +545,7 @@ Public Class frmLadderAndPlatForm
                 Me.dgvLadderList.CommitEdit(DataGridViewDataErrorContexts.Commit)
             End If
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -599,7 +599,7 @@ Public Class frmLadderAndPlatForm
                 End If
             End If
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -610,7 +610,7 @@ Public Class frmLadderAndPlatForm
                 Me.dgvPlatformList.CommitEdit(DataGridViewDataErrorContexts.Commit)
             End If
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -675,7 +675,7 @@ Public Class frmLadderAndPlatForm
                 End If
             End If
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -792,7 +792,7 @@ Public Class frmLadderAndPlatForm
 
             If IsDataChanged = False AndAlso _ControlTracker.IsDirty Then IsDataChanged = True
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
         ' Reached after the Try block, including after a reported exception, but not after a
         ' validation Exit Sub.

@@ -1,5 +1,5 @@
-Imports ValretroLibrary.ValretroUnits
-Imports ValretroLibrary.Valretro_Material
+Imports MecaLibrary.MecaUnits
+Imports MecaLibrary.Meca_Material
 Imports System.Text.RegularExpressions
 ''' <summary>
 ''' Modal lookup that shows a material's properties at a hot and an ambient temperature and, on OK,
@@ -10,7 +10,7 @@ Public Class frmMatLookup
     Dim dsXML As DataSet
     Dim dtMaterial As DataTable
     Dim Status As Boolean
-    Dim objRetrieveMaterialProperties As ValretroLibrary.Valretro_Material.RetrieveMaterialProperties
+    Dim objRetrieveMaterialProperties As MecaLibrary.Meca_Material.RetrieveMaterialProperties
     Dim StackMatl As New Riser_Material.clsRisMatl
     Dim Abort As Boolean
     Dim Units_Form As String

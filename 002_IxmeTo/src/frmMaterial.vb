@@ -992,7 +992,7 @@ Public Class frmMaterial
             End If
 
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
 
         End Try
 
@@ -1018,7 +1018,7 @@ Public Class frmMaterial
 
 
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
 
         End Try
 
@@ -1042,7 +1042,7 @@ Public Class frmMaterial
 
             End If
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -1061,7 +1061,7 @@ Public Class frmMaterial
                 End If
             End If
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
     Private Sub btnClose_Click(sender As Object, e As EventArgs) Handles btnClose.Click
@@ -1082,7 +1082,7 @@ Public Class frmMaterial
                 End If
             End If
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
     Private Sub dgvColdTempLimit_CellEndEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
@@ -1098,7 +1098,7 @@ Public Class frmMaterial
                 End If
             End If
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
     ''' <summary>
@@ -1123,7 +1123,7 @@ Public Class frmMaterial
                 BindAllComboBox()
             End If
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
 
     End Sub
@@ -1133,7 +1133,7 @@ Public Class frmMaterial
             dsXML.Dispose()
             dt_Bind_CbMaterialSpecifiction.Dispose()
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
     ''' <summary>
@@ -1153,7 +1153,7 @@ Public Class frmMaterial
                 ConvertValuesAsPerUnit()
             End If
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -1170,7 +1170,7 @@ Public Class frmMaterial
             End If
 
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
     ''' <summary>
@@ -1186,7 +1186,7 @@ Public Class frmMaterial
                 dgvColdTempLimit.ReadOnly = False
             End If
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
     Private Sub cbMaterialSpecification_DrawItem(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DrawItemEventArgs) Handles cbMaterialSpecification.DrawItem
@@ -1199,7 +1199,7 @@ Public Class frmMaterial
             End If
             e.Graphics.DrawString(dt_Bind_CbMaterialSpecifiction.DefaultView.Item(e.Index)(cbMaterialSpecification.DisplayMember).ToString, DirectCast(sender, ComboBox).Font, objBrush, e.Bounds.X, e.Bounds.Y)
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
 
     End Sub
@@ -1216,7 +1216,7 @@ Public Class frmMaterial
             End If
             e.Graphics.DrawString(dsMasterConfig.Tables("Database").Rows(e.Index)(cbDatabaseType.DisplayMember), DirectCast(sender, ComboBox).Font, objBrush, e.Bounds.X, e.Bounds.Y)
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -1233,7 +1233,7 @@ Public Class frmMaterial
                 BindAllComboBox()
             End If
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -1242,7 +1242,7 @@ Public Class frmMaterial
             SaveToDatabase(False)
 
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -1254,11 +1254,11 @@ Public Class frmMaterial
                 ' follows.
                 Status = GetCustomMaterialProperties(export_File_Path)
                 If (Status) Then
-                    MessageBox.Show("File export successfully." + vbNewLine + export_File_Path + "\CustomMaterialDetails.xml", MecaProjectName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                    MessageBox.Show("File export successfully." + vbNewLine + export_File_Path + "\CustomMaterialDetails.xml", ValretroProjectName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 End If
             End If
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -1277,7 +1277,7 @@ Public Class frmMaterial
             End If
             cbMaterialSpecification.Focus()
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -1310,7 +1310,7 @@ Public Class frmMaterial
                 Return
             End If
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -1326,7 +1326,7 @@ Public Class frmMaterial
                 End If
             End If
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -1347,7 +1347,7 @@ Public Class frmMaterial
                 MessageBox.Show("You must first select a line before Deleting a line", "Error", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
 #End Region

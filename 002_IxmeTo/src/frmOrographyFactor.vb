@@ -1,4 +1,4 @@
-Imports ValretroLibrary
+Imports MecaLibrary
 Imports Code_Euro
 
 Public Class frmOrographyFactor

@@ -180,7 +180,7 @@ Public Class frmPressure
       End If
 
     Catch ex As Exception
-      frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+      frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
     End Try
 
   End Sub
@@ -217,7 +217,7 @@ Public Class frmPressure
       dgvPressureList.BeginEdit(True)
 
     Catch ex As Exception
-      frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+      frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
     End Try
 
   End Sub
@@ -266,7 +266,7 @@ Public Class frmPressure
       End If
 
     Catch ex As Exception
-      frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+      frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
     End Try
 
   End Sub
@@ -380,7 +380,7 @@ Public Class frmPressure
 
     Catch ex As Exception
       '-- Problems with recieving data, inform the user.
-      frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+      frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
     End Try
 
   End Sub

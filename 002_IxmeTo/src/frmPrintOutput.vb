@@ -134,10 +134,10 @@ Public Class frmPrintOutput
                             ' For these two products the app-data Image folder is copied beside
                             ' the saved page. Saving to C:\Reports\out.html fills
                             ' C:\Reports\Image.
-                            If MecaProjectName.ToUpper = "MECAWIND" Or
-                           MecaProjectName.ToUpper = "MECALUG" Then
+                            If ValretroProjectName.ToUpper = "MECAWIND" Or
+                           ValretroProjectName.ToUpper = "MECALUG" Then
                                 ' Copy image folder
-                                Dim imageFolder As String = getAppDataPath(MecaProjectName) & "\Image"
+                                Dim imageFolder As String = getAppDataPath(ValretroProjectName) & "\Image"
                                 Dim outputDirectory As String = fi.DirectoryName & "\Image"
 
                                 ' If the source Image folder is missing, GetFiles throws and the
@@ -160,7 +160,7 @@ Public Class frmPrintOutput
             End With
 
         Catch ex As System.Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -177,7 +177,7 @@ Public Class frmPrintOutput
                 WebBrowser1.ShowPrintPreviewDialog()
             End If
         Catch ex As System.Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -217,7 +217,7 @@ Public Class frmPrintOutput
             End If
 
         Catch ex As System.Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
 
     End Sub
@@ -236,7 +236,7 @@ Public Class frmPrintOutput
             End If
 
         Catch ex As System.Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -270,7 +270,7 @@ Public Class frmPrintOutput
             AddContextMenu()
 
         Catch ex As System.Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
 
         End Try
     End Sub
@@ -298,7 +298,7 @@ Public Class frmPrintOutput
             End If
 
         Catch ex As System.Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
 
         End Try
     End Sub
@@ -384,7 +384,7 @@ Public Class frmPrintOutput
             End If
 
         Catch ex As System.Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
 
         End Try
     End Sub

@@ -1,5 +1,5 @@
-Imports ValretroLibrary.ValretroUnits
-Imports ValretroLibrary.Valretro_RefElevs
+Imports MecaLibrary.MecaUnits
+Imports MecaLibrary.Meca_RefElevs
 
 Public Class frmRefElevs
 

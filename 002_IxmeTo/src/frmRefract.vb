@@ -258,7 +258,7 @@ Public Class frmRefract
             End If
 
         Catch x As Exception
-            frmCustomMessage.ShowCustomMessage(x, x.Message, Module_Main.MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(x, x.Message, Module_Main.ValretroProjectName, Me)
         End Try
 
     End Sub
@@ -278,7 +278,7 @@ Public Class frmRefract
             End If
 
         Catch x As Exception
-            frmCustomMessage.ShowCustomMessage(x, x.Message, Module_Main.MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(x, x.Message, Module_Main.ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -309,7 +309,7 @@ Public Class frmRefract
                 MessageBox.Show("You must first select a line before Deleting a line", "Error", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
         Catch x As Exception
-            frmCustomMessage.ShowCustomMessage(x, x.Message, Module_Main.MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(x, x.Message, Module_Main.ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -354,7 +354,7 @@ Public Class frmRefract
                 End If
             End If
         Catch x As Exception
-            frmCustomMessage.ShowCustomMessage(x, x.Message, Module_Main.MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(x, x.Message, Module_Main.ValretroProjectName, Me)
         End Try
 
 

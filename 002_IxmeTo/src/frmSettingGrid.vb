@@ -1,7 +1,7 @@
 Option Strict On
 Option Explicit On
 Option Infer Off
-Imports ValretroLibrary
+Imports MecaLibrary
 
 ''' <summary>
 ''' Modal editor for the guy settings. Edits go into a cloned working copy, and the caller only gets
@@ -19,10 +19,10 @@ Public Class frmSettingGrid
     Private IsOkClick As Boolean = False
 
     'Guys Settings
-    Private _SettingsGuy As ValretroLibrary.Module_Guys.clsSettings_Guy
+    Private _SettingsGuy As MecaLibrary.Module_Guys.clsSettings_Guy
 
     'Guys Settings
-    Private _Form_SettingsGuy As ValretroLibrary.Module_Guys.clsSettings_Guy
+    Private _Form_SettingsGuy As MecaLibrary.Module_Guys.clsSettings_Guy
 
     'Units 
     Private _Units_Form As String
@@ -46,11 +46,11 @@ Public Class frmSettingGrid
     ''' </summary>
     ''' <value>The Guys's Settings</value>
     ''' <returns>The Guys's Settings</returns>
-    Public Property SettingsGuy As ValretroLibrary.Module_Guys.clsSettings_Guy
+    Public Property SettingsGuy As MecaLibrary.Module_Guys.clsSettings_Guy
         Get
             Return _SettingsGuy
         End Get
-        Set(value As ValretroLibrary.Module_Guys.clsSettings_Guy)
+        Set(value As MecaLibrary.Module_Guys.clsSettings_Guy)
             _SettingsGuy = value
         End Set
     End Property
@@ -60,11 +60,11 @@ Public Class frmSettingGrid
     ''' </summary>
     ''' <value>The Guys's Settings</value>
     ''' <returns>The Guys's Settings</returns>
-    Public Property Form_SettingsGuy As ValretroLibrary.Module_Guys.clsSettings_Guy
+    Public Property Form_SettingsGuy As MecaLibrary.Module_Guys.clsSettings_Guy
         Get
             Return _Form_SettingsGuy
         End Get
-        Set(value As ValretroLibrary.Module_Guys.clsSettings_Guy)
+        Set(value As MecaLibrary.Module_Guys.clsSettings_Guy)
             _Form_SettingsGuy = value
         End Set
     End Property
@@ -133,7 +133,7 @@ Public Class frmSettingGrid
     ''' Launch the form
     ''' </summary>
     ''' <param name="_SettingsGuy">The Guys's Settings</param>
-    Public Sub LaunchForm(ByRef _SettingsGuy As ValretroLibrary.Module_Guys.clsSettings_Guy, _Elev_Max As Double, _Elev_Min As Double,
+    Public Sub LaunchForm(ByRef _SettingsGuy As MecaLibrary.Module_Guys.clsSettings_Guy, _Elev_Max As Double, _Elev_Min As Double,
                           _Elev_Adj As Double, _Units As String)
 
         'Get Units
@@ -170,7 +170,7 @@ Public Class frmSettingGrid
         Try
             ' The grid rows come from the working copy made in LaunchForm, shown in Units_Form.
             ' The grid must be initialized before it is loaded.
-            Dim _InputCollection As ValretroLibrary.ValretroInput.clsUserInputCollection = SettingsGuy.UserInput_Setup(Units_Form)
+            Dim _InputCollection As MecaLibrary.MecaInput.clsUserInputCollection = SettingsGuy.UserInput_Setup(Units_Form)
             Call _InputCollection.Datagrid_Initialize(dgvSetting, 100, 400, 120, 75)
             Call _InputCollection.Datagrid_Load(dgvSetting, Units_Form, True, False)
 

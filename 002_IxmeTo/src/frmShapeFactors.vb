@@ -1,4 +1,4 @@
-Imports ValretroLibrary
+Imports MecaLibrary
 
 Public Class frmShapeFactors
 
@@ -62,7 +62,7 @@ Public Class frmShapeFactors
                     .Rows.Add()
                     ' The top row is fixed at the stack top as displayed. For example, Elev_Max
                     ' 100 with Elev_Adj 10 shows 110.
-                    .Item("Riser_Elev", 0).Value = ValretroUnits.Unit_Elev.SendStrToForm(Elev_Max + Elev_Adj, Units_Form)
+                    .Item("Riser_Elev", 0).Value = MecaUnits.Unit_Elev.SendStrToForm(Elev_Max + Elev_Adj, Units_Form)
                 End With
 
                 If dgvShapeFactorList.Rows.Count > 0 Then
@@ -85,16 +85,16 @@ Public Class frmShapeFactors
             IsLoading = True
 
             With dgvShapeFactorList
-                .Columns("Riser_Elev").HeaderText = ("Elevation " & ValretroUnits.Unit_Elev.UnitParenthesisStr(Units_Form))
+                .Columns("Riser_Elev").HeaderText = ("Elevation " & MecaUnits.Unit_Elev.UnitParenthesisStr(Units_Form))
                 .Columns("Riser").HeaderText = "Riser Shape Factor"
             End With
-            lblElAdj.Text = ("All elevations are entered based upon the bottom of stack being at elevation " & ValretroUnits.Unit_Elev.SendStrToForm(Elev_Adj, Units_Form, True))
+            lblElAdj.Text = ("All elevations are entered based upon the bottom of stack being at elevation " & MecaUnits.Unit_Elev.SendStrToForm(Elev_Adj, Units_Form, True))
 
             If Form_ShapeFactor IsNot Nothing Then
 
                 chbLPOverride.Checked = Form_ShapeFactor.Override_LandP
                 If chbLPOverride.Checked Then
-                    txtLPShapeFac.Text = ValretroUnits.Unit_Elev.SendStrToForm(Form_ShapeFactor.LandP, Units_Form)
+                    txtLPShapeFac.Text = MecaUnits.Unit_Elev.SendStrToForm(Form_ShapeFactor.LandP, Units_Form)
                 End If
 
                 rbManually.Checked = Form_ShapeFactor.Override_Riser
@@ -112,7 +112,7 @@ Public Class frmShapeFactors
                             For i As Integer = Form_ShapeFactor.Riser_Elev.Count - 1 To 0 Step -1
                                 ' Snapping first keeps an elevation that differs from Elev_Max
                                 ' only by rounding from being dropped by the check below.
-                                If ValretroFunctions.ElevMatch(CSng(Form_ShapeFactor.Riser_Elev(i)), Elev_Max) Then
+                                If MecaFunctions.ElevMatch(CSng(Form_ShapeFactor.Riser_Elev(i)), Elev_Max) Then
                                     Form_ShapeFactor.Riser_Elev(i) = Elev_Max
                                 End If
 
@@ -132,12 +132,12 @@ Public Class frmShapeFactors
 
                             For i As Integer = 0 To Form_ShapeFactor.Riser_Elev.Count - 1
                                 .Rows.Add()
-                                .Item("Riser_Elev", i).Value = ValretroUnits.Unit_Elev.SendStrToForm(Form_ShapeFactor.Riser_Elev(i) + Elev_Adj, Units_Form)
-                                .Item("Riser", i).Value = ValretroUnits.Unit_None3.SendStrToForm(Form_ShapeFactor.Riser(i), Units_Form)
+                                .Item("Riser_Elev", i).Value = MecaUnits.Unit_Elev.SendStrToForm(Form_ShapeFactor.Riser_Elev(i) + Elev_Adj, Units_Form)
+                                .Item("Riser", i).Value = MecaUnits.Unit_None3.SendStrToForm(Form_ShapeFactor.Riser(i), Units_Form)
                             Next
                         Else
                             .Rows.Add()
-                            .Item("Riser_Elev", 0).Value = ValretroUnits.Unit_Elev.SendStrToForm(Elev_Max + Elev_Adj, Units_Form)
+                            .Item("Riser_Elev", 0).Value = MecaUnits.Unit_Elev.SendStrToForm(Elev_Max + Elev_Adj, Units_Form)
                             .Rows(0).Cells(0).ReadOnly = True
                         End If
 
@@ -153,7 +153,7 @@ Public Class frmShapeFactors
 
             Else
                 dgvShapeFactorList.Rows.Add()
-                dgvShapeFactorList.Item("Riser_Elev", 0).Value = ValretroUnits.Unit_Elev.SendStrToForm(Elev_Max + Elev_Adj, Units_Form)
+                dgvShapeFactorList.Item("Riser_Elev", 0).Value = MecaUnits.Unit_Elev.SendStrToForm(Elev_Max + Elev_Adj, Units_Form)
 
                 dgvShapeFactorList.Rows(0).Cells(0).ReadOnly = True
             End If
@@ -163,7 +163,7 @@ Public Class frmShapeFactors
                 dgvShapeFactorList.Rows(0).Cells(0).ReadOnly = True
 
             End If
-            lblElAdj.Text = ("All elevations are entered based upon the bottom of stack being at elevation " & ValretroUnits.Unit_Elev.SendStrToForm(Elev_Adj, Units_Form, True))
+            lblElAdj.Text = ("All elevations are entered based upon the bottom of stack being at elevation " & MecaUnits.Unit_Elev.SendStrToForm(Elev_Adj, Units_Form, True))
 
             IsLoading = False
 
@@ -236,7 +236,7 @@ Public Class frmShapeFactors
                                             ' Elevations must descend down the grid, and equal
                                             ' values are allowed. With 80 in the row above,
                                             ' entering 90 shows the message and clears the cell.
-                                            If ValretroUnits.Unit_Elev.GetValFromForm(CType(enteredElev, String), Units_Form) > ValretroUnits.Unit_Elev.GetValFromForm(CType(dgvShapeFactorList.Rows(previousRow).Cells(0).Value, String), Units_Form) Then
+                                            If MecaUnits.Unit_Elev.GetValFromForm(CType(enteredElev, String), Units_Form) > MecaUnits.Unit_Elev.GetValFromForm(CType(dgvShapeFactorList.Rows(previousRow).Cells(0).Value, String), Units_Form) Then
                                                 MessageBox.Show("Elevations must go from highest to lowest elevation. " + enteredElev + " is greater than " + dgvShapeFactorList.Rows(previousRow).Cells(0).Value)
                                                 gridRowIndex = e.RowIndex
 
@@ -331,7 +331,7 @@ Public Class frmShapeFactors
 
             Form_ShapeFactor.Override_LandP = chbLPOverride.Checked
             If Form_ShapeFactor.Override_LandP Then
-                Form_ShapeFactor.LandP = ValretroUnits.Unit_Elev.SendStrToForm(txtLPShapeFac.Text.Trim, Units_Form, True)
+                Form_ShapeFactor.LandP = MecaUnits.Unit_Elev.SendStrToForm(txtLPShapeFac.Text.Trim, Units_Form, True)
             End If
 
             Form_ShapeFactor.Override_Riser = rbManually.Checked
@@ -345,40 +345,40 @@ Public Class frmShapeFactors
                         ' The grid shows elevations shifted by Elev_Adj, while the stored value is
                         ' relative to the stack bottom. With Elev_Adj 10, an entry of 50 is stored
                         ' as 40.
-                        cr = ValretroUnits.Unit_Elev.GetValFromForm(.Item("Riser_Elev", i).Value, Units_Form) - Elev_Adj
+                        cr = MecaUnits.Unit_Elev.GetValFromForm(.Item("Riser_Elev", i).Value, Units_Form) - Elev_Adj
                         Dim crStr As String = .Item("Riser_Elev", i).Value
 
                         ' Values that ElevMatch treats as equal to a limit are snapped to it, so
                         ' display rounding does not trip the range checks below.
-                        If ValretroFunctions.ElevMatch(CSng(cr), Elev_Max) Then
+                        If MecaFunctions.ElevMatch(CSng(cr), Elev_Max) Then
                             cr = Elev_Max
                         End If
 
 
-                        If ValretroFunctions.ElevMatch(CSng(cr), Elev_Min) Then
+                        If MecaFunctions.ElevMatch(CSng(cr), Elev_Min) Then
                             cr = Elev_Min
                         End If
 
                         ' Exit Sub keeps the dialog open, but Riser_Elev and Riser already hold
                         ' the rows accepted before this one.
                         If cr > Elev_Max Then
-                            Dim Elev_MaxAdj As String = ValretroUnits.Unit_Elev.SendStrToForm(Elev_Max + Elev_Adj, Units_Form, True)
-                            MsgBox("Error, " & "Elevation " & crStr & " " & ValretroUnits.Unit_Elev.UnitStr(Units_Form) & " > " & Elev_MaxAdj & ", " & _
+                            Dim Elev_MaxAdj As String = MecaUnits.Unit_Elev.SendStrToForm(Elev_Max + Elev_Adj, Units_Form, True)
+                            MsgBox("Error, " & "Elevation " & crStr & " " & MecaUnits.Unit_Elev.UnitStr(Units_Form) & " > " & Elev_MaxAdj & ", " & _
                                    "which is not allowed.  Please revise Elevation.")
                             Exit Sub
                         End If
 
 
                         If cr < Elev_Min Then
-                            Dim Elev_MinAdj As String = ValretroUnits.Unit_Elev.SendStrToForm(Elev_Min + Elev_Adj, Units_Form, True)
-                            MsgBox("Error, " & "Elevation " & crStr & " " & ValretroUnits.Unit_Elev.UnitStr(Units_Form) & " < " & Elev_MinAdj & ", " & _
+                            Dim Elev_MinAdj As String = MecaUnits.Unit_Elev.SendStrToForm(Elev_Min + Elev_Adj, Units_Form, True)
+                            MsgBox("Error, " & "Elevation " & crStr & " " & MecaUnits.Unit_Elev.UnitStr(Units_Form) & " < " & Elev_MinAdj & ", " & _
                                    "which is not allowed.  Please revise Elevation.")
 
                             Exit Sub
                         End If
 
                         Form_ShapeFactor.Riser_Elev.Add(cr)
-                        Form_ShapeFactor.Riser.Add(ValretroUnits.Unit_None3.GetValFromForm(.Item("Riser", i).Value, Units_Form))
+                        Form_ShapeFactor.Riser.Add(MecaUnits.Unit_None3.GetValFromForm(.Item("Riser", i).Value, Units_Form))
                     Next
 
                 End With

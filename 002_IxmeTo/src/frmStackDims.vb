@@ -1,4 +1,4 @@
-Imports ValretroLibrary
+Imports MecaLibrary
 ''' <summary>
 ''' Dialog that edits the stack's diameter, thickness and corrosion lists by elevation. The grids
 ''' show elevations shifted by Elev_Adj, while the collections and Elev_Min/Elev_Max hold them
@@ -18,8 +18,8 @@ Public Class frmStackDims
     Public Elev_Adj As Double = 0
     Private _StackHt As Double = 0
 
-    Private Form_Dia_Col As New ValretroLibrary.Riser_Diameters.clsDiameter_Collection
-    Private Form_Thk_Col As New ValretroLibrary.Riser_Thickness.clsThickness_Collection
+    Private Form_Dia_Col As New MecaLibrary.Riser_Diameters.clsDiameter_Collection
+    Private Form_Thk_Col As New MecaLibrary.Riser_Thickness.clsThickness_Collection
     Private Form_Cor_Col As New Riser_Corrosion.clsCorrosion_Collection
     Private Units_Form As String
     Private Demo As Boolean
@@ -77,7 +77,7 @@ Public Class frmStackDims
         End Set
     End Property
 
-    Public Sub LaunchForm(ByRef _Diameters_Col As ValretroLibrary.Riser_Diameters.clsDiameter_Collection, ByRef _Thickness_Col As ValretroLibrary.Riser_Thickness.clsThickness_Collection, ByRef _Corrosion_Col As Riser_Corrosion.clsCorrosion_Collection, ByRef _FatCol As Fatigue_AISC360.clsFatigue_AISC36010_Collection, ByRef _ElevMax As Double, _ElevMin As Double, _ElevAdj As Double, _Units As String, _Demo As Boolean)
+    Public Sub LaunchForm(ByRef _Diameters_Col As MecaLibrary.Riser_Diameters.clsDiameter_Collection, ByRef _Thickness_Col As MecaLibrary.Riser_Thickness.clsThickness_Collection, ByRef _Corrosion_Col As Riser_Corrosion.clsCorrosion_Collection, ByRef _FatCol As Fatigue_AISC360.clsFatigue_AISC36010_Collection, ByRef _ElevMax As Double, _ElevMin As Double, _ElevAdj As Double, _Units As String, _Demo As Boolean)
         Units_Form = _Units
         Form_Dia_Col = _Diameters_Col
         Form_Thk_Col = _Thickness_Col
@@ -153,7 +153,7 @@ Public Class frmStackDims
             Dim dia As Double
 
 
-            lblElAdj.Text = "All elevations are entered based upon the bottom of stack being at elevation " + ValretroLibrary.Unit_Elev.SendStrToForm(Elev_Adj, Units_Form, True, False)
+            lblElAdj.Text = "All elevations are entered based upon the bottom of stack being at elevation " + MecaLibrary.Unit_Elev.SendStrToForm(Elev_Adj, Units_Form, True, False)
 
             'diameters
             With dgvDiaList

@@ -77,7 +77,7 @@ Public Class frmStackGeoPipe
             End If
 
         Catch ex As System.Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Nothing)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Nothing)
         End Try
     End Sub
 
@@ -214,7 +214,7 @@ nextline:
             End If
 
         Catch ex As System.Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Nothing)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Nothing)
         End Try
         ' Runs even after an error, so the dialog always closes and keeps whatever changes were
         ' already applied.
@@ -384,7 +384,7 @@ nextline:
                 MessageBox.Show("You must first select a line before Deleting a line", "Error", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
 End Class

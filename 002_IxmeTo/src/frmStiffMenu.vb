@@ -1,9 +1,9 @@
-Imports ValretroLibrary
-Imports ValretroLibrary.ValretroGeneral
-Imports ValretroLibrary.ValretroUnits
-Imports ValretroLibrary.Riser_Diameters
-Imports ValretroLibrary.Riser_Thickness
-Imports ValretroLibrary.Stiffening_Rings
+Imports MecaLibrary
+Imports MecaLibrary.MecaGeneral
+Imports MecaLibrary.MecaUnits
+Imports MecaLibrary.Riser_Diameters
+Imports MecaLibrary.Riser_Thickness
+Imports MecaLibrary.Stiffening_Rings
 Imports IxmeTo.frmStiffSelection
 Imports IxmeTo.frmCustomMessage
 Imports System.Windows.Forms

@@ -1,5 +1,5 @@
 Imports System.Drawing.Printing
-Imports ValretroLibrary.Module_Rectangle
+Imports MecaLibrary.Module_Rectangle
 
 Public Class frmStiffSelection
 
@@ -10,7 +10,7 @@ Public Class frmStiffSelection
     Public Elev_Max As Double = 0
     Public Elev_Adj As Double  '(maybe 1.5 if not zeroing reference elevation on Deck)
     Private Units_Form As String 'string holding units on the input screen
-    Public StiffRing As New ValretroLibrary.Stiffening_Rings.clsStiffener()
+    Public StiffRing As New MecaLibrary.Stiffening_Rings.clsStiffener()
     ''' <summary>
     ''' Guards the change handlers so they refresh only while the form is not being rebuilt.
     ''' </summary>
@@ -21,11 +21,11 @@ Public Class frmStiffSelection
     Public FormRingSpacing As New frmAutoRingSpacing
     Private dsXML As DataSet
     Private dtMaterial As DataTable
-    Private StrucShapes As New ValretroLibrary.Valretro_StrucShapes.clsShapes
+    Private StrucShapes As New MecaLibrary.Meca_StrucShapes.clsShapes
     Private StackHt As Double
 
-    Private _Diameters As New ValretroLibrary.Riser_Diameters.clsDiameter_Collection
-    Private _Thickness As New ValretroLibrary.Riser_Thickness.clsThickness_Collection
+    Private _Diameters As New MecaLibrary.Riser_Diameters.clsDiameter_Collection
+    Private _Thickness As New MecaLibrary.Riser_Thickness.clsThickness_Collection
     Private _Codes As New Module_Codes.clsCodes
 
     ''' <summary>
@@ -33,20 +33,20 @@ Public Class frmStiffSelection
     ''' </summary>
     Public Cancel As Boolean = False
 
-    Public Property Diameters() As ValretroLibrary.Riser_Diameters.clsDiameter_Collection
+    Public Property Diameters() As MecaLibrary.Riser_Diameters.clsDiameter_Collection
         Get
             Return _Diameters
         End Get
-        Set(value As ValretroLibrary.Riser_Diameters.clsDiameter_Collection)
+        Set(value As MecaLibrary.Riser_Diameters.clsDiameter_Collection)
             _Diameters = value
         End Set
     End Property
 
-    Public Property Thickness() As ValretroLibrary.Riser_Thickness.clsThickness_Collection
+    Public Property Thickness() As MecaLibrary.Riser_Thickness.clsThickness_Collection
         Get
             Return _Thickness
         End Get
-        Set(value As ValretroLibrary.Riser_Thickness.clsThickness_Collection)
+        Set(value As MecaLibrary.Riser_Thickness.clsThickness_Collection)
             _Thickness = value
         End Set
     End Property
@@ -74,7 +74,7 @@ Public Class frmStiffSelection
 
     Private Sub btnOK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnOK.Click
         Try
-            Dim S As ValretroLibrary.Stiffening_Rings.clsStiffener = StiffRing
+            Dim S As MecaLibrary.Stiffening_Rings.clsStiffener = StiffRing
 
             S.Country = cbCountry.Text
             S.Shape = cbShape.Text
@@ -85,17 +85,17 @@ Public Class frmStiffSelection
             S.Material = cbMaterialSpecification.SelectedValue.ToString()
 
             ' Converts the entered text from the form units to stored values.
-            S.Flat_Depth = ValretroLibrary.ValretroUnits.Unit_Len.GetValFromForm(txtFlatDepth.Text, Units_Form, False)
-            S.Flat_Thk = ValretroLibrary.ValretroUnits.Unit_Len.GetValFromForm(txtFlatThk.Text, Units_Form, False)
+            S.Flat_Depth = MecaLibrary.MecaUnits.Unit_Len.GetValFromForm(txtFlatDepth.Text, Units_Form, False)
+            S.Flat_Thk = MecaLibrary.MecaUnits.Unit_Len.GetValFromForm(txtFlatThk.Text, Units_Form, False)
             S.Shell_Width_Override = chkShellWidthOverride.Checked
-            S.Shell_Width_Override_Value = ValretroLibrary.ValretroUnits.Unit_Len.GetValFromForm(txtShellWidthOverrideValue.Text, Units_Form, False)
+            S.Shell_Width_Override_Value = MecaLibrary.MecaUnits.Unit_Len.GetValFromForm(txtShellWidthOverrideValue.Text, Units_Form, False)
             S.InsideOfTheStack = chkInsideOfTheStack.Checked
 
             ' For CUSTOM only the rectangles are saved. The dimensions built alongside them are
             ' dropped.
             If S.Shape = "CUSTOM" Then
-                Dim Dim_Col As New ValretroLibrary.Module_Eyeshot.clsLinearDimCollection
-                Dim Rect_Col As New ValretroLibrary.Module_Rectangle.clsRectangle_Collection
+                Dim Dim_Col As New MecaLibrary.Module_Eyeshot.clsLinearDimCollection
+                Dim Rect_Col As New MecaLibrary.Module_Rectangle.clsRectangle_Collection
                 dgCustom_Rect_And_Dim(Rect_Col, Dim_Col)
                 S.Custom = Rect_Col
             Else
@@ -112,11 +112,11 @@ Public Class frmStiffSelection
                 ' Stops at Count - 2 so the trailing new-entry row of the grid is not read as an
                 ' elevation.
                 For n As Integer = 0 To dgElevs.Rows.Count - 2
-                    Dim Elev As Double = ValretroLibrary.ValretroUnits.Unit_Elev.GetValFromForm(CStr(dgElevs(0, n).Value), Units_Form, True)
+                    Dim Elev As Double = MecaLibrary.MecaUnits.Unit_Elev.GetValFromForm(CStr(dgElevs(0, n).Value), Units_Form, True)
                     ' Elevations has already been cleared and partly refilled when this exits. The
                     ' form stays open so the value can be corrected.
                     If Elev < 0 Then
-                        MsgBox("Error, an elevation has been entered that is below the bottom of the stack.  Please make sure that there are not any elevations below " & ValretroLibrary.ValretroUnits.Unit_Elev.SendStrToForm(0, Units_Form, True, False))
+                        MsgBox("Error, an elevation has been entered that is below the bottom of the stack.  Please make sure that there are not any elevations below " & MecaLibrary.MecaUnits.Unit_Elev.SendStrToForm(0, Units_Form, True, False))
                         Exit Sub
                     End If
                     ' Elevations is created on first use as an ArrayList.
@@ -147,13 +147,13 @@ Public Class frmStiffSelection
             cbConfig.Text = StiffRing.Config
             cbCountry.Text = StiffRing.Country
 
-            txtFlatDepth.Text = ValretroLibrary.ValretroUnits.Unit_Len.SendStrToForm(StiffRing.Flat_Depth, Units_Form, False, False)
-            txtFlatThk.Text = ValretroLibrary.ValretroUnits.Unit_Len.SendStrToForm(StiffRing.Flat_Thk, Units_Form, False, False)
+            txtFlatDepth.Text = MecaLibrary.MecaUnits.Unit_Len.SendStrToForm(StiffRing.Flat_Depth, Units_Form, False, False)
+            txtFlatThk.Text = MecaLibrary.MecaUnits.Unit_Len.SendStrToForm(StiffRing.Flat_Thk, Units_Form, False, False)
             chkShellWidthOverride.Checked = StiffRing.Shell_Width_Override
             chkInsideOfTheStack.Checked = StiffRing.InsideOfTheStack
-            txtShellWidthOverrideValue.Text = ValretroLibrary.ValretroUnits.Unit_Len.SendStrToForm(StiffRing.Shell_Width_Override_Value, Units_Form, False, False)
+            txtShellWidthOverrideValue.Text = MecaLibrary.MecaUnits.Unit_Len.SendStrToForm(StiffRing.Shell_Width_Override_Value, Units_Form, False, False)
 
-            chkShellWidthOverride.Text = "Override Shell Width:         Shell Width " & ValretroLibrary.ValretroUnits.Unit_Len.UnitParenthesisStr(Units_Form)
+            chkShellWidthOverride.Text = "Override Shell Width:         Shell Width " & MecaLibrary.MecaUnits.Unit_Len.UnitParenthesisStr(Units_Form)
 
             dgElevs_UpdFormat()
 
@@ -161,10 +161,10 @@ Public Class frmStiffSelection
             ' address them by index 0 to 4 in this order.
             With dgCustom
                 .Columns.Add("Desc", "Description")
-                .Columns.Add("Dx", "Dx " & ValretroLibrary.ValretroUnits.Unit_Len.UnitParenthesisStr(Units_Form))
-                .Columns.Add("Dy", "Dy " & ValretroLibrary.ValretroUnits.Unit_Len.UnitParenthesisStr(Units_Form))
-                .Columns.Add("Xc", "Xc " & ValretroLibrary.ValretroUnits.Unit_Len.UnitParenthesisStr(Units_Form))
-                .Columns.Add("Yc", "Yc " & ValretroLibrary.ValretroUnits.Unit_Len.UnitParenthesisStr(Units_Form))
+                .Columns.Add("Dx", "Dx " & MecaLibrary.MecaUnits.Unit_Len.UnitParenthesisStr(Units_Form))
+                .Columns.Add("Dy", "Dy " & MecaLibrary.MecaUnits.Unit_Len.UnitParenthesisStr(Units_Form))
+                .Columns.Add("Xc", "Xc " & MecaLibrary.MecaUnits.Unit_Len.UnitParenthesisStr(Units_Form))
+                .Columns.Add("Yc", "Yc " & MecaLibrary.MecaUnits.Unit_Len.UnitParenthesisStr(Units_Form))
 
                 .Columns(0).Width = 85
                 .Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
@@ -197,7 +197,7 @@ Public Class frmStiffSelection
             ' for CUSTOM it rebuilds the preview from the grid rows.
             If cbShape.Text = "CUSTOM" Then Refresh_dgCustom(StiffRing.Custom)
 
-            lblElAdj.Text = "All elevations assume bottom of stack is at " & ValretroLibrary.ValretroUnits.Unit_Elev.SendStrToForm(Elev_Adj, Units_Form, True, False)
+            lblElAdj.Text = "All elevations assume bottom of stack is at " & MecaLibrary.MecaUnits.Unit_Elev.SendStrToForm(Elev_Adj, Units_Form, True, False)
 
             ' These layers must exist before Draw_Stiffener adds regions to layer 0.
             Me.vpStiff.Layers.Add(0, System.Drawing.Color.Black)
@@ -254,7 +254,7 @@ Public Class frmStiffSelection
                     ' Example: StackHt=100, Elev_Adj=0, Elev_Sp=20 adds 100, 80, 60, 40, 20, 0,
                     ' top first.
                     For n As Double = Elev_LL To Elev_UL Step -(Elev_Sp)
-                        .Rows.Add(ValretroLibrary.ValretroUnits.Unit_Elev.SendStrToForm(n, Units_Form, False, False))
+                        .Rows.Add(MecaLibrary.MecaUnits.Unit_Elev.SendStrToForm(n, Units_Form, False, False))
                     Next
                 End With
             End If
@@ -270,7 +270,7 @@ Public Class frmStiffSelection
     ''' All fields must be set before ShowDialog, because form_Load reads StiffRing, Units_Form and
     ''' Elev_Adj. The call blocks until the dialog closes.
     ''' </summary>
-    Public Sub Launch_Form(_Form_Title As String, ByRef _RiserStiffRing As ValretroLibrary.Stiffening_Rings.clsStiffener, _StiffSelected As Integer, _ElevAdj As Double, _StackHt As Double, _Units_Form As String, ByRef _Diameters As ValretroLibrary.Riser_Diameters.clsDiameter_Collection, ByRef _Thickness As ValretroLibrary.Riser_Thickness.clsThickness_Collection, ByRef _Codes As Module_Codes.clsCodes)
+    Public Sub Launch_Form(_Form_Title As String, ByRef _RiserStiffRing As MecaLibrary.Stiffening_Rings.clsStiffener, _StiffSelected As Integer, _ElevAdj As Double, _StackHt As Double, _Units_Form As String, ByRef _Diameters As MecaLibrary.Riser_Diameters.clsDiameter_Collection, ByRef _Thickness As MecaLibrary.Riser_Thickness.clsThickness_Collection, ByRef _Codes As Module_Codes.clsCodes)
         Form_Title = _Form_Title
         StiffSelected = _StiffSelected
         StiffRing = _RiserStiffRing
@@ -283,7 +283,7 @@ Public Class frmStiffSelection
         Me.ShowDialog()
     End Sub
 
-    Public Sub Draw_Stiffener(Rect_Collection As ValretroLibrary.Module_Rectangle.clsRectangle_Collection, Dim_Collection As ValretroLibrary.Module_Eyeshot.clsLinearDimCollection)
+    Public Sub Draw_Stiffener(Rect_Collection As MecaLibrary.Module_Rectangle.clsRectangle_Collection, Dim_Collection As MecaLibrary.Module_Eyeshot.clsLinearDimCollection)
 
         ' Cleared before the null check, so a null collection leaves an empty view.
         Me.vpStiff.Entities.Clear()
@@ -310,7 +310,7 @@ Public Class frmStiffSelection
 
             If Dim_Collection IsNot Nothing Then
                 For m As Integer = 0 To Dim_Collection.Count - 1
-                    Dim D As ValretroLibrary.Module_Eyeshot.clsLinearDim = Dim_Collection(m)
+                    Dim D As MecaLibrary.Module_Eyeshot.clsLinearDim = Dim_Collection(m)
                     D.AddToViewport(Me.vpStiff, Units_Form, 1)
                 Next
             End If
@@ -318,7 +318,7 @@ Public Class frmStiffSelection
             ' chg_Viewport holds the edits made through the context menu and is cleared by Reset
             ' Graphics. It is applied after every entity is added, so the stored entity indices
             ' refer to this drawing.
-            Dim TempChg As ValretroLibrary.Module_Eyeshot.clsEntityChange_Collection = StiffRing.chg_Viewport
+            Dim TempChg As MecaLibrary.Module_Eyeshot.clsEntityChange_Collection = StiffRing.chg_Viewport
             With TempChg
                 .Set_Viewport(vpStiff)
             End With
@@ -352,7 +352,7 @@ Public Class frmStiffSelection
             Dim chkShellWidthOverride_int As Integer = CInt(chkShellWidthOverride.Checked)
             Dim txtShellWidthOverrideValue_dbl As Double = CDbl(txtShellWidthOverrideValue.Text)
 
-            Dim RiserStiff As New ValretroLibrary.Stiffening_Rings.clsRiserStiffeningRing
+            Dim RiserStiff As New MecaLibrary.Stiffening_Rings.clsRiserStiffeningRing
             Dim In_List As Boolean
             Dim List As ArrayList
 
@@ -449,7 +449,7 @@ Public Class frmStiffSelection
 
             ' D and Bf of the looked-up shape decide whether an angle gets the equal-leg or
             ' unequal-leg configurations.
-            Dim Sh As ValretroLibrary.Valretro_StrucShapes.clsStrucShape = StrucShapes.StrucShape(Ctry_Str, Size_Str, 0, 0)
+            Dim Sh As MecaLibrary.Meca_StrucShapes.clsStrucShape = StrucShapes.StrucShape(Ctry_Str, Size_Str, 0, 0)
 
             Dim sh_D As Double = Sh.D
             Dim sh_Bf As Double = Sh.Bf
@@ -462,7 +462,7 @@ Public Class frmStiffSelection
                 cbSize.DropDownStyle = ComboBoxStyle.DropDownList
             End If
 
-            If ValretroLibrary.ValretroFunctions.IsComboListValidValue(cbSize, Size_Str) Then
+            If MecaLibrary.MecaFunctions.IsComboListValidValue(cbSize, Size_Str) Then
                 cbSize.SelectedItem = Size_Str
             Else
                 If cbSize.Items.Count > 0 Then cbSize.SelectedIndex = 0
@@ -577,12 +577,12 @@ Public Class frmStiffSelection
             Size_Str = cbSize.Text
 
             Dim Rect_Col As New clsRectangle_Collection
-            Dim Dim_Col As New ValretroLibrary.Module_Eyeshot.clsLinearDimCollection
+            Dim Dim_Col As New MecaLibrary.Module_Eyeshot.clsLinearDimCollection
 
             If Shp_Str = "FLAT" Then
 
-                Dim Dx As Double = ValretroLibrary.ValretroUnits.Unit_Len.GetValFromForm(txtFlatDepth.Text, Units_Form, False)
-                Dim Dy As Double = ValretroLibrary.ValretroUnits.Unit_Len.GetValFromForm(txtFlatThk.Text, Units_Form, False)
+                Dim Dx As Double = MecaLibrary.MecaUnits.Unit_Len.GetValFromForm(txtFlatDepth.Text, Units_Form, False)
+                Dim Dy As Double = MecaLibrary.MecaUnits.Unit_Len.GetValFromForm(txtFlatThk.Text, Units_Form, False)
 
                 ' The flat bar runs from x=0 (the shell OD at the reference elevation) out to Dx
                 ' and is centred on y=0. Example: Dx=4, Dy=0.5 spans x 0..4 and y -0.25..0.25.
@@ -592,11 +592,11 @@ Public Class frmStiffSelection
                 ' The text height works out to Dx/10. Example: Dx=4 gives 0.4.
                 Dim Txt_Ht As Single = CSng(0.25 * (Rad_Dim / 5))
 
-                Dim Dim_Horiz As New ValretroLibrary.Module_Eyeshot.clsLinearDim
-                Dim Dim_Vert As New ValretroLibrary.Module_Eyeshot.clsLinearDim
+                Dim Dim_Horiz As New MecaLibrary.Module_Eyeshot.clsLinearDim
+                Dim Dim_Vert As New MecaLibrary.Module_Eyeshot.clsLinearDim
 
-                Dim_Horiz.SetAll(devDept.Geometry.Plane.XY, New devDept.Geometry.Point3D(0, Dy / 2), New devDept.Geometry.Point3D(Dx, Dy / 2), New devDept.Geometry.Point3D(Dx / 2, Dx / 4), ValretroLibrary.ValretroUnits.Unit_Len.SendStrToForm(Math.Abs(Dx), Units_Form, True, False), 0, Txt_Ht)
-                Dim_Vert.SetAll(devDept.Geometry.Plane.XY, New devDept.Geometry.Point3D(Dx, Dy / 2), New devDept.Geometry.Point3D(Dx, -Dy / 2), New devDept.Geometry.Point3D(1.25 * Dx, Dx / 4), ValretroLibrary.ValretroUnits.Unit_Len.SendStrToForm(Math.Abs(Dy), Units_Form, True, False), 0, Txt_Ht)
+                Dim_Horiz.SetAll(devDept.Geometry.Plane.XY, New devDept.Geometry.Point3D(0, Dy / 2), New devDept.Geometry.Point3D(Dx, Dy / 2), New devDept.Geometry.Point3D(Dx / 2, Dx / 4), MecaLibrary.MecaUnits.Unit_Len.SendStrToForm(Math.Abs(Dx), Units_Form, True, False), 0, Txt_Ht)
+                Dim_Vert.SetAll(devDept.Geometry.Plane.XY, New devDept.Geometry.Point3D(Dx, Dy / 2), New devDept.Geometry.Point3D(Dx, -Dy / 2), New devDept.Geometry.Point3D(1.25 * Dx, Dx / 4), MecaLibrary.MecaUnits.Unit_Len.SendStrToForm(Math.Abs(Dy), Units_Form, True, False), 0, Txt_Ht)
 
                 Dim_Col.Add(Dim_Horiz)
                 Dim_Col.Add(Dim_Vert)
@@ -605,7 +605,7 @@ Public Class frmStiffSelection
                 dgCustom_Rect_And_Dim(Rect_Col, Dim_Col)
             Else
 
-                Dim Temp_Ring As New ValretroLibrary.Stiffening_Rings.clsStiffener
+                Dim Temp_Ring As New MecaLibrary.Stiffening_Rings.clsStiffener
                 ' The temporary ring feeds only the preview; StiffRing is not changed here.
                 Temp_Ring.SetAll(Ctry_Str, Shp_Str, Config_Str, Size_Str, Matl_Str, Nothing, False, 0, False)
 
@@ -649,13 +649,13 @@ Public Class frmStiffSelection
             With dgElevs
                 .Columns.Clear()
 
-                .Columns.Add("ELEV", "Elevation " & ValretroLibrary.ValretroUnits.Unit_Elev.UnitParenthesisStr(Units_Form))
+                .Columns.Add("ELEV", "Elevation " & MecaLibrary.MecaUnits.Unit_Elev.UnitParenthesisStr(Units_Form))
                 .Rows.Clear()
 
                 If Not StiffRing.Elevations Is Nothing Then
-                    Dim Arr As ArrayList = ValretroLibrary.ValretroFunctions.ArrayListElevNonZero(StiffRing.Elevations, 0)
+                    Dim Arr As ArrayList = MecaLibrary.MecaFunctions.ArrayListElevNonZero(StiffRing.Elevations, 0)
                     For n As Integer = 0 To Arr.Count - 1
-                        .Rows.Add(ValretroLibrary.ValretroUnits.Unit_Elev.SendStrToForm(Val(Arr(n)), Units_Form, False, True))
+                        .Rows.Add(MecaLibrary.MecaUnits.Unit_Elev.SendStrToForm(Val(Arr(n)), Units_Form, False, True))
                     Next
                 End If
                 .Columns(0).Width = 80
@@ -782,7 +782,7 @@ Public Class frmStiffSelection
         End Try
     End Sub
 
-    Private Sub Refresh_dgCustom(Rect_Collection As ValretroLibrary.Module_Rectangle.clsRectangle_Collection)
+    Private Sub Refresh_dgCustom(Rect_Collection As MecaLibrary.Module_Rectangle.clsRectangle_Collection)
         Try
 
             With dgCustom
@@ -792,15 +792,15 @@ Public Class frmStiffSelection
                     .Rows.Clear()
                     For n As Integer = 0 To Rect_Collection.Count - 1
                         Dim Desc As String = Rect_Collection(n).Desc
-                        Dim R As ValretroLibrary.Module_Rectangle.clsRectangle = Rect_Collection(n)
+                        Dim R As MecaLibrary.Module_Rectangle.clsRectangle = Rect_Collection(n)
 
                         ' The grid was just cleared, so the new row index equals n.
                         .Rows.Add()
                         .Item(0, n).Value = Desc
-                        .Item(1, n).Value = ValretroLibrary.ValretroUnits.Unit_Len.SendStrToForm(R.Dx, Units_Form, False, False)
-                        .Item(2, n).Value = ValretroLibrary.ValretroUnits.Unit_Len.SendStrToForm(R.Dy, Units_Form, False, False)
-                        .Item(3, n).Value = ValretroLibrary.ValretroUnits.Unit_Len.SendStrToForm(R.Xc, Units_Form, False, False)
-                        .Item(4, n).Value = ValretroLibrary.ValretroUnits.Unit_Len.SendStrToForm(R.Yc, Units_Form, False, False)
+                        .Item(1, n).Value = MecaLibrary.MecaUnits.Unit_Len.SendStrToForm(R.Dx, Units_Form, False, False)
+                        .Item(2, n).Value = MecaLibrary.MecaUnits.Unit_Len.SendStrToForm(R.Dy, Units_Form, False, False)
+                        .Item(3, n).Value = MecaLibrary.MecaUnits.Unit_Len.SendStrToForm(R.Xc, Units_Form, False, False)
+                        .Item(4, n).Value = MecaLibrary.MecaUnits.Unit_Len.SendStrToForm(R.Yc, Units_Form, False, False)
 
                     Next
 
@@ -818,7 +818,7 @@ Public Class frmStiffSelection
     ''' so the origin is always inside them. Example: a single row with Dx=4, Dy=1, Xc=2, Yc=0 gives
     ''' X 0..4 and Y -0.5..0.5, so Dx_Tot=4, Dy_Tot=1 and Txt_Ht=0.25*4/5=0.2.
     ''' </summary>
-    Private Sub dgCustom_Rect_And_Dim(ByRef Rect_Col As clsRectangle_Collection, ByRef Dim_Col As ValretroLibrary.Module_Eyeshot.clsLinearDimCollection)
+    Private Sub dgCustom_Rect_And_Dim(ByRef Rect_Col As clsRectangle_Collection, ByRef Dim_Col As MecaLibrary.Module_Eyeshot.clsLinearDimCollection)
         'Added this subroutine to take the Datagrid values, and turn then into Custom Dimensions to be used on the Drawing
 
         Dim Txt_Ht As Single
@@ -833,10 +833,10 @@ Public Class frmStiffSelection
                 ' Every row is read, including the new-entry row, and counts toward the extents.
                 ' Only the second pass drops rows whose Dx or Dy is not positive.
                 For n As Integer = 0 To .Rows.Count - 1
-                    Dim Dx As Double = ValretroLibrary.ValretroUnits.Unit_Len.GetValFromForm(CStr(.Item(1, n).Value), Units_Form, False)
-                    Dim Dy As Double = ValretroLibrary.ValretroUnits.Unit_Len.GetValFromForm(CStr(.Item(2, n).Value), Units_Form, False)
-                    Dim Xc As Double = ValretroLibrary.ValretroUnits.Unit_Len.GetValFromForm(CStr(.Item(3, n).Value), Units_Form, False)
-                    Dim Yc As Double = ValretroLibrary.ValretroUnits.Unit_Len.GetValFromForm(CStr(.Item(4, n).Value), Units_Form, False)
+                    Dim Dx As Double = MecaLibrary.MecaUnits.Unit_Len.GetValFromForm(CStr(.Item(1, n).Value), Units_Form, False)
+                    Dim Dy As Double = MecaLibrary.MecaUnits.Unit_Len.GetValFromForm(CStr(.Item(2, n).Value), Units_Form, False)
+                    Dim Xc As Double = MecaLibrary.MecaUnits.Unit_Len.GetValFromForm(CStr(.Item(3, n).Value), Units_Form, False)
+                    Dim Yc As Double = MecaLibrary.MecaUnits.Unit_Len.GetValFromForm(CStr(.Item(4, n).Value), Units_Form, False)
                     Dim TestXmax As Double = Xc + Dx / 2
                     Dim TestYmax As Double = Yc + Dy / 2
                     Dim TestXmin As Double = Xc - Dx / 2
@@ -854,18 +854,18 @@ Public Class frmStiffSelection
 
                 For n As Integer = 0 To .Rows.Count - 1
                     Dim name As String = CStr(.Item(0, n).Value)
-                    Dim Dx As Double = ValretroLibrary.ValretroUnits.Unit_Len.GetValFromForm(CStr(.Item(1, n).Value), Units_Form, False)
-                    Dim Dy As Double = ValretroLibrary.ValretroUnits.Unit_Len.GetValFromForm(CStr(.Item(2, n).Value), Units_Form, False)
-                    Dim Xc As Double = ValretroLibrary.ValretroUnits.Unit_Len.GetValFromForm(CStr(.Item(3, n).Value), Units_Form, False)
-                    Dim Yc As Double = ValretroLibrary.ValretroUnits.Unit_Len.GetValFromForm(CStr(.Item(4, n).Value), Units_Form, False)
+                    Dim Dx As Double = MecaLibrary.MecaUnits.Unit_Len.GetValFromForm(CStr(.Item(1, n).Value), Units_Form, False)
+                    Dim Dy As Double = MecaLibrary.MecaUnits.Unit_Len.GetValFromForm(CStr(.Item(2, n).Value), Units_Form, False)
+                    Dim Xc As Double = MecaLibrary.MecaUnits.Unit_Len.GetValFromForm(CStr(.Item(3, n).Value), Units_Form, False)
+                    Dim Yc As Double = MecaLibrary.MecaUnits.Unit_Len.GetValFromForm(CStr(.Item(4, n).Value), Units_Form, False)
                     If Dx > 0 And Dy > 0 Then
                         Rect_Col.AddRect(name, Dx, Dy, Xc, Yc, 0, True)
-                        Dim Dx_Horiz As New ValretroLibrary.Module_Eyeshot.clsLinearDim
-                        Dim Dy_Vert As New ValretroLibrary.Module_Eyeshot.clsLinearDim
+                        Dim Dx_Horiz As New MecaLibrary.Module_Eyeshot.clsLinearDim
+                        Dim Dy_Vert As New MecaLibrary.Module_Eyeshot.clsLinearDim
                         ' The horizontal dimension sits above the top edge by Dy_Tot/4. The
                         ' vertical one sits left of the left edge by Dx_Tot/4.
-                        Dx_Horiz.SetAll(devDept.Geometry.Plane.XY, New devDept.Geometry.Point3D(Xc - Dx / 2, Yc + Dy / 2), New devDept.Geometry.Point3D(Xc + Dx / 2, Yc + Dy / 2), New devDept.Geometry.Point3D(Xc, Yc + Dy / 2 + Dy_Tot / 4), ValretroLibrary.ValretroUnits.Unit_Len.SendStrToForm(Math.Abs(Dx), Units_Form, True, False), 0, Txt_Ht)
-                        Dy_Vert.SetAll(devDept.Geometry.Plane.XY, New devDept.Geometry.Point3D(Xc - Dx / 2, Yc - Dy / 2), New devDept.Geometry.Point3D(Xc - Dx / 2, Yc + Dy / 2), New devDept.Geometry.Point3D(Xc - Dx / 2 - Dx_Tot / 4, Yc), ValretroLibrary.ValretroUnits.Unit_Len.SendStrToForm(Math.Abs(Dy), Units_Form, True, False), 0, Txt_Ht)
+                        Dx_Horiz.SetAll(devDept.Geometry.Plane.XY, New devDept.Geometry.Point3D(Xc - Dx / 2, Yc + Dy / 2), New devDept.Geometry.Point3D(Xc + Dx / 2, Yc + Dy / 2), New devDept.Geometry.Point3D(Xc, Yc + Dy / 2 + Dy_Tot / 4), MecaLibrary.MecaUnits.Unit_Len.SendStrToForm(Math.Abs(Dx), Units_Form, True, False), 0, Txt_Ht)
+                        Dy_Vert.SetAll(devDept.Geometry.Plane.XY, New devDept.Geometry.Point3D(Xc - Dx / 2, Yc - Dy / 2), New devDept.Geometry.Point3D(Xc - Dx / 2, Yc + Dy / 2), New devDept.Geometry.Point3D(Xc - Dx / 2 - Dx_Tot / 4, Yc), MecaLibrary.MecaUnits.Unit_Len.SendStrToForm(Math.Abs(Dy), Units_Form, True, False), 0, Txt_Ht)
                         Dim_Col.Add(Dy_Vert) 'Adding in reverse order because it will be drawn upside down
                         Dim_Col.Add(Dx_Horiz)
                     End If
@@ -882,8 +882,8 @@ Public Class frmStiffSelection
     Private Sub dgCustom_CellContentClick(sender As Object, e As DataGridViewCellEventArgs)
 
         Try
-            Dim Dim_Col As New ValretroLibrary.Module_Eyeshot.clsLinearDimCollection
-            Dim Rect_Col As New ValretroLibrary.Module_Rectangle.clsRectangle_Collection
+            Dim Dim_Col As New MecaLibrary.Module_Eyeshot.clsLinearDimCollection
+            Dim Rect_Col As New MecaLibrary.Module_Rectangle.clsRectangle_Collection
             dgCustom_Rect_And_Dim(Rect_Col, Dim_Col)
             Draw_Stiffener(Rect_Col, Dim_Col)
         Catch ex As Exception
@@ -896,8 +896,8 @@ Public Class frmStiffSelection
         Try
             ' Skips the redraw while UpdFormate_Form is filling the grid.
             If UpdFormate Then
-                Dim Dim_Col As New ValretroLibrary.Module_Eyeshot.clsLinearDimCollection
-                Dim Rect_Col As New ValretroLibrary.Module_Rectangle.clsRectangle_Collection
+                Dim Dim_Col As New MecaLibrary.Module_Eyeshot.clsLinearDimCollection
+                Dim Rect_Col As New MecaLibrary.Module_Rectangle.clsRectangle_Collection
                 dgCustom_Rect_And_Dim(Rect_Col, Dim_Col)
                 Draw_Stiffener(Rect_Col, Dim_Col)
 
@@ -1028,7 +1028,7 @@ Public Class frmStiffSelection
     Public Sub Viewport_ChangeText()
         Try
 
-            Dim TempChg As ValretroLibrary.Module_Eyeshot.clsEntityChange_Collection = StiffRing.chg_Viewport
+            Dim TempChg As MecaLibrary.Module_Eyeshot.clsEntityChange_Collection = StiffRing.chg_Viewport
             With TempChg
                 .Change_Text(entityindex)
             End With
@@ -1041,7 +1041,7 @@ Public Class frmStiffSelection
     Public Sub Viewport_Delete()
         Try
 
-            Dim TempChg As ValretroLibrary.Module_Eyeshot.clsEntityChange_Collection = StiffRing.chg_Viewport
+            Dim TempChg As MecaLibrary.Module_Eyeshot.clsEntityChange_Collection = StiffRing.chg_Viewport
             With TempChg
                 .Delete(entityindex)
             End With

@@ -2,8 +2,8 @@ Imports devDept.Eyeshot
 Imports devDept.Eyeshot.Entities
 Imports devDept.Geometry
 Imports devDept.Serialization
-Imports ValretroLibrary.UnitConversion
-Imports ValretroLibrary.Module_Guys
+Imports MecaLibrary.UnitConversion
+Imports MecaLibrary.Module_Guys
 
 Public Class frmStkConnHelp
     Public Property Units_Form As String

@@ -149,7 +149,7 @@ Partial Public Class frmStrakes
             End If
 
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, Module_Main.MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, Module_Main.ValretroProjectName, Me)
         End Try
 
     End Sub
@@ -201,7 +201,7 @@ Partial Public Class frmStrakes
             Me.Close()
 
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, Module_Main.MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, Module_Main.ValretroProjectName, Me)
         End Try
 
 
@@ -276,7 +276,7 @@ Partial Public Class frmStrakes
             DP.Text = InsulThk
 
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, Module_Main.MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, Module_Main.ValretroProjectName, Me)
         End Try
 
     End Sub

@@ -1,4 +1,4 @@
-Imports ValretroLibrary
+Imports MecaLibrary
 
 ''' <summary>
 ''' Dialog that edits the structural flanges in a grid, one column per flange. Column k (k &gt;= 1)
@@ -12,9 +12,9 @@ Public Class frmStrucFlgMenu
     Private currentFlange, numFlanges As Integer
 
     Public Property Units_Form As String
-    Public Property StrucFlanges As ValretroLibrary.StrucFlanges.clsStrucFlange_Collection
-    Public Property StrucFlanges_Form As ValretroLibrary.StrucFlanges.clsStrucFlange_Collection
-    Public Property StFlange As ValretroLibrary.StrucFlanges.clsStrucFlange = New ValretroLibrary.StrucFlanges.clsStrucFlange
+    Public Property StrucFlanges As MecaLibrary.StrucFlanges.clsStrucFlange_Collection
+    Public Property StrucFlanges_Form As MecaLibrary.StrucFlanges.clsStrucFlange_Collection
+    Public Property StFlange As MecaLibrary.StrucFlanges.clsStrucFlange = New MecaLibrary.StrucFlanges.clsStrucFlange
     Public Property Elev_Max As Double
     Public Property Elev_Min As Double
     Public Property Elev_Adj As Double
@@ -22,7 +22,7 @@ Public Class frmStrucFlgMenu
     Public Property Thickness As Riser_Thickness.clsThickness_Collection
 
     Dim BoltMaterial As New Module_BoltMaterial.clsBoltMaterial
-    Dim objRetrieveMaterialProperties As Valretro_Material.RetrieveMaterialProperties
+    Dim objRetrieveMaterialProperties As Meca_Material.RetrieveMaterialProperties
 
 
     Public Cancel As Boolean = False
@@ -82,14 +82,14 @@ Public Class frmStrucFlgMenu
             RowIndex = dgvFlangType.Rows.Add("Type Of Flange")
             dgvFlangType.Rows(RowIndex).Cells(0).Style = HeadStyle
 
-            RowIndex = dgvFlangData1.Rows.Add("Flange Elevation (" & ValretroUnits.Unit_Elev.UnitStr(Units_Form) & ")")
+            RowIndex = dgvFlangData1.Rows.Add("Flange Elevation (" & MecaUnits.Unit_Elev.UnitStr(Units_Form) & ")")
             dgvFlangData1.Rows(RowIndex).Cells(0).Style = HeadStyle
 
             RowIndex = dgvFlangData1.Rows.Add("Flange Dimensions")
             dgvFlangData1.Rows(RowIndex).DefaultCellStyle = SectionHeadStyle
             dgvFlangData1.Rows(RowIndex).ReadOnly = True
 
-            Dim LenUnitStr As String = ValretroUnits.Unit_Len.UnitStr(Units_Form)
+            Dim LenUnitStr As String = MecaUnits.Unit_Len.UnitStr(Units_Form)
 
             RowIndex = dgvFlangData1.Rows.Add("Do:  Outer Diameter of Flange (" & LenUnitStr & ")")
             dgvFlangData1.Rows(RowIndex).Cells(0).Style = dataStyle
@@ -115,7 +115,7 @@ Public Class frmStrucFlgMenu
             RowIndex = dgvFlangData1.Rows.Add("Bolt Material")
             dgvFlangData1.Rows(RowIndex).Cells(0).Style = dataStyle
 
-            Dim StressUnitStr As String = ValretroUnits.Unit_Stress.UnitStr(Units_Form)
+            Dim StressUnitStr As String = MecaUnits.Unit_Stress.UnitStr(Units_Form)
 
             RowIndex = dgvFlangData1.Rows.Add("Fu:  Bolt Ultimate Tensile Stress* (" & StressUnitStr & ")")
             dgvFlangData1.Rows(RowIndex).Cells(0).Style = dataStyle
@@ -218,7 +218,7 @@ Public Class frmStrucFlgMenu
             ' gusset rows of this column.
             dgvFlangType.Rows(0).Cells(NewIndex).Value = "No Gussets"
 
-            objRetrieveMaterialProperties = New Valretro_Material.RetrieveMaterialProperties("A-36", DesignTemperature, System.Convert.ToDouble("1"))
+            objRetrieveMaterialProperties = New Meca_Material.RetrieveMaterialProperties("A-36", DesignTemperature, System.Convert.ToDouble("1"))
 
 
             ' The library's YieldStress and ModulusOfElasticity are multiplied by 1000 before
@@ -227,11 +227,11 @@ Public Class frmStrucFlgMenu
                 'Flange Material
                 If dgvFlangData1.Rows(14).Cells(NewIndex).Value = "" Then dgvFlangData1.Rows(14).Cells(NewIndex).Value = "A-36"
                 'Yield Strength due to pressure
-                If dgvFlangData1.Rows(15).Cells(NewIndex).Value = "" Then dgvFlangData1.Rows(15).Cells(NewIndex).Value = ValretroUnits.Unit_Stress.SendStrToForm(.YieldStress * 1000, Units_Form, False, False)
+                If dgvFlangData1.Rows(15).Cells(NewIndex).Value = "" Then dgvFlangData1.Rows(15).Cells(NewIndex).Value = MecaUnits.Unit_Stress.SendStrToForm(.YieldStress * 1000, Units_Form, False, False)
                 'Modulus of Elasticity
-                If dgvFlangData1.Rows(16).Cells(NewIndex).Value = "" Then dgvFlangData1.Rows(16).Cells(NewIndex).Value = ValretroUnits.Unit_Stress.SendStrToForm(.ModulusOfElasticity * 1000, Units_Form, False, False)
+                If dgvFlangData1.Rows(16).Cells(NewIndex).Value = "" Then dgvFlangData1.Rows(16).Cells(NewIndex).Value = MecaUnits.Unit_Stress.SendStrToForm(.ModulusOfElasticity * 1000, Units_Form, False, False)
                 'Ultimate Tensile Stress
-                If dgvFlangData1.Rows(17).Cells(NewIndex).Value = "" Then dgvFlangData1.Rows(17).Cells(NewIndex).Value = ValretroUnits.Unit_Stress.SendStrToForm(70000, Units_Form, False, False)
+                If dgvFlangData1.Rows(17).Cells(NewIndex).Value = "" Then dgvFlangData1.Rows(17).Cells(NewIndex).Value = MecaUnits.Unit_Stress.SendStrToForm(70000, Units_Form, False, False)
             End With
 
 
@@ -356,7 +356,7 @@ Public Class frmStrucFlgMenu
 
                     ' A value that is not one of the combo items raises a DataError on the combo
                     ' cell, so an unknown type falls back to No Gussets.
-                    If ValretroLibrary.ValretroFunctions.IsComboListValidValue(dgvFlangType.Rows(0).Cells(j), .Type) Then
+                    If MecaLibrary.MecaFunctions.IsComboListValidValue(dgvFlangType.Rows(0).Cells(j), .Type) Then
                         dgvFlangType.Rows(0).Cells(j).Value = .Type
                     Else
                         dgvFlangType.Rows(0).Cells(j).Value = "No Gussets"
@@ -384,7 +384,7 @@ Public Class frmStrucFlgMenu
 
                     ' The grid shows elevations shifted by Elev_Adj, and btnOK_Click subtracts it
                     ' again. With Elev 40 and Elev_Adj 5 the cell shows 45.
-                    dgvFlangData1.Rows(0).Cells(j).Value = ValretroUnits.Unit_Elev.SendStrToForm((.Elev + Elev_Adj), Units_Form, False, False)
+                    dgvFlangData1.Rows(0).Cells(j).Value = MecaUnits.Unit_Elev.SendStrToForm((.Elev + Elev_Adj), Units_Form, False, False)
 
                     ' Empty or zero fields are replaced with defaults and written back onto the
                     ' stored flange, not only into the grid.
@@ -392,38 +392,38 @@ Public Class frmStrucFlgMenu
                     dgvFlangData1.Rows(14).Cells(j).Value = .Matl
 
                     If .Fw = 0 Then .Fw = 70000
-                    dgvFlangData1.Rows(17).Cells(j).Value = ValretroUnits.Unit_Stress.SendStrToForm(.Fw, Units_Form, False, False)
+                    dgvFlangData1.Rows(17).Cells(j).Value = MecaUnits.Unit_Stress.SendStrToForm(.Fw, Units_Form, False, False)
 
                     If .Fys = 0 Then .Fys = 36000
-                    dgvFlangData1.Rows(15).Cells(j).Value = ValretroUnits.Unit_Stress.SendStrToForm(.Fys, Units_Form, False, False)
+                    dgvFlangData1.Rows(15).Cells(j).Value = MecaUnits.Unit_Stress.SendStrToForm(.Fys, Units_Form, False, False)
 
                     If .Ef = 0 Then .Ef = 29300000
-                    dgvFlangData1.Rows(16).Cells(j).Value = ValretroUnits.Unit_Stress.SendStrToForm(.Ef, Units_Form, False, False)
+                    dgvFlangData1.Rows(16).Cells(j).Value = MecaUnits.Unit_Stress.SendStrToForm(.Ef, Units_Form, False, False)
 
                     If .Eb = 0 Then .Eb = 29300000
-                    dgvFlangData1.Rows(11).Cells(j).Value = ValretroUnits.Unit_Stress.SendStrToForm(.Eb, Units_Form, False, False)
+                    dgvFlangData1.Rows(11).Cells(j).Value = MecaUnits.Unit_Stress.SendStrToForm(.Eb, Units_Form, False, False)
 
                     If .Bolt_Matl = "" Then .Bolt_Matl = "A-325"
                     dgvFlangData1.Rows(9).Cells(j).Value = .Bolt_Matl
 
                     If .Fp = 0 Then .Fp = 75
-                    dgvFlangData1.Rows(12).Cells(j).Value = ValretroLibrary.ValretroUnits.Unit_None3.SendStrToForm(.Fp, Units_Form, False, False)
+                    dgvFlangData1.Rows(12).Cells(j).Value = MecaLibrary.MecaUnits.Unit_None3.SendStrToForm(.Fp, Units_Form, False, False)
 
                     If .Fu = 0 Then .Fu = 90000
-                    dgvFlangData1.Rows(10).Cells(j).Value = ValretroUnits.Unit_Stress.SendStrToForm(.Fu, Units_Form, False, False)
+                    dgvFlangData1.Rows(10).Cells(j).Value = MecaUnits.Unit_Stress.SendStrToForm(.Fu, Units_Form, False, False)
 
                     ColStart = 2
                     ColInc = 3
                     ' Bolt count is shown as a plain string with no unit conversion.
                     dgvFlangData1.Rows(7).Cells(j).Value = CStr(.Nbolt)
-                    dgvFlangData1.Rows(2).Cells(j).Value = ValretroUnits.Unit_Len.SendStrToForm(.Dod, Units_Form, False, False)
-                    dgvFlangData1.Rows(5).Cells(j).Value = ValretroUnits.Unit_Len.SendStrToForm(.Tw, Units_Form, False, False)
-                    dgvFlangData1.Rows(4).Cells(j).Value = ValretroUnits.Unit_Len.SendStrToForm(.Tf, Units_Form, False, False)
-                    dgvFlangData1.Rows(21).Cells(j).Value = ValretroUnits.Unit_Len.SendStrToForm(.Sg, Units_Form, False, False)
-                    dgvFlangData1.Rows(8).Cells(j).Value = ValretroUnits.Unit_Len.SendStrToForm(.Dbolt, Units_Form, False, False)
-                    dgvFlangData1.Rows(3).Cells(j).Value = ValretroUnits.Unit_Len.SendStrToForm(.Dbc, Units_Form, False, False)
-                    dgvFlangData1.Rows(20).Cells(j).Value = ValretroUnits.Unit_Len.SendStrToForm(.Tg, Units_Form, False, False)
-                    dgvFlangData1.Rows(19).Cells(j).Value = ValretroUnits.Unit_Len.SendStrToForm(.Hg, Units_Form, False, False)
+                    dgvFlangData1.Rows(2).Cells(j).Value = MecaUnits.Unit_Len.SendStrToForm(.Dod, Units_Form, False, False)
+                    dgvFlangData1.Rows(5).Cells(j).Value = MecaUnits.Unit_Len.SendStrToForm(.Tw, Units_Form, False, False)
+                    dgvFlangData1.Rows(4).Cells(j).Value = MecaUnits.Unit_Len.SendStrToForm(.Tf, Units_Form, False, False)
+                    dgvFlangData1.Rows(21).Cells(j).Value = MecaUnits.Unit_Len.SendStrToForm(.Sg, Units_Form, False, False)
+                    dgvFlangData1.Rows(8).Cells(j).Value = MecaUnits.Unit_Len.SendStrToForm(.Dbolt, Units_Form, False, False)
+                    dgvFlangData1.Rows(3).Cells(j).Value = MecaUnits.Unit_Len.SendStrToForm(.Dbc, Units_Form, False, False)
+                    dgvFlangData1.Rows(20).Cells(j).Value = MecaUnits.Unit_Len.SendStrToForm(.Tg, Units_Form, False, False)
+                    dgvFlangData1.Rows(19).Cells(j).Value = MecaUnits.Unit_Len.SendStrToForm(.Hg, Units_Form, False, False)
 
                     ' Leave the first flange column selected instead of the caption column.
                     dgvFlangType.Rows(0).Cells(0).Selected = False
@@ -434,7 +434,7 @@ Public Class frmStrucFlgMenu
                 End With
             Next
             lblElAdj.Text = "All elevations are entered based upon the bottom of stack being at elevation " & _
-                                ValretroUnits.Unit_Elev.SendStrToForm(Elev_Adj, Units_Form, True, False)
+                                MecaUnits.Unit_Elev.SendStrToForm(Elev_Adj, Units_Form, True, False)
 
 
             Me.CopyColumnIndex = 0
@@ -467,7 +467,7 @@ Public Class frmStrucFlgMenu
 
             AddNewFlange()
 
-            StFlange = New ValretroLibrary.StrucFlanges.clsStrucFlange()
+            StFlange = New MecaLibrary.StrucFlanges.clsStrucFlange()
 
             StFlange.Flangetype = "Plate Flange"
             StFlange.NonimalPipeSize = 0
@@ -558,9 +558,9 @@ Public Class frmStrucFlgMenu
                         If _Structural = False Then
 
                             dgvFlangData1.Rows(14).Cells(CurrentColumn).Value = _Material.Spec
-                            dgvFlangData1.Rows(15).Cells(CurrentColumn).Value = ValretroLibrary.ValretroUnits.Unit_Stress.SendStrToForm(_Material.Hot_Fy, Units_Form, False, False)
-                            dgvFlangData1.Rows(16).Cells(CurrentColumn).Value = ValretroLibrary.ValretroUnits.Unit_Stress.SendStrToForm(_Material.Hot_E, Units_Form, False, False)
-                            dgvFlangData1.Rows(17).Cells(e.ColumnIndex).Value = ValretroLibrary.ValretroUnits.Unit_Stress.SendStrToForm(70000, Units_Form, False, False)
+                            dgvFlangData1.Rows(15).Cells(CurrentColumn).Value = MecaLibrary.MecaUnits.Unit_Stress.SendStrToForm(_Material.Hot_Fy, Units_Form, False, False)
+                            dgvFlangData1.Rows(16).Cells(CurrentColumn).Value = MecaLibrary.MecaUnits.Unit_Stress.SendStrToForm(_Material.Hot_E, Units_Form, False, False)
+                            dgvFlangData1.Rows(17).Cells(e.ColumnIndex).Value = MecaLibrary.MecaUnits.Unit_Stress.SendStrToForm(70000, Units_Form, False, False)
                         End If
 
                     End If
@@ -589,8 +589,8 @@ Public Class frmStrucFlgMenu
                         If _Structural = False Then
 
                             dgvFlangData1.Rows(e.RowIndex + 3).Cells(e.ColumnIndex).Value = BoltMaterial.Material
-                            dgvFlangData1.Rows(e.RowIndex + 4).Cells(e.ColumnIndex).Value = ValretroLibrary.ValretroUnits.Unit_Stress.SendStrToForm(BoltMaterial.UltimateStress, Units_Form, False, False)
-                            dgvFlangData1.Rows(e.RowIndex + 5).Cells(e.ColumnIndex).Value = ValretroLibrary.ValretroUnits.Unit_Stress.SendStrToForm(BoltMaterial.ModulusOfElasticity, Units_Form, False, False)
+                            dgvFlangData1.Rows(e.RowIndex + 4).Cells(e.ColumnIndex).Value = MecaLibrary.MecaUnits.Unit_Stress.SendStrToForm(BoltMaterial.UltimateStress, Units_Form, False, False)
+                            dgvFlangData1.Rows(e.RowIndex + 5).Cells(e.ColumnIndex).Value = MecaLibrary.MecaUnits.Unit_Stress.SendStrToForm(BoltMaterial.ModulusOfElasticity, Units_Form, False, False)
 
                         End If
 
@@ -961,10 +961,10 @@ Public Class frmStrucFlgMenu
 
                 Flange = StrucFlanges.Item(ColumnIndex - 1)
 
-                objsf.LaunchForm(DboltSel, FtoCrit, Dinselfrm, Dod, Dboltspc, Dbcselfrm, Elev_Max, Elev_Min, Elev_Adj, Units_Form, Flange, ValretroLibrary.StrucFlanges.IsCancelFlage)
+                objsf.LaunchForm(DboltSel, FtoCrit, Dinselfrm, Dod, Dboltspc, Dbcselfrm, Elev_Max, Elev_Min, Elev_Adj, Units_Form, Flange, MecaLibrary.StrucFlanges.IsCancelFlage)
 
                 ' Cancelling the standard form exits before any grid cell is written.
-                If ValretroLibrary.StrucFlanges.IsCancelFlage = True Then
+                If MecaLibrary.StrucFlanges.IsCancelFlage = True Then
                     Exit Sub
                 End If
 
@@ -984,33 +984,33 @@ Public Class frmStrucFlgMenu
                         Dim MyVal As String
 
                         If Dstack = 0 Then
-                            MyVal = "Stack OD: Ds " & ValretroUnits.Unit_Len_Big.UnitParenthesisStr(Units_Form)
+                            MyVal = "Stack OD: Ds " & MecaUnits.Unit_Len_Big.UnitParenthesisStr(Units_Form)
                             frm.Launch_Form("Stack Outer Diameter", MyVal)
-                            Dstack = ValretroUnits.Unit_Len_Big.GetValFromForm(frm.ParamValue, Units_Form, False)
+                            Dstack = MecaUnits.Unit_Len_Big.GetValFromForm(frm.ParamValue, Units_Form, False)
                         End If
 
                         Shellthk = Thickness.FindThk(.Elev)
 
                         If Shellthk = 0 Then
-                            MyVal = "Stack Thickness: Ts " & ValretroUnits.Unit_Len.UnitParenthesisStr(Units_Form)
+                            MyVal = "Stack Thickness: Ts " & MecaUnits.Unit_Len.UnitParenthesisStr(Units_Form)
                             frm.Launch_Form("Stack Thickness", MyVal)
-                            Shellthk = ValretroUnits.Unit_Len.GetValFromForm(frm.ParamValue, Units_Form, False)
+                            Shellthk = MecaUnits.Unit_Len.GetValFromForm(frm.ParamValue, Units_Form, False)
                         End If
 
                         ' MyTw is read from row 8, the bolt diameter cell, before row 8 is
                         ' rewritten with DboltSel below.
-                        MyTw = ValretroUnits.Unit_Len.GetValFromForm(dgvFlangData1.Rows(8).Cells(ColumnIndex).Value, Units_Form, False)
+                        MyTw = MecaUnits.Unit_Len.GetValFromForm(dgvFlangData1.Rows(8).Cells(ColumnIndex).Value, Units_Form, False)
 
                         Ds = Dstack
                     End With
                 End If
 
                 With dgvFlangData1
-                    .Rows(8).Cells(ColumnIndex).Value = ValretroUnits.Unit_Len.SendStrToForm(DboltSel, Units_Form, False, False)
+                    .Rows(8).Cells(ColumnIndex).Value = MecaUnits.Unit_Len.SendStrToForm(DboltSel, Units_Form, False, False)
 
                     ' twFromfrm comes from row 21 (Sg). Above 0.25 it adds twice the excess, so 1
                     ' gives tw_Modified = 1.5; at 0.25 or less tw_Modified stays 0.
-                    Dim twFromfrm As Double = ValretroUnits.Unit_Len.GetValFromForm(.Rows(21).Cells(ColumnIndex).Value, Units_Form, False)
+                    Dim twFromfrm As Double = MecaUnits.Unit_Len.GetValFromForm(.Rows(21).Cells(ColumnIndex).Value, Units_Form, False)
 
 
                     If twFromfrm > 0.25 Then
@@ -1026,21 +1026,21 @@ Public Class frmStrucFlgMenu
                     Dim dboltInch As Double = Dstack_converted + 1 + DboltSel + tw_Modified
                     ' Values the standard form leaves at 0 fall back to the computed ones.
                     If Dbcselfrm = 0 Then
-                        .Rows(3).Cells(ColumnIndex).Value = ValretroUnits.Unit_Len.SendStrToForm(dboltInch, Units_Form, False, False)
+                        .Rows(3).Cells(ColumnIndex).Value = MecaUnits.Unit_Len.SendStrToForm(dboltInch, Units_Form, False, False)
                     Else
-                        .Rows(3).Cells(ColumnIndex).Value = ValretroUnits.Unit_Len.SendStrToForm(Dbcselfrm, Units_Form, False, False)
+                        .Rows(3).Cells(ColumnIndex).Value = MecaUnits.Unit_Len.SendStrToForm(Dbcselfrm, Units_Form, False, False)
                     End If
                     If Dinselfrm = 0 Then
-                        .Rows(2).Cells(ColumnIndex).Value = ValretroUnits.Unit_Len.SendStrToForm(dboltInch + DboltSel + 1, Units_Form, False, False)
+                        .Rows(2).Cells(ColumnIndex).Value = MecaUnits.Unit_Len.SendStrToForm(dboltInch + DboltSel + 1, Units_Form, False, False)
                     Else
-                        .Rows(2).Cells(ColumnIndex).Value = ValretroUnits.Unit_Len.SendStrToForm(Dinselfrm, Units_Form, False, False)
+                        .Rows(2).Cells(ColumnIndex).Value = MecaUnits.Unit_Len.SendStrToForm(Dinselfrm, Units_Form, False, False)
                     End If
                     If Dboltspc = 0 Then
                         ' Bolt count from the bolt circle: 51.25 × 3.14159 / 6 / 4 × 4 ≈ 26.83
                         ' before Unit_Integer formats it.
-                        .Rows(7).Cells(ColumnIndex).Value = ValretroUnits.Unit_Integer.SendStrToForm(((dboltInch * 3.14159) / 6 / 4) * 4, Units_Form, False, False)
+                        .Rows(7).Cells(ColumnIndex).Value = MecaUnits.Unit_Integer.SendStrToForm(((dboltInch * 3.14159) / 6 / 4) * 4, Units_Form, False, False)
                     Else
-                        .Rows(7).Cells(ColumnIndex).Value = ValretroUnits.Unit_Integer.SendStrToForm(Dboltspc, Units_Form, False, False)
+                        .Rows(7).Cells(ColumnIndex).Value = MecaUnits.Unit_Integer.SendStrToForm(Dboltspc, Units_Form, False, False)
                     End If
                     ' Val reads the leading number of the formatted text; fewer than 4 bolts is
                     ' raised to 4.
@@ -1051,19 +1051,19 @@ Public Class frmStrucFlgMenu
 
                     ' Default gusset height, thickness and corner flat. Row 20 is replaced again
                     ' further down according to the unit system.
-                    .Rows(19).Cells(ColumnIndex).Value = ValretroUnits.Unit_Len.SendStrToForm(6, Units_Form, False, False)
-                    .Rows(20).Cells(ColumnIndex).Value = ValretroUnits.Unit_Len.SendStrToForm(0.375, Units_Form, False, False)
-                    .Rows(21).Cells(ColumnIndex).Value = ValretroUnits.Unit_Len.SendStrToForm(1, Units_Form, False, False)
+                    .Rows(19).Cells(ColumnIndex).Value = MecaUnits.Unit_Len.SendStrToForm(6, Units_Form, False, False)
+                    .Rows(20).Cells(ColumnIndex).Value = MecaUnits.Unit_Len.SendStrToForm(0.375, Units_Form, False, False)
+                    .Rows(21).Cells(ColumnIndex).Value = MecaUnits.Unit_Len.SendStrToForm(1, Units_Form, False, False)
 
                     ' Fillet weld defaults to the shell thickness less 1/16, so 0.375 gives
                     ' 0.3125.
-                    .Rows(5).Cells(ColumnIndex).Value = ValretroUnits.Unit_Len.SendStrToForm(Shellthk - (1.0 / 16.0), Units_Form, False, False)
-                    .Rows(0).Cells(ColumnIndex).Value = ValretroUnits.Unit_Elev.SendStrToForm(FtoCrit, Units_Form, False, False)
+                    .Rows(5).Cells(ColumnIndex).Value = MecaUnits.Unit_Len.SendStrToForm(Shellthk - (1.0 / 16.0), Units_Form, False, False)
+                    .Rows(0).Cells(ColumnIndex).Value = MecaUnits.Unit_Elev.SendStrToForm(FtoCrit, Units_Form, False, False)
                     ' Row 4 (Tf) takes Dod from the standard form when it is nonzero, otherwise 1.
                     If Dod = 0 Then
-                        .Rows(4).Cells(ColumnIndex).Value = ValretroUnits.Unit_Len.SendStrToForm(1, Units_Form, False, False)
+                        .Rows(4).Cells(ColumnIndex).Value = MecaUnits.Unit_Len.SendStrToForm(1, Units_Form, False, False)
                     Else
-                        .Rows(4).Cells(ColumnIndex).Value = ValretroUnits.Unit_Len.SendStrToForm(Dod, Units_Form, False, False)
+                        .Rows(4).Cells(ColumnIndex).Value = MecaUnits.Unit_Len.SendStrToForm(Dod, Units_Form, False, False)
                     End If
 
 
@@ -1300,25 +1300,25 @@ Public Class frmStrucFlgMenu
                             .Type = "With Gussets"
                         End If
 
-                        .Nbolt = CInt(ValretroUnits.Unit_Integer.GetValFromForm(dgvFlangData1.Rows(7).Cells(I).Value, Units_Form, False))
+                        .Nbolt = CInt(MecaUnits.Unit_Integer.GetValFromForm(dgvFlangData1.Rows(7).Cells(I).Value, Units_Form, False))
                         .Matl = dgvFlangData1.Rows(14).Cells(I).Value
-                        .Fys = ValretroUnits.Unit_Stress.GetValFromForm(dgvFlangData1.Rows(15).Cells(I).Value, Units_Form, False)
-                        .Ef = ValretroUnits.Unit_Stress.GetValFromForm(dgvFlangData1.Rows(16).Cells(I).Value, Units_Form, False)
-                        .Dbolt = ValretroUnits.Unit_Len.GetValFromForm(dgvFlangData1.Rows(8).Cells(I).Value, Units_Form, False)
-                        .Fu = ValretroUnits.Unit_Stress.GetValFromForm(dgvFlangData1.Rows(10).Cells(I).Value, Units_Form, False)
-                        .Dod = ValretroUnits.Unit_Len.GetValFromForm(dgvFlangData1.Rows(2).Cells(I).Value, Units_Form, False)
-                        .Dbc = ValretroUnits.Unit_Len.GetValFromForm(dgvFlangData1.Rows(3).Cells(I).Value, Units_Form, False)
-                        .Tg = ValretroUnits.Unit_Len.GetValFromForm(dgvFlangData1.Rows(20).Cells(I).Value, Units_Form, False)
-                        .Tw = ValretroUnits.Unit_Len.GetValFromForm(dgvFlangData1.Rows(5).Cells(I).Value, Units_Form, False)
-                        .Tf = ValretroUnits.Unit_Len.GetValFromForm(dgvFlangData1.Rows(4).Cells(I).Value, Units_Form, False)
-                        .Sg = ValretroUnits.Unit_Len.GetValFromForm(dgvFlangData1.Rows(21).Cells(I).Value, Units_Form, False)
-                        .Fw = ValretroUnits.Unit_Stress.GetValFromForm(dgvFlangData1.Rows(17).Cells(I).Value, Units_Form, False)
+                        .Fys = MecaUnits.Unit_Stress.GetValFromForm(dgvFlangData1.Rows(15).Cells(I).Value, Units_Form, False)
+                        .Ef = MecaUnits.Unit_Stress.GetValFromForm(dgvFlangData1.Rows(16).Cells(I).Value, Units_Form, False)
+                        .Dbolt = MecaUnits.Unit_Len.GetValFromForm(dgvFlangData1.Rows(8).Cells(I).Value, Units_Form, False)
+                        .Fu = MecaUnits.Unit_Stress.GetValFromForm(dgvFlangData1.Rows(10).Cells(I).Value, Units_Form, False)
+                        .Dod = MecaUnits.Unit_Len.GetValFromForm(dgvFlangData1.Rows(2).Cells(I).Value, Units_Form, False)
+                        .Dbc = MecaUnits.Unit_Len.GetValFromForm(dgvFlangData1.Rows(3).Cells(I).Value, Units_Form, False)
+                        .Tg = MecaUnits.Unit_Len.GetValFromForm(dgvFlangData1.Rows(20).Cells(I).Value, Units_Form, False)
+                        .Tw = MecaUnits.Unit_Len.GetValFromForm(dgvFlangData1.Rows(5).Cells(I).Value, Units_Form, False)
+                        .Tf = MecaUnits.Unit_Len.GetValFromForm(dgvFlangData1.Rows(4).Cells(I).Value, Units_Form, False)
+                        .Sg = MecaUnits.Unit_Len.GetValFromForm(dgvFlangData1.Rows(21).Cells(I).Value, Units_Form, False)
+                        .Fw = MecaUnits.Unit_Stress.GetValFromForm(dgvFlangData1.Rows(17).Cells(I).Value, Units_Form, False)
                         .Bolt_Matl = dgvFlangData1.Rows(9).Cells(I).Value
-                        .Eb = ValretroUnits.Unit_Stress.GetValFromForm(dgvFlangData1.Rows(11).Cells(I).Value, Units_Form, False)
-                        .Fp = ValretroLibrary.ValretroUnits.Unit_None3.GetValFromForm(dgvFlangData1.Rows(12).Cells(I).Value, Units_Form, False)
-                        .Hg = ValretroUnits.Unit_Len.GetValFromForm(dgvFlangData1.Rows(19).Cells(I).Value, Units_Form, False)
+                        .Eb = MecaUnits.Unit_Stress.GetValFromForm(dgvFlangData1.Rows(11).Cells(I).Value, Units_Form, False)
+                        .Fp = MecaLibrary.MecaUnits.Unit_None3.GetValFromForm(dgvFlangData1.Rows(12).Cells(I).Value, Units_Form, False)
+                        .Hg = MecaUnits.Unit_Len.GetValFromForm(dgvFlangData1.Rows(19).Cells(I).Value, Units_Form, False)
                         ' Undo the display shift from Load: a shown 45 with Elev_Adj 5 saves 40.
-                        .Elev = ValretroUnits.Unit_Elev.GetValFromForm(dgvFlangData1.Rows(0).Cells(I).Value, Units_Form, False) - Me.Elev_Adj
+                        .Elev = MecaUnits.Unit_Elev.GetValFromForm(dgvFlangData1.Rows(0).Cells(I).Value, Units_Form, False) - Me.Elev_Adj
                         .Flangetype = FlangeType.Item(I - 1)
                         .NonimalPipeSize = NonimalPipeSizes.Item(I - 1)
 
@@ -1541,7 +1541,7 @@ Public Class frmStrucFlgMenu
                 With FlangeStire
 
                     'Number Of Bolts
-                    .Nbolt = ValretroUnits.Unit_Integer.GetValFromForm(dgvFlangData1.Rows(7).Cells(ColumnIndex).Value, Units_Form, False)
+                    .Nbolt = MecaUnits.Unit_Integer.GetValFromForm(dgvFlangData1.Rows(7).Cells(ColumnIndex).Value, Units_Form, False)
                     'Hgussetd
                     If dgvFlangType.Rows(0).Cells(ColumnIndex).Value = "No Gussets" Then
                         .Type = "No Gussets"
@@ -1550,33 +1550,33 @@ Public Class frmStrucFlgMenu
                     End If
                     .Matl = dgvFlangData1.Rows(14).Cells(ColumnIndex).Value
                     'Dbolt
-                    .Dbolt = ValretroUnits.Unit_Len.GetValFromForm(dgvFlangData1.Rows(8).Cells(ColumnIndex).Value, Units_Form, False)
+                    .Dbolt = MecaUnits.Unit_Len.GetValFromForm(dgvFlangData1.Rows(8).Cells(ColumnIndex).Value, Units_Form, False)
                     'Fu
-                    .Fu = ValretroUnits.Unit_Stress.GetValFromForm(dgvFlangData1.Rows(10).Cells(ColumnIndex).Value, Units_Form, False)
+                    .Fu = MecaUnits.Unit_Stress.GetValFromForm(dgvFlangData1.Rows(10).Cells(ColumnIndex).Value, Units_Form, False)
                     'Do
-                    .Dod = ValretroUnits.Unit_Len.GetValFromForm(dgvFlangData1.Rows(2).Cells(ColumnIndex).Value, Units_Form, False)
+                    .Dod = MecaUnits.Unit_Len.GetValFromForm(dgvFlangData1.Rows(2).Cells(ColumnIndex).Value, Units_Form, False)
                     'Dbc
-                    .Dbc = ValretroUnits.Unit_Len.GetValFromForm(dgvFlangData1.Rows(3).Cells(ColumnIndex).Value, Units_Form, False)
+                    .Dbc = MecaUnits.Unit_Len.GetValFromForm(dgvFlangData1.Rows(3).Cells(ColumnIndex).Value, Units_Form, False)
                     'Tg
-                    .Tg = ValretroUnits.Unit_Len.GetValFromForm(dgvFlangData1.Rows(20).Cells(ColumnIndex).Value, Units_Form, False)
+                    .Tg = MecaUnits.Unit_Len.GetValFromForm(dgvFlangData1.Rows(20).Cells(ColumnIndex).Value, Units_Form, False)
                     'tw
-                    .Tw = ValretroUnits.Unit_Len.GetValFromForm(dgvFlangData1.Rows(5).Cells(ColumnIndex).Value, Units_Form, False)
+                    .Tw = MecaUnits.Unit_Len.GetValFromForm(dgvFlangData1.Rows(5).Cells(ColumnIndex).Value, Units_Form, False)
                     'Tf
-                    .Tf = ValretroUnits.Unit_Len.GetValFromForm(dgvFlangData1.Rows(4).Cells(ColumnIndex).Value, Units_Form, False)
+                    .Tf = MecaUnits.Unit_Len.GetValFromForm(dgvFlangData1.Rows(4).Cells(ColumnIndex).Value, Units_Form, False)
                     'Sg
-                    .Sg = ValretroUnits.Unit_Len.GetValFromForm(dgvFlangData1.Rows(21).Cells(ColumnIndex).Value, Units_Form, False)
+                    .Sg = MecaUnits.Unit_Len.GetValFromForm(dgvFlangData1.Rows(21).Cells(ColumnIndex).Value, Units_Form, False)
                     'Fw
-                    .Fw = ValretroUnits.Unit_Stress.GetValFromForm(dgvFlangData1.Rows(17).Cells(ColumnIndex).Value, Units_Form, False)
+                    .Fw = MecaUnits.Unit_Stress.GetValFromForm(dgvFlangData1.Rows(17).Cells(ColumnIndex).Value, Units_Form, False)
                     'Flange and Shell Material Fy
-                    .Fys = ValretroUnits.Unit_Stress.GetValFromForm(dgvFlangData1.Rows(15).Cells(ColumnIndex).Value, Units_Form, False)
+                    .Fys = MecaUnits.Unit_Stress.GetValFromForm(dgvFlangData1.Rows(15).Cells(ColumnIndex).Value, Units_Form, False)
                     'Flange and Shell material E
-                    .Ef = ValretroUnits.Unit_Stress.GetValFromForm(dgvFlangData1.Rows(16).Cells(ColumnIndex).Value, Units_Form, False)
+                    .Ef = MecaUnits.Unit_Stress.GetValFromForm(dgvFlangData1.Rows(16).Cells(ColumnIndex).Value, Units_Form, False)
                     'Eb is the modulus of elasticity for bolt 
-                    .Eb = ValretroUnits.Unit_Stress.GetValFromForm(dgvFlangData1.Rows(11).Cells(ColumnIndex).Value, Units_Form, False)
+                    .Eb = MecaUnits.Unit_Stress.GetValFromForm(dgvFlangData1.Rows(11).Cells(ColumnIndex).Value, Units_Form, False)
                     'Fp is the Pre-load % of allowable bolt tension
-                    .Fp = ValretroLibrary.ValretroUnits.Unit_None3.GetValFromForm(dgvFlangData1.Rows(12).Cells(ColumnIndex).Value, Units_Form, False)
+                    .Fp = MecaLibrary.MecaUnits.Unit_None3.GetValFromForm(dgvFlangData1.Rows(12).Cells(ColumnIndex).Value, Units_Form, False)
                     'Hg
-                    .Hg = ValretroUnits.Unit_Len.GetValFromForm(dgvFlangData1.Rows(19).Cells(ColumnIndex).Value, Units_Form, False)
+                    .Hg = MecaUnits.Unit_Len.GetValFromForm(dgvFlangData1.Rows(19).Cells(ColumnIndex).Value, Units_Form, False)
                 End With
 
             Else

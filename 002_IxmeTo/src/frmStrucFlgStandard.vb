@@ -1,8 +1,8 @@
 Imports System.IO
-Imports ValretroLibrary.ValretroFunctions
-Imports ValretroLibrary.ValretroUnits
-Imports ValretroLibrary
-Imports ValretroLibrary.StrucFlanges
+Imports MecaLibrary.MecaFunctions
+Imports MecaLibrary.MecaUnits
+Imports MecaLibrary
+Imports MecaLibrary.StrucFlanges
 ''' <summary>
 ''' Dialog for choosing a plate flange or a class-150 standard flange. Results come back through the
 ''' public fields and through the ByRef arguments of the LaunchForm overloads.

@@ -2,9 +2,9 @@ Option Explicit On
 Option Strict On
 Option Infer Off
 
-Imports ValretroLibrary.Module_Support
-Imports ValretroLibrary.ValretroUnits
-Imports ValretroLibrary.ValretroFunctions
+Imports MecaLibrary.Module_Support
+Imports MecaLibrary.MecaUnits
+Imports MecaLibrary.MecaFunctions
 
 Public Class frmSupport
     Private gridrowindex As Integer = 0      ' Used to store which row on the grid the user just clicked on to choose a standard support

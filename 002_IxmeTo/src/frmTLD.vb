@@ -1,5 +1,5 @@
-Imports ValretroLibrary.ValretroFunctions
-Imports ValretroLibrary.ValretroUnits
+Imports MecaLibrary.MecaFunctions
+Imports MecaLibrary.MecaUnits
 
 ''' <summary>
 ''' Dialog that edits one tuned liquid damper. Elevations are shown shifted by Elev_Adj and stored

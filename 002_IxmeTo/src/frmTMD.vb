@@ -1,5 +1,5 @@
-Imports ValretroLibrary.ValretroUnits
-Imports ValretroLibrary.ValretroFunctions
+Imports MecaLibrary.MecaUnits
+Imports MecaLibrary.MecaFunctions
 
 Public Class frmTMD
     Public Property Units_Form As String
@@ -52,21 +52,21 @@ Public Class frmTMD
                         If IsComboListValidValue(dgvTMD.Rows(0).Cells(iCol), .ModeType) = True Then
                             dgvTMD.Rows(0).Cells(iCol).Value = .ModeType
                             If .ModeType = "Yes" Then
-                                dgvTMD.Rows(1).Cells(iCol).Value = ValretroLibrary.ValretroUnits.Unit_Elev2.SendStrToForm(.Elev, Units_Form, False, True)
+                                dgvTMD.Rows(1).Cells(iCol).Value = MecaLibrary.MecaUnits.Unit_Elev2.SendStrToForm(.Elev, Units_Form, False, True)
                             Else
-                                dgvTMD.Rows(1).Cells(iCol).Value = ValretroLibrary.ValretroUnits.Unit_Elev2.SendStrToForm(0, Units_Form, False, False)
+                                dgvTMD.Rows(1).Cells(iCol).Value = MecaLibrary.MecaUnits.Unit_Elev2.SendStrToForm(0, Units_Form, False, False)
                             End If
                         Else
                             dgvTMD.Rows(0).Cells(iCol).Value = "No"
-                            dgvTMD.Rows(1).Cells(iCol).Value = ValretroLibrary.ValretroUnits.Unit_Elev2.SendStrToForm(0, Units_Form, False, False)
+                            dgvTMD.Rows(1).Cells(iCol).Value = MecaLibrary.MecaUnits.Unit_Elev2.SendStrToForm(0, Units_Form, False, False)
                         End If
 
-                        dgvTMD.Rows(2).Cells(iCol).Value = ValretroLibrary.ValretroUnits.Unit_Len_Big.SendStrToForm(.Pend_Length, Units_Form, False, False)
-                        dgvTMD.Rows(3).Cells(iCol).Value = ValretroLibrary.ValretroUnits.Unit_Len_Big.SendStrToForm(.Mass_OD, Units_Form, False, False)
-                        dgvTMD.Rows(4).Cells(iCol).Value = ValretroLibrary.ValretroUnits.Unit_Len_Big.SendStrToForm(.Mass_Ht, Units_Form, False, False)
-                        dgvTMD.Rows(5).Cells(iCol).Value = ValretroLibrary.ValretroUnits.Unit_Wt.SendStrToForm(.Wt, Units_Form, False, False)
-                        dgvTMD.Rows(6).Cells(iCol).Value = ValretroLibrary.ValretroUnits.Unit_None3.SendStrToForm(.Structural_Damping, Units_Form, False, False)
-                        dgvTMD.Rows(7).Cells(iCol).Value = ValretroLibrary.ValretroUnits.Unit_UniForce_lb_ft.SendStrToForm(.Effective_Spring_Stiffness, Units_Form, False, False)
+                        dgvTMD.Rows(2).Cells(iCol).Value = MecaLibrary.MecaUnits.Unit_Len_Big.SendStrToForm(.Pend_Length, Units_Form, False, False)
+                        dgvTMD.Rows(3).Cells(iCol).Value = MecaLibrary.MecaUnits.Unit_Len_Big.SendStrToForm(.Mass_OD, Units_Form, False, False)
+                        dgvTMD.Rows(4).Cells(iCol).Value = MecaLibrary.MecaUnits.Unit_Len_Big.SendStrToForm(.Mass_Ht, Units_Form, False, False)
+                        dgvTMD.Rows(5).Cells(iCol).Value = MecaLibrary.MecaUnits.Unit_Wt.SendStrToForm(.Wt, Units_Form, False, False)
+                        dgvTMD.Rows(6).Cells(iCol).Value = MecaLibrary.MecaUnits.Unit_None3.SendStrToForm(.Structural_Damping, Units_Form, False, False)
+                        dgvTMD.Rows(7).Cells(iCol).Value = MecaLibrary.MecaUnits.Unit_UniForce_lb_ft.SendStrToForm(.Effective_Spring_Stiffness, Units_Form, False, False)
                     End With
                 Else
                     AddNewMode()

@@ -1,5 +1,5 @@
-Imports ValretroLibrary.ValretroUnits
-Imports ValretroLibrary.ValretroFunctions
+Imports MecaLibrary.MecaUnits
+Imports MecaLibrary.MecaFunctions
 
 ''' <summary>
 ''' Edits a clsVerStiff_Collection. Elevations are stored relative to the section and shown in the

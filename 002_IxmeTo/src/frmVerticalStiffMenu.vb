@@ -1,6 +1,6 @@
-Imports ValretroLibrary
-Imports ValretroLibrary.ValretroGeneral
-Imports ValretroLibrary.ValretroUnits
+Imports MecaLibrary
+Imports MecaLibrary.MecaGeneral
+Imports MecaLibrary.MecaUnits
 Imports IxmeTo.VerStiff_Module
 Imports IxmeTo.Tracker_Module
 ''' <summary>

@@ -1,9 +1,9 @@
-Imports ValretroLibrary
-Imports ValretroLibrary.Valretro_StrucShapes
-Imports ValretroLibrary.ValretroUnits
-Imports ValretroLibrary.ValretroFunctions
-Imports ValretroLibrary.Module_Eyeshot
-Imports ValretroLibrary.Module_Rectangle
+Imports MecaLibrary
+Imports MecaLibrary.Meca_StrucShapes
+Imports MecaLibrary.MecaUnits
+Imports MecaLibrary.MecaFunctions
+Imports MecaLibrary.Module_Eyeshot
+Imports MecaLibrary.Module_Rectangle
 Imports System.Math
 
 
@@ -33,7 +33,7 @@ Public Class frmVerticalStiffSelection
     Public FormSpacing As New frmAutoSpacing
     Private dsXML As Data.DataSet
     Private dtMaterial As Data.DataTable
-    Private StrucShapes As New Valretro_StrucShapes.clsShapes
+    Private StrucShapes As New Meca_StrucShapes.clsShapes
 
     Private ElevAdj As Double
 
@@ -175,7 +175,7 @@ Public Class frmVerticalStiffSelection
             Size = cbSize.Text
             Config = cbConfig.Text
 
-            Dim StiffRing As New ValretroLibrary.Stiffening_Rings.clsRiserStiffeningRing
+            Dim StiffRing As New MecaLibrary.Stiffening_Rings.clsRiserStiffeningRing
 
             '****************************
             '*      Country
@@ -308,7 +308,7 @@ Public Class frmVerticalStiffSelection
 
             Size = cbSize.Text
 
-            Dim DataVals As Valretro_StrucShapes.clsStrucShape
+            Dim DataVals As Meca_StrucShapes.clsStrucShape
 
             ' D and Bf from this lookup decide below whether an angle is equal or unequal.
             DataVals = StrucShapes.StrucShape(Country, Size, 0, 0)
@@ -636,7 +636,7 @@ Public Class frmVerticalStiffSelection
             Me.Close()
 
         Catch ex As Exception
-            ValretroLibrary.frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroLibrary.Module_Main.ValretroProjectName, Me)
+            IxmeTo.frmCustomMessage.ShowCustomMessage(ex, ex.Message, IxmeTo.Module_Main.ValretroProjectName, Me)
         End Try
 
     End Sub
@@ -715,7 +715,7 @@ Public Class frmVerticalStiffSelection
             End If
 
         Catch ex As Exception
-            ValretroLibrary.frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroLibrary.Module_Main.ValretroProjectName, Me)
+            IxmeTo.frmCustomMessage.ShowCustomMessage(ex, ex.Message, IxmeTo.Module_Main.ValretroProjectName, Me)
         End Try
 
 
@@ -765,7 +765,7 @@ Public Class frmVerticalStiffSelection
             End If
 
         Catch ex As Exception
-            ValretroLibrary.frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroLibrary.Module_Main.ValretroProjectName, Me)
+            IxmeTo.frmCustomMessage.ShowCustomMessage(ex, ex.Message, IxmeTo.Module_Main.ValretroProjectName, Me)
         End Try
 
     End Sub
@@ -779,7 +779,7 @@ Public Class frmVerticalStiffSelection
             If UpdFormate Then UpdFormate_Form()
 
         Catch ex As Exception
-            ValretroLibrary.frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroLibrary.Module_Main.ValretroProjectName, Me)
+            IxmeTo.frmCustomMessage.ShowCustomMessage(ex, ex.Message, IxmeTo.Module_Main.ValretroProjectName, Me)
         End Try
 
     End Sub
@@ -790,7 +790,7 @@ Public Class frmVerticalStiffSelection
             If UpdFormate Then UpdFormate_Form()
 
         Catch ex As Exception
-            ValretroLibrary.frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroLibrary.Module_Main.ValretroProjectName, Me)
+            IxmeTo.frmCustomMessage.ShowCustomMessage(ex, ex.Message, IxmeTo.Module_Main.ValretroProjectName, Me)
         End Try
 
     End Sub
@@ -801,7 +801,7 @@ Public Class frmVerticalStiffSelection
             If UpdFormate Then UpdFormate_Form()
 
         Catch ex As Exception
-            ValretroLibrary.frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroLibrary.Module_Main.ValretroProjectName, Me)
+            IxmeTo.frmCustomMessage.ShowCustomMessage(ex, ex.Message, IxmeTo.Module_Main.ValretroProjectName, Me)
         End Try
 
     End Sub
@@ -812,7 +812,7 @@ Public Class frmVerticalStiffSelection
             If UpdFormate Then UpdFormate_Form()
 
         Catch ex As Exception
-            ValretroLibrary.frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroLibrary.Module_Main.ValretroProjectName, Me)
+            IxmeTo.frmCustomMessage.ShowCustomMessage(ex, ex.Message, IxmeTo.Module_Main.ValretroProjectName, Me)
         End Try
 
     End Sub
@@ -824,7 +824,7 @@ Public Class frmVerticalStiffSelection
             If UpdFormate Then UpdFormate_Form()
 
         Catch ex As Exception
-            ValretroLibrary.frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroLibrary.Module_Main.ValretroProjectName, Me)
+            IxmeTo.frmCustomMessage.ShowCustomMessage(ex, ex.Message, IxmeTo.Module_Main.ValretroProjectName, Me)
         End Try
 
     End Sub
@@ -840,7 +840,7 @@ Public Class frmVerticalStiffSelection
             If UpdFormate Then UpdFormate_Form()
 
         Catch ex As Exception
-            ValretroLibrary.frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroLibrary.Module_Main.ValretroProjectName, Me)
+            IxmeTo.frmCustomMessage.ShowCustomMessage(ex, ex.Message, IxmeTo.Module_Main.ValretroProjectName, Me)
         End Try
 
     End Sub
@@ -1028,7 +1028,7 @@ Public Class frmVerticalStiffSelection
             Draw_Stiffener(RectCol, Dim_Col)
 
         Catch ex As Exception
-            ValretroLibrary.frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroLibrary.Module_Main.ValretroProjectName, Me)
+            IxmeTo.frmCustomMessage.ShowCustomMessage(ex, ex.Message, IxmeTo.Module_Main.ValretroProjectName, Me)
         End Try
 
     End Sub
@@ -1098,7 +1098,7 @@ Public Class frmVerticalStiffSelection
             PictureBox1.Visible = False
 
         Catch ex As Exception
-            ValretroLibrary.frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroLibrary.Module_Main.ValretroProjectName, Me)
+            IxmeTo.frmCustomMessage.ShowCustomMessage(ex, ex.Message, IxmeTo.Module_Main.ValretroProjectName, Me)
         End Try
 
 
@@ -1160,7 +1160,7 @@ Public Class frmVerticalStiffSelection
             End If
 
         Catch ex As Exception
-            ValretroLibrary.frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroLibrary.Module_Main.ValretroProjectName, Me)
+            IxmeTo.frmCustomMessage.ShowCustomMessage(ex, ex.Message, IxmeTo.Module_Main.ValretroProjectName, Me)
         End Try
 
     End Sub
@@ -1174,7 +1174,7 @@ Public Class frmVerticalStiffSelection
             End If
 
         Catch ex As Exception
-            ValretroLibrary.frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroLibrary.Module_Main.ValretroProjectName, Me)
+            IxmeTo.frmCustomMessage.ShowCustomMessage(ex, ex.Message, IxmeTo.Module_Main.ValretroProjectName, Me)
         End Try
 
     End Sub
@@ -1191,7 +1191,7 @@ Public Class frmVerticalStiffSelection
             End If
 
         Catch ex As Exception
-            ValretroLibrary.frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroLibrary.Module_Main.ValretroProjectName, Me)
+            IxmeTo.frmCustomMessage.ShowCustomMessage(ex, ex.Message, IxmeTo.Module_Main.ValretroProjectName, Me)
         End Try
 
     End Sub
@@ -1236,7 +1236,7 @@ Public Class frmVerticalStiffSelection
             AddContextMenu()
 
         Catch ex As Exception
-            ValretroLibrary.frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroLibrary.Module_Main.ValretroProjectName, Me)
+            IxmeTo.frmCustomMessage.ShowCustomMessage(ex, ex.Message, IxmeTo.Module_Main.ValretroProjectName, Me)
         End Try
 
 
@@ -1317,7 +1317,7 @@ Public Class frmVerticalStiffSelection
             End If
 
         Catch ex As Exception
-            ValretroLibrary.frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroLibrary.Module_Main.ValretroProjectName, Me)
+            IxmeTo.frmCustomMessage.ShowCustomMessage(ex, ex.Message, IxmeTo.Module_Main.ValretroProjectName, Me)
         End Try
 
     End Sub
@@ -1335,7 +1335,7 @@ Public Class frmVerticalStiffSelection
             objFrmMaterial.ShowDialog()
 
         Catch ex As Exception
-            ValretroLibrary.frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroLibrary.Module_Main.ValretroProjectName, Me)
+            IxmeTo.frmCustomMessage.ShowCustomMessage(ex, ex.Message, IxmeTo.Module_Main.ValretroProjectName, Me)
         End Try
 
     End Sub

@@ -1,6 +1,6 @@
-Imports ValretroLibrary.Module_Messages
-Imports ValretroLibrary.Module_CreateAnalPDF
-Imports ValretroLibrary.Module_CreateDesignPDF
+Imports MecaLibrary.Module_Messages
+Imports MecaLibrary.Module_CreateAnalPDF
+Imports MecaLibrary.Module_CreateDesignPDF
 ''' <summary>
 ''' Looks up a chart factor from the embedded dataset picked in cmbXml and shows it with the
 ''' coefficients a to j.
@@ -101,7 +101,7 @@ Public Class frmWRC
         If txtBeta.Text = "" Then
             txtBeta.Text = 0
         End If
-        Dim _clsWrc As New ValretroLibrary.Module_WRC107.clsWRC537
+        Dim _clsWrc As New MecaLibrary.Module_WRC107.clsWRC537
         ' The coefficients below are read from this same instance, and only after Calc_Y has run
         ' on it.
         txtResult.Text = _clsWrc.Calc_Y(xmlString, Convert.ToDouble(txtGamma.Text), Convert.ToDouble(txtBeta.Text))

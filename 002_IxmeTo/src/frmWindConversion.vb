@@ -1,12 +1,12 @@
 Public Class frmWindConversion
-    Public Wind_From As New ValretroLibrary.Valretro_WindConversion.clsWindConversion
-    Public Wind_To As New ValretroLibrary.Valretro_WindConversion.clsWindConversion
+    Public Wind_From As New MecaLibrary.Meca_WindConversion.clsWindConversion
+    Public Wind_To As New MecaLibrary.Meca_WindConversion.clsWindConversion
     ''' <summary>
     ''' While False, Convert does nothing, so the chain of TextChanged events raised by filling
     ''' several boxes in code does not convert with half-updated inputs.
     ''' </summary>
     Public Convert_Values As Boolean = False
-    Public Wind_Col As New ValretroLibrary.Valretro_WindConversion.clsWindConversion_Collection
+    Public Wind_Col As New MecaLibrary.Meca_WindConversion.clsWindConversion_Collection
 
 
     Private Sub frmWindConvert_Load(sender As Object, e As EventArgs) Handles MyBase.Load

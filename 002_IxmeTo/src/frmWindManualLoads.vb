@@ -1,4 +1,4 @@
-Imports ValretroLibrary
+Imports MecaLibrary
 Imports IxmeTo.Wind_Manual
 Imports Tracker_Module
 

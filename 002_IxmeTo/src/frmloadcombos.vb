@@ -1,5 +1,5 @@
-Imports ValretroLibrary
-Imports ValretroLibrary.Valretro_Loading
+Imports MecaLibrary
+Imports MecaLibrary.Meca_Loading
 
 ''' <summary>
 ''' Form to input Load Combinations
@@ -407,7 +407,7 @@ Public Class frmLoadCombos
                 ' instead.
                 If Form_LoadCombos.Description IsNot Nothing Then
                     PopupForm = New frmInfo
-                    PopupForm.LaunchForm(ValretroFunctions.Arraylist_to_String(Form_LoadCombos.Description))
+                    PopupForm.LaunchForm(MecaFunctions.Arraylist_to_String(Form_LoadCombos.Description))
                 Else
                     PopupForm = New frmInfo
                     PopupForm.LaunchForm("There is no description for this set of load combinations.")

@@ -5,18 +5,18 @@ Imports System.Runtime.InteropServices
 Imports System.ComponentModel
 Imports IxmeTo
 Imports Bluebit.MatrixLibrary
-Imports ValretroLibrary
-Imports ValretroLibrary.Valretro_FEA
-Imports ValretroLibrary.Valretro_FEA.clsNode
-Imports ValretroLibrary.Valretro_FEA.clsNode_Collection
-Imports ValretroLibrary.Valretro_FEA.clsContstraint_Collection
-Imports ValretroLibrary.Valretro_Loading
-Imports ValretroLibrary.Valretro_Loading.clsLoadPrimary_Collection
-Imports ValretroLibrary.ValretroOutput
-Imports ValretroLibrary.ValretroFunctions
-Imports ValretroLibrary.Valretro_RisFEA
-Imports ValretroLibrary.ValretroUnits
-Imports ValretroLibrary.MembJointLoads
+Imports MecaLibrary
+Imports MecaLibrary.Meca_FEA
+Imports MecaLibrary.Meca_FEA.clsNode
+Imports MecaLibrary.Meca_FEA.clsNode_Collection
+Imports MecaLibrary.Meca_FEA.clsContstraint_Collection
+Imports MecaLibrary.Meca_Loading
+Imports MecaLibrary.Meca_Loading.clsLoadPrimary_Collection
+Imports MecaLibrary.MecaOutput
+Imports MecaLibrary.MecaFunctions
+Imports MecaLibrary.Meca_RisFEA
+Imports MecaLibrary.MecaUnits
+Imports MecaLibrary.MembJointLoads
 
 Namespace BribeLor
 Partial Public Module Riser
@@ -29,12 +29,12 @@ Partial Public Module Riser
         ''' case, and adds its nodal load vectors to Loads. It returns the EURO load column as a
         ''' matrix, or Nothing or an empty matrix otherwise.
         ''' </summary>
-        Public Function Load_Vortex(ByVal FEA_Collection As ValretroLibrary.Valretro_RisFEA.clsRisFEA_Collection,
-                                    ByRef DynMode_Vortex As ValretroLibrary.Valretro_FEA.clsDynMode,
+        Public Function Load_Vortex(ByVal FEA_Collection As MecaLibrary.Meca_RisFEA.clsRisFEA_Collection,
+                                    ByRef DynMode_Vortex As MecaLibrary.Meca_FEA.clsDynMode,
                                     ByRef Loads As clsLoadPrimary_Collection,
                                     ByVal Units As String,
-                                    ByRef TOC As ValretroLibrary.ValretroOutput.clsTOC_Collection,
-                                    ByRef Output As ValretroLibrary.ValretroOutput.clsOutput_Collection,
+                                    ByRef TOC As MecaLibrary.MecaOutput.clsTOC_Collection,
+                                    ByRef Output As MecaLibrary.MecaOutput.clsOutput_Collection,
                                     Optional ByVal Damp_Pad_Est As Boolean = False) As Matrix
             ' F_Downstream starts as an empty matrix, and only the EURO branch fills it. STS14,
             ' CICIND10, NORSOK, the Device_List(0) path and ISO (when an FEA collection is given)

@@ -3,7 +3,7 @@ Option Explicit On
 
 Imports AppState
 Imports ErrorLogging
-Imports ValretroLibrary.ValretroFunctions
+Imports MecaLibrary.MecaFunctions
 
 Namespace BribeLor
 Public Module Calcs

@@ -16,9 +16,9 @@ Public Module Classes_FileMgmt
             Dim DefaultOffset As Double = 0
             Dim DefaultGuyElev As Double = 0
             '**************************
-            Dim M_GuyLug As New ValretroLibrary.Valretro_GuyLug.clsGuyLugDetail_Collection
-            Dim M_LoadCombos As New ValretroLibrary.Valretro_Loading.clsLoadCombo_Collection
-            Dim M_GuyHardware As New ValretroLibrary.Module_Guys.clsGuyHardware
+            Dim M_GuyLug As New MecaLibrary.Meca_GuyLug.clsGuyLugDetail_Collection
+            Dim M_LoadCombos As New MecaLibrary.Meca_Loading.clsLoadCombo_Collection
+            Dim M_GuyHardware As New MecaLibrary.Module_Guys.clsGuyHardware
             Dim _FileID As Integer = FreeFile()
 
             ' An empty name or the reserved name from the string table returns before anything is
@@ -61,7 +61,7 @@ Public Module Classes_FileMgmt
             '-----------------------------------------------------------
             R.Damp_Criteria.FileIO_v5295(filename, VersionNumber)
             Risers.Codes.FileIO_v5295(filename, VersionNumber)
-            Dim X As New ValretroLibrary.Valretro_RefElevs.clsRefElevs
+            Dim X As New MecaLibrary.Meca_RefElevs.clsRefElevs
             X.FileIO_v5295(filename, VersionNumber)
             Risers.RefElevs = X.Clone
             ' R is added only once every read has returned. If one throws, R is dropped, but calls

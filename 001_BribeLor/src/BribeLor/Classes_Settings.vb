@@ -54,7 +54,7 @@ Module Classes_Settings
         ''' The Element_Size default of 10 matches the fallback applied by the getter.
         ''' </summary>
         Public Sub New()
-            Units_Form = ValretroLibrary.FormatUnits()
+            Units_Form = MecaLibrary.FormatUnits()
             Element_Size = 10
             Install_Temp = 70
             Max_SR = 1
@@ -103,7 +103,7 @@ Module Classes_Settings
                 Seek(ifile, 1)
                 'go to Settings
                 loadifile = ifile
-                keywordstring = ValretroLibrary.FormatXFile10 & "SETTINGS"
+                keywordstring = MecaLibrary.FormatXFile10 & "SETTINGS"
                 ' keyword comes back as 99 only when the end of file is reached without a match.
                 ' On a match the file is left just after the header line.
                 findkeyword(loadifile, keywordstring, keyword)
@@ -171,10 +171,10 @@ Module Classes_Settings
                         Nonlinear = False
                     End If
                     input8 = UCase(input8)
-                    If input8 <> ValretroLibrary.FormatUnits() And input8 <> "DEFAULT_FORMAT" And input8 <> FormatUnits() And input8 <> FormatUnits() And input8 <> FormatUnits() And input8 <> FormatUnits() And input8 <> FormatUnits() And input8 <> FormatUnits() Then
-                        input8 = ValretroLibrary.FormatUnits()
+                    If input8 <> MecaLibrary.FormatUnits() And input8 <> "DEFAULT_FORMAT" And input8 <> FormatUnits() And input8 <> FormatUnits() And input8 <> FormatUnits() And input8 <> FormatUnits() And input8 <> FormatUnits() And input8 <> FormatUnits() Then
+                        input8 = MecaLibrary.FormatUnits()
                     End If
-                    If input8 = ValretroLibrary.FormatUnits() Then
+                    If input8 = MecaLibrary.FormatUnits() Then
                         input8 = FormatUnits()
                     End If
 
@@ -207,7 +207,7 @@ Module Classes_Settings
 
                 Do
                     sLine = LineInput(index)
-                    strSWork = ValretroLibrary.ValretroFileIO.StripQuotesEnds(sLine)
+                    strSWork = MecaLibrary.MecaFileIO.StripQuotesEnds(sLine)
                     strSFirst = Left(LTrim(strSWork), 1)
                     ' A line counts as a header only if its first non-blank character is still a
                     ' quote after the end quotes are stripped. That quote is then dropped before
@@ -259,19 +259,19 @@ Module Classes_Settings
         Public Sub FileIO(ByVal objSR As System.IO.StreamReader, ByVal objSW As System.IO.StreamWriter, ByVal ReadOrWrite As String)
             Try
                 'read write
-                ValretroLibrary.ValretroFileIO.LineIO(objSR, objSW, ReadOrWrite, "Element Size", Element_Size, 10)
+                MecaLibrary.MecaFileIO.LineIO(objSR, objSW, ReadOrWrite, "Element Size", Element_Size, 10)
                 'read write
-                ValretroLibrary.ValretroFileIO.LineIO(objSR, objSW, ReadOrWrite, "INSTALL TEMP", Install_Temp, 70)
+                MecaLibrary.MecaFileIO.LineIO(objSR, objSW, ReadOrWrite, "INSTALL TEMP", Install_Temp, 70)
                 'read write
-                ValretroLibrary.ValretroFileIO.LineIO(objSR, objSW, ReadOrWrite, "Max SR", Max_SR, 1)
+                MecaLibrary.MecaFileIO.LineIO(objSR, objSW, ReadOrWrite, "Max SR", Max_SR, 1)
                 'read write
-                ValretroLibrary.ValretroFileIO.LineIO(objSR, objSW, ReadOrWrite, "Direction Angle", Dir_Angle, 0)
+                MecaLibrary.MecaFileIO.LineIO(objSR, objSW, ReadOrWrite, "Direction Angle", Dir_Angle, 0)
                 'read write
-                ValretroLibrary.ValretroFileIO.LineIO(objSR, objSW, ReadOrWrite, "Perform Nonlinear Analysis", Nonlinear, False)
+                MecaLibrary.MecaFileIO.LineIO(objSR, objSW, ReadOrWrite, "Perform Nonlinear Analysis", Nonlinear, False)
                 'read write
-                ValretroLibrary.ValretroFileIO.LineIO(objSR, objSW, ReadOrWrite, "Create STAAD.Pro Files", StaadPro, False)
+                MecaLibrary.MecaFileIO.LineIO(objSR, objSW, ReadOrWrite, "Create STAAD.Pro Files", StaadPro, False)
                 'read write
-                ValretroLibrary.ValretroFileIO.LineIO(objSR, objSW, ReadOrWrite, "LoadSteps", LoadSteps, 10)
+                MecaLibrary.MecaFileIO.LineIO(objSR, objSW, ReadOrWrite, "LoadSteps", LoadSteps, 10)
             Catch ex As Exception
                 Throw ex
             End Try

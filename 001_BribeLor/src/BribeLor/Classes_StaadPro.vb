@@ -21,7 +21,7 @@ Public Module Classes_StaadPro
     ''' pretension. When errors are ignored, the error is logged, autosave is switched off and
     ''' whatever was built so far is returned.
     ''' </summary>
-    Public Function StaadPro_Geometry(ByVal FEA As Meca_RisFEA.RisFea, ByVal Codes As Module_Codes.clsCodes, ByVal Units As String) As MecaOutput.clsOutput_Collection
+    Public Function StaadPro_Geometry(ByVal FEA As Meca_RisFEA.clsRisFEA, ByVal Codes As Module_Codes.clsCodes, ByVal Units As String) As MecaOutput.clsOutput_Collection
 
         StaadPro_Geometry = New MecaOutput.clsOutput_Collection
 
@@ -29,7 +29,7 @@ Public Module Classes_StaadPro
 
             Dim Joints As Meca_FEA.clsJoint_Collection = FEA.Joints
             Dim Members As Meca_FEA.clsMemb_Collection = FEA.Members
-            Dim GuySys As Module_Guys.GuySystem = FEA.GuySys
+            Dim GuySys As Module_Guys.clsGuySys = FEA.GuySys
             Dim JointRestraints As Meca_FEA.clsJointRestraint_Collection = FEA.Restraints
 
             '///////////////////////////////////////////////////
@@ -282,7 +282,7 @@ Public Module Classes_StaadPro
     ''' zero or less omits the LOAD header, so the lines join the case already open. Sign sets the
     ''' load direction, for example -1 to reverse it. Corroded selects the corroded inner diameter.
     ''' </summary>
-    Public Function StaadPro_DeadLoad(FEA As Meca_RisFEA.RisFea,
+    Public Function StaadPro_DeadLoad(FEA As Meca_RisFEA.clsRisFEA,
                                       ByVal Load_Case_Num As Integer,
                                       ByVal Load_Case_Desc As String,
                                       ByVal Dead_Dir As String,
@@ -510,7 +510,7 @@ Public Module Classes_StaadPro
                 sb.AddLine("LOAD " & (i + 1).ToString & " " & PrimeLoad.Desc_Long, Nothing, HorizontalAlignment.Left, 12, FontStyle.Regular)
 
                 'Initialize FEA Solution Matrix for each Load Case
-                Dim FEA_Single_LoadCase As New Meca_RisFEA.RisFea
+                Dim FEA_Single_LoadCase As New Meca_RisFEA.clsRisFEA
 
                 sb.AddLine("JOINT LOAD", Nothing, HorizontalAlignment.Left, 12, FontStyle.Regular)
                 sb.AddLine("*", Nothing, HorizontalAlignment.Left, 12, FontStyle.Regular)

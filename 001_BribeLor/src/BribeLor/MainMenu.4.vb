@@ -1,5 +1,5 @@
 Imports AppState
-Imports ValretroLibrary
+Imports MecaLibrary
 Imports IxmeTo
 Imports IxmeTo.frmCustomMessage
 
@@ -11,7 +11,7 @@ Partial Public Class Mainmenu
     ''' Holds the table of contents from the most recent lift/transportation analysis. It is set
     ''' only after BBLiftAnalysis returns.
     ''' </summary>
-    Private TEnxpoyRCl As ValretroLibrary.ValretroOutput.clsTOC_Collection
+    Private TEnxpoyRCl As MecaLibrary.MecaOutput.clsTOC_Collection
 
     Private Sub RunProgressAnalysis()
 
@@ -69,7 +69,7 @@ Partial Public Class Mainmenu
         'This forces the program to load the last analysis output.  This is needed when a project was saved and reopened
         'that had analysis errors.  That project can now be viewed here and not by the analysis menu.
         On Error GoTo not_object
-        Dim tableOfContents As New ValretroLibrary.ValretroOutput.clsTOC_Collection
+        Dim tableOfContents As New MecaLibrary.MecaOutput.clsTOC_Collection
         Dim readingsOut As New frmAnalOutput
 
         If Not objAnalOut Is Nothing Then
@@ -119,8 +119,8 @@ not_object:
                 GlobalState.ProgressForm.Clear()
                 GlobalState.ProgressForm.Show()
 
-                Dim tableOfContents As New ValretroLibrary.ValretroOutput.clsTOC_Collection
-                Dim NewLast_Out As ValretroLibrary.ValretroOutput.clsOutput_Collection = Risers.BBLiftAnalysis(tableOfContents)
+                Dim tableOfContents As New MecaLibrary.MecaOutput.clsTOC_Collection
+                Dim NewLast_Out As MecaLibrary.MecaOutput.clsOutput_Collection = Risers.BBLiftAnalysis(tableOfContents)
                 Last_Out = NewLast_Out
                 ' The table of contents is kept on the form after the local variable goes out of
                 ' scope.
@@ -258,19 +258,19 @@ not_object:
 
 
             Dim frmsettings As New frmGuyLugMain
-            Dim GuyLug As New ValretroLibrary.Valretro_GuyLug.clsGuyLugDetail_Collection
+            Dim GuyLug As New MecaLibrary.Meca_GuyLug.clsGuyLugDetail_Collection
             Dim i As Integer
             ' Lugs are gathered in GuySets order so the dialog edits them as one list. With no guy
             ' sets, an empty collection is passed.
             For i = 0 To CurrentRiser.Guys.GuySets.Count - 1
-                Dim GuySet As ValretroLibrary.Module_Guys.clsGuySet
+                Dim GuySet As MecaLibrary.Module_Guys.clsGuySet
                 GuySet = CurrentRiser.Guys.GuySets.Item(i)
                 GuyLug.Add(GuySet.GuyLug)
             Next i
             frmsettings.LaunchForm(GuyLug, CurrentRiser.Stack_Ht, 0, Risers.RefElevs.Elev_Adj, Units, False)
             If Not frmsettings.Cancel Then
                 For i = 0 To CurrentRiser.Guys.GuySets.Count - 1
-                    Dim GuySet As ValretroLibrary.Module_Guys.clsGuySet
+                    Dim GuySet As MecaLibrary.Module_Guys.clsGuySet
                     GuySet = CurrentRiser.Guys.GuySets.Item(i)
                     ' Lugs are written back by the same index, so the dialog must keep the lug
                     ' count and order unchanged.
@@ -367,7 +367,7 @@ not_object:
             If CurrentRiser.Codes.Stress = "ASCE 10-97" Then
                 ' This check runs only when the stress code is exactly "ASCE 10-97". It runs
                 ' whether or not the dialog was cancelled, and Exit For limits it to one message.
-                For Each Flg As ValretroLibrary.StrucFlanges.clsStrucFlange In CurrentRiser.StrucFlanges
+                For Each Flg As MecaLibrary.StrucFlanges.clsStrucFlange In CurrentRiser.StrucFlanges
                     Dim dAngle
                     dAngle = Flg.Dbc * Math.PI / Flg.Nbolt
                     ' This value is the bolt circle circumference divided by the bolt count. For

@@ -1,5 +1,5 @@
-Imports ValretroLibrary
-Imports ValretroLibrary.Utilities
+Imports MecaLibrary
+Imports MecaLibrary.Utilities
 Imports devDept.Eyeshot
 Imports devDept.Eyeshot.Entities
 Imports devDept.Geometry
@@ -23,9 +23,9 @@ Partial Public Class Mainmenu
 
     Sub PrnDwg_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles PrnGWDwg.Click
         Try
-            Dim CollOpt As New Valretro_FEA.clsConfig_Collection
+            Dim CollOpt As New Meca_FEA.clsConfig_Collection
             CollOpt.Add(False, False, 0, 90, "Reference Upwind")
-            Dim FEA As Valretro_RisFEA.RisFea = Risers.FEA_Setup(CollOpt(0), False, False, 1, 1, Nothing)
+            Dim FEA As Meca_RisFEA.clsRisFEA = Risers.FEA_Setup(CollOpt(0), False, False, 1, 1, Nothing)
             Dim PrintGuyHardware As New PrintGuyHardware.clsPrintGuyHardware
             ' Only the first riser's guy wires are printed, using the current unit set.
             PrintGuyHardware.PrintGuyWireHardware(Risers(0).Guys, Units)
@@ -131,30 +131,30 @@ Partial Public Class Mainmenu
 
         'need to check is risen is sequenced???? Should be done automatically
             Dim frmLoadCombos As New frmLoadCombos()
-            Dim loadcom As New Valretro_Loading.clsLoadCombo_Collection()
+            Dim loadcom As New Meca_Loading.clsLoadCombo_Collection()
 
         'Perform the applied loads with ice/wind at 0 degrees reference upwind
-            Dim Confg As New Valretro_FEA.clsConfig()
+            Dim Confg As New Meca_FEA.clsConfig()
             Confg.SetAll(True, True, 0, 90, "Reference Upwind")
             ' Every riser is sequenced before FEA_Setup builds the model that the primary loads
             ' are taken from.
             For Each R As Riser.clsRiser In Risers
                 R.SequenceAll(True, True, True, False)
             Next
-            Dim FEA As Valretro_RisFEA.RisFea = Risers.FEA_Setup(Confg, False, False, 1, 1, Nothing)
+            Dim FEA As Meca_RisFEA.clsRisFEA = Risers.FEA_Setup(Confg, False, False, 1, 1, Nothing)
         'I want to run the steady state case to perform the frequencies and average temps, I still need to pass hte average response temps
-            Dim FEAC As New Valretro_RisFEA.clsRisFEA_Collection
+            Dim FEAC As New Meca_RisFEA.clsRisFEA_Collection
             ' The same single analysis serves as the one-entry case collection that Loads_Primary
             ' expects.
             FEAC.Add(FEA)
 
-            Dim TrimMode As New Valretro_FEA.clsDynMode    'hard coded , this is the index of the strength gen case
+            Dim TrimMode As New Meca_FEA.clsDynMode    'hard coded , this is the index of the strength gen case
             ' DynModes(0) is the first mode of the analysis; an analysis with no modes throws here
             ' and the handler only shows the message.
-            Dim WindMode As Valretro_FEA.clsDynMode = FEA.DynModes(0)
+            Dim WindMode As Meca_FEA.clsDynMode = FEA.DynModes(0)
 
         ' just need to pass normal loads, neglect secondary loads
-            Dim LPC As Valretro_Loading.clsLoadPrimary_Collection =
+            Dim LPC As Meca_Loading.clsLoadPrimary_Collection =
             Risers.Loads_Primary(FEA, FEA, FEAC, Nothing, Nothing, Nothing, Nothing, False)
 
             ' Automatic combinations are rebuilt each time from the guyed, hot, damping and

@@ -16,7 +16,7 @@ Imports Riser_Supports
 Imports Model_Builder
 Imports WRC107
 Imports IxmeTo.Module_Main
-Imports ValretroLibrary
+Imports MecaLibrary
 Imports AppState
 
 Namespace BribeLor
@@ -492,7 +492,7 @@ Partial Public Class Mainmenu
         Dim AnalysisOut As IxmeTo.frmAnalOutput
 
         Dim DP_Est As IxmeTo.Module_Damping.clsDampPadValretro
-        Dim ValretroOut As ValretroLibrary.ValretroOutput.clsOutput_Collection
+        Dim ValretroOut As MecaLibrary.MecaOutput.clsOutput_Collection
 
         AnalysisOut = New IxmeTo.frmAnalOutput
         DPValretro = New frmDampPadEst
@@ -521,15 +521,15 @@ Partial Public Class Mainmenu
     End Sub
 
     Public Sub TestPerFormAnalysis(ByVal fname As String)
-        Dim output As ValretroLibrary.ValretroOutput.clsOutput_Collection
-        Dim TOC As ValretroLibrary.ValretroOutput.clsTOC_Collection
+        Dim output As MecaLibrary.MecaOutput.clsOutput_Collection
+        Dim TOC As MecaLibrary.MecaOutput.clsTOC_Collection
         Dim Temp As Boolean
         Dim Thick As Boolean
         ' These flags are set before the file is loaded and checked.
         GlobalState.RevCheck = True
         GlobalState.IsAutoSave = True
         GlobalState.SampleIndex = 2
-        Call ValretroFunctions.setFileName(fname)
+        Call MecaFunctions.setFileName(fname)
         GlobalState.OutputPath = fname
         Risers.FileIO(Resources2.StringTable.GetString(3426), False, 0.0, 0.0)
         CurrentRiser = Risers(0)
@@ -560,9 +560,9 @@ Partial Public Class Mainmenu
             Thick = False
         End If
 
-        TOC = New ValretroOutput.clsTOC_Collection
+        TOC = New MecaOutput.clsTOC_Collection
 
-        output = New ValretroLibrary.ValretroOutput.clsOutput_Collection()
+        output = New MecaLibrary.MecaOutput.clsOutput_Collection()
 
         ' The thickness option takes the retirement-thickness path, and every other option runs
         ' the main analysis with Temp.

@@ -16,7 +16,7 @@ Partial Public Class Mainmenu
             Dim frm As New IxmeTo.frmAbout
             frm.LaunchForm(Resources2.StringTable.GetString(67750), Meca_Version.Ver.VerString)
         Catch ex As Exception
-            IxmeTo.frmCustomMessage.ShowCustomMessage(ex, ex.Message, IxmeTo.Module_Main.MecaProjectName, Me)
+            IxmeTo.frmCustomMessage.ShowCustomMessage(ex, ex.Message, IxmeTo.Module_Main.ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -32,7 +32,7 @@ Partial Public Class Mainmenu
                 UpdateMainMenu()
             End If
         Catch ex As Exception
-            IxmeTo.frmCustomMessage.ShowCustomMessage(ex, ex.Message, IxmeTo.Module_Main.MecaProjectName, Me)
+            IxmeTo.frmCustomMessage.ShowCustomMessage(ex, ex.Message, IxmeTo.Module_Main.ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -50,7 +50,7 @@ L0:
             MainViewport.ZoomFit()
             MainViewport.PrintPreview(New System.Drawing.Size(800, 600), False)
         Catch ex As Exception
-            IxmeTo.frmCustomMessage.ShowCustomMessage(ex, ex.Message, IxmeTo.Module_Main.MecaProjectName, Me)
+            IxmeTo.frmCustomMessage.ShowCustomMessage(ex, ex.Message, IxmeTo.Module_Main.ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -75,7 +75,7 @@ L0:
             DwgFlags.Thickness = True
             UpdateMainMenu()
         Catch ex As Exception
-            IxmeTo.frmCustomMessage.ShowCustomMessage(ex, ex.Message, IxmeTo.Module_Main.MecaProjectName, Me)
+            IxmeTo.frmCustomMessage.ShowCustomMessage(ex, ex.Message, IxmeTo.Module_Main.ValretroProjectName, Me)
         End Try
 
     End Sub
@@ -118,7 +118,7 @@ L0:
                 Close()
             End If
         Catch ex As Exception
-            IxmeTo.frmCustomMessage.ShowCustomMessage(ex, ex.Message, IxmeTo.Module_Main.MecaProjectName, Me)
+            IxmeTo.frmCustomMessage.ShowCustomMessage(ex, ex.Message, IxmeTo.Module_Main.ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -238,7 +238,7 @@ L0:
                 UpdateMainMenu()
             End If
         Catch ex As Exception
-            IxmeTo.frmCustomMessage.ShowCustomMessage(ex, ex.Message, IxmeTo.Module_Main.MecaProjectName, Me)
+            IxmeTo.frmCustomMessage.ShowCustomMessage(ex, ex.Message, IxmeTo.Module_Main.ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -361,7 +361,7 @@ L0:
                 End If
             End If
         Catch ex As Exception
-            IxmeTo.frmCustomMessage.ShowCustomMessage(ex, ex.Message, IxmeTo.Module_Main.MecaProjectName, Me)
+            IxmeTo.frmCustomMessage.ShowCustomMessage(ex, ex.Message, IxmeTo.Module_Main.ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -391,7 +391,7 @@ L0:
             ' Runs last. An exception in any step above goes to Catch, and this call is skipped.
             SecuritySoftware.ProgramExit()
         Catch ex As Exception
-            IxmeTo.frmCustomMessage.ShowCustomMessage(ex, ex.Message, IxmeTo.Module_Main.MecaProjectName, Me)
+            IxmeTo.frmCustomMessage.ShowCustomMessage(ex, ex.Message, IxmeTo.Module_Main.ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -415,7 +415,7 @@ L0:
 
 
         Catch ex As Exception
-            IxmeTo.frmCustomMessage.ShowCustomMessage(ex, ex.Message, IxmeTo.Module_Main.MecaProjectName, Me)
+            IxmeTo.frmCustomMessage.ShowCustomMessage(ex, ex.Message, IxmeTo.Module_Main.ValretroProjectName, Me)
         End Try
 
     End Sub
@@ -424,7 +424,7 @@ L0:
         Try
             System.Windows.Forms.Help.ShowHelp(Me, Resources2.StringTable.GetString(67786), HelpNavigator.AssociateIndex)
         Catch ex As Exception
-            IxmeTo.frmCustomMessage.ShowCustomMessage(ex, ex.Message, IxmeTo.Module_Main.MecaProjectName, Me)
+            IxmeTo.frmCustomMessage.ShowCustomMessage(ex, ex.Message, IxmeTo.Module_Main.ValretroProjectName, Me)
         End Try
 
     End Sub
@@ -438,7 +438,7 @@ L0:
                 UpdateMainMenu()
             End If
         Catch ex As Exception
-            IxmeTo.frmCustomMessage.ShowCustomMessage(ex, ex.Message, IxmeTo.Module_Main.MecaProjectName, Me)
+            IxmeTo.frmCustomMessage.ShowCustomMessage(ex, ex.Message, IxmeTo.Module_Main.ValretroProjectName, Me)
         End Try
     End Sub
     Public Sub PerformAnal_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles PerformAnal.Click
@@ -464,7 +464,7 @@ L0:
                 RunProgressAnalysis()
             End If
         Catch ex As Exception
-            IxmeTo.frmCustomMessage.ShowCustomMessage(ex, ex.Message, IxmeTo.Module_Main.MecaProjectName, Me)
+            IxmeTo.frmCustomMessage.ShowCustomMessage(ex, ex.Message, IxmeTo.Module_Main.ValretroProjectName, Me)
         End Try
 
     End Sub

@@ -37,7 +37,7 @@ Partial Public Class Mainmenu
 
         Catch ex As Exception
 
-            Call IxmeTo.frmCustomMessage.ShowCustomMessage(ex, ex.Message, Module_Main.MecaProjectName, Me)
+            Call IxmeTo.frmCustomMessage.ShowCustomMessage(ex, ex.Message, Module_Main.ValretroProjectName, Me)
 
         End Try
 
@@ -72,7 +72,7 @@ Partial Public Class Mainmenu
 
         Catch ex As Exception
 
-            Call IxmeTo.frmCustomMessage.ShowCustomMessage(ex, ex.Message, Module_Main.MecaProjectName, Me)
+            Call IxmeTo.frmCustomMessage.ShowCustomMessage(ex, ex.Message, Module_Main.ValretroProjectName, Me)
 
         End Try
 
@@ -97,7 +97,7 @@ Partial Public Class Mainmenu
 
         Catch ex As Exception
 
-            Call IxmeTo.frmCustomMessage.ShowCustomMessage(ex, ex.Message, Module_Main.MecaProjectName, Me)
+            Call IxmeTo.frmCustomMessage.ShowCustomMessage(ex, ex.Message, Module_Main.ValretroProjectName, Me)
 
         End Try
 
@@ -118,7 +118,7 @@ Partial Public Class Mainmenu
 
         Catch ex As Exception
 
-            Call IxmeTo.frmCustomMessage.ShowCustomMessage(ex, ex.Message, Module_Main.MecaProjectName, Me)
+            Call IxmeTo.frmCustomMessage.ShowCustomMessage(ex, ex.Message, Module_Main.ValretroProjectName, Me)
 
         End Try
 
@@ -162,7 +162,7 @@ Partial Public Class Mainmenu
 
         Catch ex As Exception
 
-            Call IxmeTo.frmCustomMessage.ShowCustomMessage(ex, ex.Message, Module_Main.MecaProjectName, Me)
+            Call IxmeTo.frmCustomMessage.ShowCustomMessage(ex, ex.Message, Module_Main.ValretroProjectName, Me)
 
         End Try
 
@@ -241,7 +241,7 @@ Partial Public Class Mainmenu
 
         Catch ex As Exception
 
-            Call IxmeTo.frmCustomMessage.ShowCustomMessage(ex, ex.Message, Module_Main.MecaProjectName, Me)
+            Call IxmeTo.frmCustomMessage.ShowCustomMessage(ex, ex.Message, Module_Main.ValretroProjectName, Me)
 
         End Try
 
@@ -275,7 +275,7 @@ Partial Public Class Mainmenu
 
         Catch ex As Exception
 
-            Call IxmeTo.frmCustomMessage.ShowCustomMessage(ex, ex.Message, Module_Main.MecaProjectName, Me)
+            Call IxmeTo.frmCustomMessage.ShowCustomMessage(ex, ex.Message, Module_Main.ValretroProjectName, Me)
 
         End Try
 
@@ -297,7 +297,7 @@ Partial Public Class Mainmenu
                 ReportReader.Close()
             End Try
         Catch ex As Exception
-            Call IxmeTo.frmCustomMessage.ShowCustomMessage(ex, ex.Message, Module_Main.MecaProjectName, Me)
+            Call IxmeTo.frmCustomMessage.ShowCustomMessage(ex, ex.Message, Module_Main.ValretroProjectName, Me)
         End Try
     End Sub
 
@@ -387,7 +387,7 @@ Partial Public Class Mainmenu
 
                     If Not AISCFatigueElevList.Contains(LowestDiamElev) Then
                         If IsShowMsg = True Then
-                            MessageBox.Show("Add lowest riser diameter to the fatigue elevation list data", Module_Main.MecaProjectName, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Warning)
+                            MessageBox.Show("Add lowest riser diameter to the fatigue elevation list data", Module_Main.ValretroProjectName, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Warning)
                         Else
                             ErrorLogger.WriteLog(Resources2.StringTable.GetString(69892), GlobalState.ExportFolder, Nothing, True)
                             GlobalState.IsAutoSave = False

@@ -1,4 +1,4 @@
-Imports ValretroLibrary.Module_Guys
+Imports MecaLibrary.Module_Guys
 Imports IxmeTo
 Imports System.Security.Cryptography
 Imports devDept.Eyeshot.Translators
@@ -488,7 +488,7 @@ Partial Public Class Mainmenu
     Public Sub UpdateMainMenuTitle()
         Try
             ' The title is the software title, followed by a separator string and the output path.
-            Me.Text = ValretroLibrary.Valretro_Version.Ver.SoftwareTitle(StringTable.GetString(152), GlobalState.IsLicensed) & StringTable.GetString(2250) & GlobalState.OutputPath
+            Me.Text = MecaLibrary.Meca_Version.Ver.SoftwareTitle(StringTable.GetString(152), GlobalState.IsLicensed) & StringTable.GetString(2250) & GlobalState.OutputPath
         Catch ex As Exception
             Throw ex
         End Try

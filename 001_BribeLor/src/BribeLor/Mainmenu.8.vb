@@ -1,5 +1,5 @@
 Imports devDept
-Imports ValretroLibrary
+Imports MecaLibrary
 Imports IxmeTo
 Imports AppState
 Imports ViewSettings
@@ -349,19 +349,19 @@ Partial Public Class Mainmenu
             ElseIf (Diam > 0.5 And Diam <= 1.0) Then
                 ' The band end values match the next band's start values, so the multipliers have
                 ' no jump at 1, 2, 4 or 10.
-                multNumElevs_minStepElev = ValretroFunctions.InterpolateFunc(4, 2, 0.5, Diam, 1.0)
-                multMinStepElev_minStepElev = ValretroFunctions.InterpolateFunc(2, 1.5, 0.5, Diam, 1.0)
+                multNumElevs_minStepElev = MecaFunctions.InterpolateFunc(4, 2, 0.5, Diam, 1.0)
+                multMinStepElev_minStepElev = MecaFunctions.InterpolateFunc(2, 1.5, 0.5, Diam, 1.0)
 
             ElseIf (Diam > 1.0 And Diam <= 2.0) Then
-                multNumElevs_minStepElev = ValretroFunctions.InterpolateFunc(2, 1.25, 1.0, Diam, 2.0)
-                multMinStepElev_minStepElev = ValretroFunctions.InterpolateFunc(1.5, 1.0, 1.0, Diam, 2.0)
+                multNumElevs_minStepElev = MecaFunctions.InterpolateFunc(2, 1.25, 1.0, Diam, 2.0)
+                multMinStepElev_minStepElev = MecaFunctions.InterpolateFunc(1.5, 1.0, 1.0, Diam, 2.0)
 
             ElseIf (Diam > 2.0 And Diam <= 4.0) Then
-                multNumElevs_minStepElev = ValretroFunctions.InterpolateFunc(1.25, 0.6, 2.0, Diam, 4.0)
-                multMinStepElev_minStepElev = ValretroFunctions.InterpolateFunc(1.0, 0.75, 2.0, Diam, 4.0)
+                multNumElevs_minStepElev = MecaFunctions.InterpolateFunc(1.25, 0.6, 2.0, Diam, 4.0)
+                multMinStepElev_minStepElev = MecaFunctions.InterpolateFunc(1.0, 0.75, 2.0, Diam, 4.0)
             ElseIf (Diam > 4.0 And Diam <= 10.0) Then
-                multNumElevs_minStepElev = ValretroFunctions.InterpolateFunc(0.6, 0.4, 4.0, Diam, 10.0)
-                multMinStepElev_minStepElev = ValretroFunctions.InterpolateFunc(0.75, 0.5, 4.0, Diam, 10.0)
+                multNumElevs_minStepElev = MecaFunctions.InterpolateFunc(0.6, 0.4, 4.0, Diam, 10.0)
+                multMinStepElev_minStepElev = MecaFunctions.InterpolateFunc(0.75, 0.5, 4.0, Diam, 10.0)
             Else
                 ' Worked example for Diam = 12. The multipliers are 0.4 and 0.5, and the first
                 ' becomes 0.8 after doubling. LeftPosition is 6 + 0.5*6 = 9, so hsElev runs

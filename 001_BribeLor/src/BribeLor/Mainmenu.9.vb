@@ -3,8 +3,8 @@ Imports devDept.Eyeshot
 Imports devDept.Geometry
 Imports devDept.Graphics
 Imports devDept.Eyeshot.Entities
-Imports ValretroLibrary.Module_Eyeshot
-Imports ValretroLibrary.ValretroLibrary
+Imports MecaLibrary.Module_Eyeshot
+Imports MecaLibrary.MecaLibrary
 Imports IxmeTo
 Imports System.ComponentModel
 Imports Riser
@@ -281,7 +281,7 @@ Partial Public Class Mainmenu
                 Dim maxStackHt = SecuritySoftware.Demo_Stack_Ht("ft")
                 Dim custommsg As String
                 custommsg = "Thank You for your interest in BribeLor. This demo version is limited so you cannot save drawings greater than " _
-                                                    & ValretroLibrary.ValretroUnits.Unit_Elev2.SendStrToForm(curStackHt, "in", True, False) & " Tall.  You can still open a saved model up to " & ValretroLibrary.ValretroUnits.Unit_Elev2.SendStrToForm(maxStackHt, "ft", True, False) & " and inspect the drawing.  For questions new information contact the VALRETRO Office at 555-010-0199.  Goodbye"
+                                                    & MecaLibrary.MecaUnits.Unit_Elev2.SendStrToForm(curStackHt, "in", True, False) & " Tall.  You can still open a saved model up to " & MecaLibrary.MecaUnits.Unit_Elev2.SendStrToForm(maxStackHt, "ft", True, False) & " and inspect the drawing.  For questions new information contact the VALRETRO Office at 555-010-0199.  Goodbye"
 
                 Dim demofilename As String
                 demofilename = ""
@@ -374,7 +374,7 @@ Partial Public Class Mainmenu
                 End If
             End If
             ' Only a master user sees the breech and batch tools.
-            If ValretroLibrary.ValretroFileIO.IsValretroMasterUser() Then
+            If MecaLibrary.MecaFileIO.IsValretroMasterUser() Then
                 BreechRectNew.Visible = True
                 BatchToolToolStripMenuItem.Visible = True
             Else

@@ -220,8 +220,8 @@ Partial Public Class Mainmenu
     ''' Object fields start as Nothing. Members of these collections cannot be reached until an
     ''' instance is assigned.
     ''' </summary>
-    Private oCollection As ValretroLibrary.ValretroOutput.clsOutput_Collection
-    Private oTOC_Collection As ValretroLibrary.ValretroOutput.clsTOC_Collection
+    Private oCollection As MecaLibrary.MecaOutput.clsOutput_Collection
+    Private oTOC_Collection As MecaLibrary.MecaOutput.clsTOC_Collection
     Private oRiser_Collection As Riser.clsRiser_Collection
     ''' <summary>
     ''' String fields start as Nothing rather than "". The Visual Basic = operator treats Nothing as

@@ -1,5 +1,5 @@
-Imports ValretroLibrary.ValretroUnits
-Imports ValretroLibrary.Module_Guys
+Imports MecaLibrary.MecaUnits
+Imports MecaLibrary.Module_Guys
 Imports System.Drawing.Printing
 
 Namespace BribeLor
@@ -11,7 +11,7 @@ Partial Module PrintGuyHardware
         ''' Prints one hardware page per guy set of GuySys. The title and table arrays are shared
         ''' across pages and rebuilt on each page after ClearTable.
         ''' </summary>
-        Public GuySys As New GuySystem
+        Public GuySys As New clsGuySys
 
         Dim Page_Count As Short
 
@@ -42,7 +42,7 @@ Partial Module PrintGuyHardware
         '*****************************************************************************************************
         '*****************************************************************************************************
         '********************** GUY WIRES HARDWARE **********************************************************
-        Sub PrintGuyWireHardware(_GuySys As GuySystem, _Units As String)
+        Sub PrintGuyWireHardware(_GuySys As clsGuySys, _Units As String)
             Dim PrintDialog1 As New PrintDialog
 
             Try

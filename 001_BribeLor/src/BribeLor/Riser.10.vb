@@ -3,10 +3,10 @@ Option Explicit On
 
 Imports System.IO
 
-Imports ValretroLibrary.ValretroFileIO
-Imports ValretroLibrary.ValretroFunctions
-Imports ValretroLibrary.Valretro_Version
-Imports ValretroLibrary.Valretro_RefElevs
+Imports MecaLibrary.MecaFileIO
+Imports MecaLibrary.MecaFunctions
+Imports MecaLibrary.Meca_Version
+Imports MecaLibrary.Meca_RefElevs
 
 Imports AppState
 Imports ErrorLogging

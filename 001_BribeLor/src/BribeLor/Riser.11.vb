@@ -2,23 +2,23 @@ Option Explicit On
 
 Imports System.Math
 Imports System.Reflection
-Imports ValretroLibrary
+Imports MecaLibrary
 Imports Bluebit.MatrixLibrary
 
-Imports ValretroLibrary.ValretroOutput
-Imports ValretroLibrary.Valretro_Flange
-Imports ValretroLibrary.Valretro_Loading
-Imports ValretroLibrary.Valretro_FEA
-Imports ValretroLibrary.Valretro_RisFEA
-Imports ValretroLibrary.Valretro_Cone
+Imports MecaLibrary.MecaOutput
+Imports MecaLibrary.Valretro_Flange
+Imports MecaLibrary.Meca_Loading
+Imports MecaLibrary.Meca_FEA
+Imports MecaLibrary.Meca_RisFEA
+Imports MecaLibrary.Valretro_Cone
 Imports IxmeTo.Module_Codes
-Imports ValretroLibrary.StrucFlanges
+Imports MecaLibrary.StrucFlanges
 Imports IxmeTo.Module_WorstRisStress
 Imports IxmeTo.Damp_Criteria_Module
-Imports ValretroLibrary.Baseplate_Module
-Imports ValretroLibrary.Module_Guys
-Imports ValretroLibrary.Valretro_CheckOutput
-Imports ValretroLibrary.ValretroUnits
+Imports MecaLibrary.Baseplate_Module
+Imports MecaLibrary.Module_Guys
+Imports MecaLibrary.Meca_CheckOutput
+Imports MecaLibrary.MecaUnits
 Imports IxmeTo.Component
 Imports IxmeTo.X
 Imports AppState
@@ -46,13 +46,13 @@ Partial Public Module Riser
 			Dim TOC_Combo As clsTOC_Collection
 			Dim TOC_FEA As clsTOC_Collection
 			Dim TOC_Summary As clsTOC_Collection
-			Dim objRisFEA As RisFea
+			Dim objRisFEA As clsRisFEA
 			Dim RisFEAList As clsRisFEA_Collection
-			Dim LoadFacList As Valretro_Loading.clsLoadFac_Collection
-			Dim LoadPrimary As Valretro_Loading.clsLoadPrimary_Collection
-			Dim LoadCombo As Valretro_Loading.clsLoadCombo_Collection
+			Dim LoadFacList As Meca_Loading.clsLoadFac_Collection
+			Dim LoadPrimary As Meca_Loading.clsLoadPrimary_Collection
+			Dim LoadCombo As Meca_Loading.clsLoadCombo_Collection
 			Dim DampCriteria As clsDamp_Criteria
-			Dim DynMode As Valretro_FEA.clsDynMode
+			Dim DynMode As Meca_FEA.clsDynMode
 			Dim DirIncrement As Integer
 			Dim blnEQ As Boolean
 			Dim blnHot As Boolean
@@ -64,7 +64,7 @@ Partial Public Module Riser
 			System.GC.Collect()
 			System.GC.WaitForPendingFinalizers()
 
-			LoadFacList = New Valretro_Loading.clsLoadFac_Collection
+			LoadFacList = New Meca_Loading.clsLoadFac_Collection
 			' Clear old check out items
 			Call CheckOut.Clear()
 			GlobalState.IsVisible = False
@@ -155,7 +155,7 @@ Partial Public Module Riser
 					' summaries that follow.
 					Call .RiserStiffRings.Setup(.StiffRings, .StrucFlanges, Codes.Stress, .Guys, .Diameters, .Thickness, .Baseplate, .RisSupports, .RisElems, True, True)
 					'Calculate 1 * FIRISE1 against Design 1 weight
-					LoadFacList = New Valretro_Loading.clsLoadFac_Collection
+					LoadFacList = New Meca_Loading.clsLoadFac_Collection
 					LoadFacList.Add("FIRISE1", 1)
 					Output.Add(.CalcWeightSummary(TOC, LoadFacList, "Design 1 Weight", True, CheckOut))
 					Call LoadFacList.Clear()
@@ -229,7 +229,7 @@ Partial Public Module Riser
 			_worstRiserStress = New clsWorstRisStress_Collection(objRisFEA.RisElems.Count)
 			GlobalState.ProgressForm.AddItem("Setup Worst Riser Stress Collection")
 
-			DynMode = New Valretro_FEA.clsDynMode
+			DynMode = New Meca_FEA.clsDynMode
 
 			' Primary loads take the minimum modal frequency and period, so they must follow the
 			' mode solves above.

@@ -6,8 +6,8 @@ Imports System.Math
 Imports System.Array
 
 Imports Bluebit.MatrixLibrary
-Imports ValretroLibrary.General
-Imports ValretroLibrary.Module_Guys
+Imports MecaLibrary.General
+Imports MecaLibrary.Module_Guys
 Imports AppState
 Imports ErrorLogging
 
@@ -21,7 +21,7 @@ Partial Public Module Riser
 #Region "Solve"
 
 #Region "NonLinear"
-        Public Sub Solve_NonLinear(ByRef FEA As ValretroLibrary.Valretro_RisFEA.RisFea, ByVal LoadsCombo As ValretroLibrary.Valretro_Loading.clsLoadCombo_Collection, ByVal LoadsPrimary As ValretroLibrary.Valretro_Loading.clsLoadPrimary_Collection, ByVal IsGuyed As Boolean, ByRef _GuySys As ValretroLibrary.Module_Guys.GuySystem, ByVal LoadSteps As Integer)
+        Public Sub Solve_NonLinear(ByRef FEA As MecaLibrary.Meca_RisFEA.clsRisFEA, ByVal LoadsCombo As MecaLibrary.Meca_Loading.clsLoadCombo_Collection, ByVal LoadsPrimary As MecaLibrary.Meca_Loading.clsLoadPrimary_Collection, ByVal IsGuyed As Boolean, ByRef _GuySys As MecaLibrary.Module_Guys.clsGuySys, ByVal LoadSteps As Integer)
             'DESCRIPTION:
             '   This Procedure interates the deflection soultion to get past the P-d problem. Riser deflection is measured at the 
             '   center of the element. Therefore, the deflection changes the geometry of the riser and then adds more deflection....
@@ -43,8 +43,8 @@ Partial Public Module Riser
                 Dim RowIndex As Integer
                 Dim JointNum As Integer
                 Dim LoadRows As Integer
-                Dim CurrentLoadInfo As ValretroLibrary.Valretro_LoadInfo.clsLoadInfo
-                Dim LoadCombo As ValretroLibrary.Valretro_Loading.clsLoadCombo
+                Dim CurrentLoadInfo As MecaLibrary.Meca_LoadInfo.clsLoadInfo
+                Dim LoadCombo As MecaLibrary.Meca_Loading.clsLoadCombo
 
                 Dim TimeStart As Date
                 Dim TimeEnd As Date
@@ -52,22 +52,22 @@ Partial Public Module Riser
 
                 FEA.GuySys = _GuySys
 
-                Dim JointsBE As ValretroLibrary.Valretro_FEA.clsJoint_Collection
-                Dim JointsDeflected As ValretroLibrary.Valretro_FEA.clsJoint_Collection
-                Dim JointsLast As ValretroLibrary.Valretro_FEA.clsJoint_Collection
+                Dim JointsBE As MecaLibrary.Meca_FEA.clsJoint_Collection
+                Dim JointsDeflected As MecaLibrary.Meca_FEA.clsJoint_Collection
+                Dim JointsLast As MecaLibrary.Meca_FEA.clsJoint_Collection
                 Dim KGlobInverse As Matrix
-                Dim MembEndForces As ValretroLibrary.Valretro_FEA.clsMembEndForce_Collection
-                Dim Deflections As ValretroLibrary.Valretro_FEA.clsJointDefl_Collection
-                Dim Reactions As ValretroLibrary.Valretro_FEA.clsReactions_Collection
+                Dim MembEndForces As MecaLibrary.Meca_FEA.clsMembEndForce_Collection
+                Dim Deflections As MecaLibrary.Meca_FEA.clsJointDefl_Collection
+                Dim Reactions As MecaLibrary.Meca_FEA.clsReactions_Collection
                 Dim Loads As Matrix
                 Dim LoadsBC As Matrix
                 Dim LoadsBCLast As Matrix
-                Dim GuyTension As ValretroLibrary.Module_Guys.clsGuyTension
+                Dim GuyTension As MecaLibrary.Module_Guys.clsGuyTension
                 Dim GuyTensionPrimary As Double
                 Dim GuyTensionDead As Double
                 Dim GuyTensionVar As Double
-                Dim ReactionsActual As ValretroLibrary.Valretro_FEA.clsReactions
-                Dim ReactionsPrimary As ValretroLibrary.Valretro_FEA.clsReactions
+                Dim ReactionsActual As MecaLibrary.Meca_FEA.clsReactions
+                Dim ReactionsPrimary As MecaLibrary.Meca_FEA.clsReactions
 
                 'Initialize Variables
                 KGlobInverse = New Matrix(FEA.NEQ(), FEA.NEQ())
@@ -123,11 +123,11 @@ Partial Public Module Riser
                     JointsLast = JointsBE.Clone
 
                     'Redimension member end forces collection to hold all iterations for this combination
-                    MembEndForces = New ValretroLibrary.Valretro_FEA.clsMembEndForce_Collection
+                    MembEndForces = New MecaLibrary.Meca_FEA.clsMembEndForce_Collection
                     ' New collections for each combination keep one combination's iterations out
                     ' of the next one's sums.
-                    Deflections = New ValretroLibrary.Valretro_FEA.clsJointDefl_Collection
-                    Reactions = New ValretroLibrary.Valretro_FEA.clsReactions_Collection
+                    Deflections = New MecaLibrary.Meca_FEA.clsJointDefl_Collection
+                    Reactions = New MecaLibrary.Meca_FEA.clsReactions_Collection
 
                     For iter = 1 To LoadSteps
 
@@ -237,7 +237,7 @@ Partial Public Module Riser
 
                     'STEP 2
                     'FIND THE CHANGE IN CABLE TENSIONS FROM THE "PRE-STRESS" COMBO TO THE PRE-STRESS + ERECT CONDITIONS
-                    For Each LoadsInfoItem As ValretroLibrary.Valretro_LoadInfo.clsLoadInfo In FEA.LoadInfo
+                    For Each LoadsInfoItem As MecaLibrary.Meca_LoadInfo.clsLoadInfo In FEA.LoadInfo
 
                         Dim RemovePreStress As Boolean = True
                         ' DeltaLeftDueToP is 1.0 on every path, so the full pre-stress tension is
@@ -260,7 +260,7 @@ Partial Public Module Riser
                             'ONLY WANT THE GUY REACTIONS FOR SUBTRACTION
                             'the "ReactionsPrimary" should only contain the reactions for the pre-stress load case.
 
-                            Dim JointRest As ValretroLibrary.Valretro_FEA.clsJointRestraint
+                            Dim JointRest As MecaLibrary.Meca_FEA.clsJointRestraint
                             For Each JointRest In FEA.Restraints
 
                                 ' Both lookups use index 0, where the summed reactions were stored
@@ -341,7 +341,7 @@ Partial Public Module Riser
         ''' iteration number to Deflections.AddTo, and stores results under the combination's
         ''' LoadNum rather than summing iterations under index 0.
         ''' </summary>
-        Public Sub Solve_NonLinear1(ByRef FEA As ValretroLibrary.Valretro_RisFEA.RisFea, ByVal LoadsCombo As ValretroLibrary.Valretro_Loading.clsLoadCombo_Collection, ByVal LoadsPrimary As ValretroLibrary.Valretro_Loading.clsLoadPrimary_Collection, ByVal IsGuyed As Boolean, ByRef _GuySys As ValretroLibrary.Module_Guys.GuySystem, ByVal LoadSteps As Integer)
+        Public Sub Solve_NonLinear1(ByRef FEA As MecaLibrary.Meca_RisFEA.clsRisFEA, ByVal LoadsCombo As MecaLibrary.Meca_Loading.clsLoadCombo_Collection, ByVal LoadsPrimary As MecaLibrary.Meca_Loading.clsLoadPrimary_Collection, ByVal IsGuyed As Boolean, ByRef _GuySys As MecaLibrary.Module_Guys.clsGuySys, ByVal LoadSteps As Integer)
             'Subrountine takes the FE Model of the Monopole and determines the reactions and element forces
             'Inputs:
             '   FE Model
@@ -363,8 +363,8 @@ Partial Public Module Riser
                 Dim RowIndex As Integer
                 Dim JointNum As Integer
                 Dim LoadRows As Integer
-                Dim CurrentLoadInfo As ValretroLibrary.Valretro_LoadInfo.clsLoadInfo
-                Dim LoadCombo As ValretroLibrary.Valretro_Loading.clsLoadCombo
+                Dim CurrentLoadInfo As MecaLibrary.Meca_LoadInfo.clsLoadInfo
+                Dim LoadCombo As MecaLibrary.Meca_Loading.clsLoadCombo
 
                 Dim TimeStart As Date
                 Dim TimeEnd As Date
@@ -372,21 +372,21 @@ Partial Public Module Riser
 
                 FEA.GuySys = _GuySys
 
-                Dim JointsBE As ValretroLibrary.Valretro_FEA.clsJoint_Collection
-                Dim JointsLast As ValretroLibrary.Valretro_FEA.clsJoint_Collection
+                Dim JointsBE As MecaLibrary.Meca_FEA.clsJoint_Collection
+                Dim JointsLast As MecaLibrary.Meca_FEA.clsJoint_Collection
                 Dim KGlobInverse As Matrix
-                Dim MembEndForces As ValretroLibrary.Valretro_FEA.clsMembEndForce_Collection
-                Dim Deflections As ValretroLibrary.Valretro_FEA.clsJointDefl_Collection
-                Dim Reactions As ValretroLibrary.Valretro_FEA.clsReactions_Collection
+                Dim MembEndForces As MecaLibrary.Meca_FEA.clsMembEndForce_Collection
+                Dim Deflections As MecaLibrary.Meca_FEA.clsJointDefl_Collection
+                Dim Reactions As MecaLibrary.Meca_FEA.clsReactions_Collection
                 Dim Loads As Matrix
                 Dim LoadsBC As Matrix
                 Dim LoadsBCLast As Matrix
-                Dim GuyTension As ValretroLibrary.Module_Guys.clsGuyTension
+                Dim GuyTension As MecaLibrary.Module_Guys.clsGuyTension
                 Dim GuyTensionPrimary As Double
                 Dim GuyTensionDead As Double
                 Dim GuyTensionVar As Double
-                Dim ReactionsActual As ValretroLibrary.Valretro_FEA.clsReactions
-                Dim ReactionsPrimary As ValretroLibrary.Valretro_FEA.clsReactions
+                Dim ReactionsActual As MecaLibrary.Meca_FEA.clsReactions
+                Dim ReactionsPrimary As MecaLibrary.Meca_FEA.clsReactions
 
                 'Initialize Variables
                 KGlobInverse = New Matrix(FEA.NEQ(), FEA.NEQ())
@@ -436,9 +436,9 @@ Partial Public Module Riser
                     JointsLast = JointsBE.Clone
 
                     'Redimension member end forces collection to hold all iterations for this combination
-                    MembEndForces = New ValretroLibrary.Valretro_FEA.clsMembEndForce_Collection
-                    Deflections = New ValretroLibrary.Valretro_FEA.clsJointDefl_Collection
-                    Reactions = New ValretroLibrary.Valretro_FEA.clsReactions_Collection
+                    MembEndForces = New MecaLibrary.Meca_FEA.clsMembEndForce_Collection
+                    Deflections = New MecaLibrary.Meca_FEA.clsJointDefl_Collection
+                    Reactions = New MecaLibrary.Meca_FEA.clsReactions_Collection
 
                     For iter = 1 To LoadSteps
 
@@ -533,7 +533,7 @@ Partial Public Module Riser
 
                     'STEP 2
                     'FIND THE CHANGE IN CABLE TENSIONS FROM THE "PRE-STRESS" COMBO TO THE PRE-STRESS + ERECT CONDITIONS
-                    For Each LoadsInfoItem As ValretroLibrary.Valretro_LoadInfo.clsLoadInfo In FEA.LoadInfo
+                    For Each LoadsInfoItem As MecaLibrary.Meca_LoadInfo.clsLoadInfo In FEA.LoadInfo
 
                         Dim RemovePreStress As Boolean = True
                         Dim DeltaLeftDueToP As Double = 1.0#
@@ -551,7 +551,7 @@ Partial Public Module Riser
                             'ONLY WANT THE GUY REACTIONS FOR SUBTRACTION
                             'the "ReactionsPrimary" should only contain the reactions for the pre-stress load case.
 
-                            Dim JointRest As ValretroLibrary.Valretro_FEA.clsJointRestraint
+                            Dim JointRest As MecaLibrary.Meca_FEA.clsJointRestraint
                             For Each JointRest In FEA.Restraints
 
                                 ReactionsPrimary = FEA.Reactions.Find_Reactions(JointRest.JointNum, PreStrLoadNum, 0)
@@ -612,7 +612,7 @@ Partial Public Module Riser
         ''' </summary>
         ''' <param name="FEA">FEA Model</param>
         ''' <remarks>Sub solves the static FE model for deflections</remarks>
-        Public Sub Solve_Linear(ByRef FEA As ValretroLibrary.Valretro_RisFEA.RisFea)
+        Public Sub Solve_Linear(ByRef FEA As MecaLibrary.Meca_RisFEA.clsRisFEA)
 
             ' The linear solve needs no load steps. One inverse serves every load column because
             ' the geometry never changes, and the deflection matrix is NEQ rows by one column per

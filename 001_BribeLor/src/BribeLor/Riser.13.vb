@@ -1,15 +1,15 @@
 Imports System.Math
-Imports ValretroLibrary.ValretroGeneral
-Imports ValretroLibrary.Riser_Elements
-Imports ValretroLibrary.ValretroTables
-Imports ValretroLibrary.StrucFlanges
-Imports ValretroLibrary.ValretroUnits
-Imports ValretroLibrary.ValretroOutput
-Imports ValretroLibrary.Valretro_FEA
+Imports MecaLibrary.MecaGeneral
+Imports MecaLibrary.Riser_Elements
+Imports MecaLibrary.MecaTables
+Imports MecaLibrary.StrucFlanges
+Imports MecaLibrary.MecaUnits
+Imports MecaLibrary.MecaOutput
+Imports MecaLibrary.Meca_FEA
 Imports Bluebit.MatrixLibrary
-Imports ValretroLibrary.Valretro_RisFEA
-Imports ValretroLibrary.Valretro_Loading
-Imports ValretroLibrary.Valretro_Cone
+Imports MecaLibrary.Meca_RisFEA
+Imports MecaLibrary.Meca_Loading
+Imports MecaLibrary.Valretro_Cone
 Imports IxmeTo.Module_WorstRisStress
 Imports IxmeTo.Riser_Corrosion
 Imports AppState
@@ -107,7 +107,7 @@ Partial Public Module Riser
                 Dim Config As Integer
                 For Config = 1 To Fea_Col.Count
 
-                    Dim Fea As RisFea = Fea_Col.Item(Config - 1)
+                    Dim Fea As clsRisFEA = Fea_Col.Item(Config - 1)
                     Dim FeaLbl = Cmd_Config & StrInt(Config) & ": "
 
                     ' Loads are regenerated against each configuration's own model. Nothing is

@@ -1,10 +1,10 @@
 Imports Bluebit.MatrixLibrary
-Imports ValretroLibrary
-Imports ValretroLibrary.ValretroFunctions
-Imports ValretroLibrary.ValretroOutput
-Imports ValretroLibrary.Valretro_FEA
-Imports ValretroLibrary.Valretro_RisFEA
-Imports ValretroLibrary.Valretro_Loading
+Imports MecaLibrary
+Imports MecaLibrary.MecaFunctions
+Imports MecaLibrary.MecaOutput
+Imports MecaLibrary.Meca_FEA
+Imports MecaLibrary.Meca_RisFEA
+Imports MecaLibrary.Meca_Loading
 Imports IxmeTo.Module_Codes
 Imports IxmeTo.Module_Lift
 
@@ -22,11 +22,11 @@ Partial Module Riser
         ''' seismic gives them). The vortex step runs last. If CatchErrors is set, an exception
         ''' leaves the cases added so far in the returned collection.
         ''' </summary>
-        Public Function Loads_Primary(ByVal FEA_MinFreq As RisFea,
-                                      ByVal FEA_MinPer As RisFea,
+        Public Function Loads_Primary(ByVal FEA_MinFreq As clsRisFEA,
+                                      ByVal FEA_MinPer As clsRisFEA,
                                       Optional FEA_Dynamic As clsRisFEA_Collection = Nothing,
                                       Optional ByRef DynMode_Vortex As clsDynMode = Nothing,
-                                      Optional FEA As RisFea = Nothing,
+                                      Optional FEA As clsRisFEA = Nothing,
                                       Optional ByRef Output As clsOutput_Collection = Nothing,
                                       Optional ByRef TOC As clsTOC_Collection = Nothing,
                                       Optional Damp_Pad_Est As Boolean = False) As clsLoadPrimary_Collection
@@ -49,7 +49,7 @@ Partial Module Riser
                 '-------------------------------------------------    DEAD
                 Dim Load_Dead As New Vector
                 ' Gravity acts along negative Y, with factor 1 on the mass.
-                Load_Dead = FEA_MinFreq.Create_Mass_Load_Vector(ValretroLibrary.ValretroFunctions.Direction_Vector(0, -1, 0), 1)
+                Load_Dead = FEA_MinFreq.Create_Mass_Load_Vector(MecaLibrary.MecaFunctions.Direction_Vector(0, -1, 0), 1)
                 Dim Load_Dead_External As Vector
                 Load_Dead_External = New Vector
                 If FEA IsNot Nothing Then
@@ -183,7 +183,7 @@ Partial Module Riser
     ''' <param name="Output"></param>
     ''' <param name="TOC"></param>
     ''' <returns></returns>
-    Public Function Loads_Lift(ByVal FEA As RisFea, _
+    Public Function Loads_Lift(ByVal FEA As clsRisFEA, _
                                ByRef Output As clsOutput_Collection, _
                                ByRef TOC As clsTOC_Collection) As clsLoadPrimary_Collection
 
@@ -200,12 +200,12 @@ Partial Module Riser
             Dim Load_NbTot As Integer = 0
 
             'Gravity
-            Dim Load_Gravity = FEA.Create_Mass_Load_Vector(ValretroLibrary.ValretroFunctions.Direction_Vector(0, -1, 0), 1)
+            Dim Load_Gravity = FEA.Create_Mass_Load_Vector(MecaLibrary.MecaFunctions.Direction_Vector(0, -1, 0), 1)
             localLoads_Lift.Add("Dead", "Dead Load ", "Dead", Load_Gravity)
 
             'LIFT ------------------------------------------------------------------
             'Increase on lift load
-            Dim Load_Lift = FEA.Create_Mass_Load_Vector(ValretroLibrary.ValretroFunctions.Direction_Vector(0, -1, 0), Lift.ImpactFac - 1)
+            Dim Load_Lift = FEA.Create_Mass_Load_Vector(MecaLibrary.MecaFunctions.Direction_Vector(0, -1, 0), Lift.ImpactFac - 1)
             localLoads_Lift.Add("LIFT", "Lift Load(s)", "LIFT", Load_Lift)
 
         Catch ex As Exception

@@ -5,11 +5,11 @@ Imports devDept.Eyeshot.Labels
 Imports devDept.Geometry
 Imports devDept.Graphics
 
-Imports ValretroLibrary
-Imports ValretroLibrary.Code_BS
-Imports ValretroLibrary.ValretroFunctions
-Imports ValretroLibrary.ValretroOutput
-Imports ValretroLibrary.ValretroReactions
+Imports MecaLibrary
+Imports IxmeTo.Code_BS
+Imports MecaLibrary.MecaFunctions
+Imports MecaLibrary.MecaOutput
+Imports MecaLibrary.ValretroReactions
 Imports IxmeTo.Damp_Criteria_Module
 Imports AppState
 Imports ErrorLogging
@@ -27,7 +27,7 @@ Partial Public Module Riser
         ''' freedom and one column per wind load case. Report sections are added to Output along the
         ''' way. If Codes.Wind matches no case, an empty matrix is returned.
         ''' </summary>
-        Public Function Load_Wind(ByVal FEA As Valretro_RisFEA.RisFea, ByRef TOC As clsTOC_Collection, ByRef Output As clsOutput_Collection) As Matrix
+        Public Function Load_Wind(ByVal FEA As Meca_RisFEA.clsRisFEA, ByRef TOC As clsTOC_Collection, ByRef Output As clsOutput_Collection) As Matrix
             Load_Wind = New Matrix
             Dim LoadVector As New Vector
             Try
@@ -130,7 +130,7 @@ Partial Public Module Riser
                         End With
                     Case "CICIND-10"
                         With Codes.Wind_CICIND10
-                            Dim MinMode As Valretro_FEA.clsDynMode = FEA.DynModes.MinFreqMode
+                            Dim MinMode As Meca_FEA.clsDynMode = FEA.DynModes.MinFreqMode
                             ' MinMode is not passed on. This code takes RefElevs and the damping
                             ' criteria directly.
                             Output.Add(.Calc_Wind_Press(FEA, RefElevs, CType(List(0).DampCriteria, clsDamp_Criteria), Units, TOC))

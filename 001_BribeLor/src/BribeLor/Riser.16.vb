@@ -1,8 +1,8 @@
 Imports Bluebit.MatrixLibrary
-Imports ValretroLibrary
-Imports ValretroLibrary.ValretroUnits
-Imports ValretroLibrary.ValretroGeneral
-Imports ValretroLibrary.ValretroFunctions
+Imports MecaLibrary
+Imports MecaLibrary.MecaUnits
+Imports MecaLibrary.MecaGeneral
+Imports MecaLibrary.MecaFunctions
 Imports IxmeTo
 Imports ErrorLogging
 Imports AppState
@@ -20,8 +20,8 @@ Partial Public Module Riser
 		''' come first and the external load vectors are added after. If an error is caught,
 		''' whatever was built so far is returned.
 		''' </summary>
-		Public Function Load_Oper(ByVal FEA As Valretro_RisFEA.RisFea, Optional ByRef Out As ValretroOutput.clsOutput_Collection = Nothing) As Vector
-			Dim aOutput As New ValretroOutput.clsOutput_Collection
+		Public Function Load_Oper(ByVal FEA As Meca_RisFEA.clsRisFEA, Optional ByRef Out As MecaOutput.clsOutput_Collection = Nothing) As Vector
+			Dim aOutput As New MecaOutput.clsOutput_Collection
 
 
 			Load_Oper = New Vector
@@ -56,11 +56,11 @@ Partial Public Module Riser
 				Dim armConc As Double
 				Dim elevExt As Double
 				Dim armExt As Double
-				Dim aOutput_Single As ValretroOutput.clsOutput_Collection
-				Dim aOutput_GrandTotal As ValretroOutput.clsOutput_Collection
+				Dim aOutput_Single As MecaOutput.clsOutput_Collection
+				Dim aOutput_GrandTotal As MecaOutput.clsOutput_Collection
 				For Each aload As clsRiser In Me.List
 					With aload
-						aOutput_Single = New ValretroOutput.clsOutput_Collection
+						aOutput_Single = New MecaOutput.clsOutput_Collection
 
 						' The value returned in elev is summed as a force further down, so Elevs
 						' collects weights rather than heights.
@@ -74,7 +74,7 @@ Partial Public Module Riser
 							Total_Arms.Add(arm)
 						End If
 
-						aOutput_Single = New ValretroOutput.clsOutput_Collection
+						aOutput_Single = New MecaOutput.clsOutput_Collection
 						.GenAttachConc.Wt_COG(aOutput_Single, elevConc, armConc, TOC, aRisMemJointLoads, Units, StringTable.GetString(97536), 1)
 
 						If elevConc > 0 Then
@@ -87,7 +87,7 @@ Partial Public Module Riser
 						' External loads are recorded whenever any exist, even when their weight
 						' is zero.
 						If .ExtLoads.Count > 0 Then
-							Dim aOutput_ExtLoads As New ValretroOutput.clsOutput_Collection
+							Dim aOutput_ExtLoads As New MecaOutput.clsOutput_Collection
 							.ExtLoads.Wt_COG(aOutput_ExtLoads, elevExt, armExt, Units, aRisMemJointLoads, StringTable.GetString(97536), 1)
 							Dim a_LoadVector As Vector = .ExtLoads.LoadVector(FEA, StringTable.GetString(97536), False)
 							Load_Ext += a_LoadVector
@@ -123,7 +123,7 @@ Partial Public Module Riser
 					Total_Arms.Add(tot_Arm)
 
 					' Add the totals to the output
-					aOutput_GrandTotal = New ValretroOutput.clsOutput_Collection
+					aOutput_GrandTotal = New MecaOutput.clsOutput_Collection
 					' All the per-source outputs are nested in one grand-total block.
 					aOutput_GrandTotal.Add(aOutput)
 
@@ -154,7 +154,7 @@ Partial Public Module Riser
 		''' the same load-case key, and a table of platform loads is written for each riser that has
 		''' platforms.
 		''' </summary>
-		Public Function Load_Live(ByVal FEA As Valretro_RisFEA.RisFea, ByRef TOC As ValretroOutput.clsTOC_Collection, ByRef Output As ValretroOutput.clsOutput_Collection) As Vector
+		Public Function Load_Live(ByVal FEA As Meca_RisFEA.clsRisFEA, ByRef TOC As MecaOutput.clsTOC_Collection, ByRef Output As MecaOutput.clsOutput_Collection) As Vector
 			Load_Live = New Vector
 
 			Try
@@ -201,7 +201,7 @@ Partial Public Module Riser
 
 						' Create the output table
 						If Output IsNot Nothing Then
-							Dim aTable As New ValretroTables.clsTableData
+							Dim aTable As New MecaTables.clsTableData
 
 							With aTable
 								.Cols.AddCol(StringTable.GetString(73148), StringTable.GetString(35622), Unit_Elev, HorizontalAlignment.Right, HorizontalAlignment.Center, Elevs, StringTable.GetString(2008), Units)
@@ -242,16 +242,16 @@ Partial Public Module Riser
 					Dim bAttachElev As Double, bAttachArm As Double
 					Dim cAttachElev As Double, cAttachArm As Double
 
-					Dim aOutput_Uni As New ValretroOutput.clsOutput_Collection
+					Dim aOutput_Uni As New MecaOutput.clsOutput_Collection
 					' Attachments are recorded under the same case key as the platform live loads,
 					' so they end up in one joint-load set.
 					myRiser.GenAttachUni.Wt_COG(aOutput_Uni, aAttachElev, aAttachArm, TOC, aRisMemJointLoads, Units, StringTable.GetString(97956), 1)
 
-					Dim aOutput_Concs As New ValretroOutput.clsOutput_Collection
+					Dim aOutput_Concs As New MecaOutput.clsOutput_Collection
 					myRiser.GenAttachConc.Wt_COG(aOutput_Concs, bAttachElev, bAttachArm, TOC, aRisMemJointLoads, Units, StringTable.GetString(97956), 1)
 
 					If myRiser.ExtLoads.Count > 0 Then
-						Dim aOutput_ExtLoads As New ValretroOutput.clsOutput_Collection
+						Dim aOutput_ExtLoads As New MecaOutput.clsOutput_Collection
 						myRiser.ExtLoads.Wt_COG(aOutput_ExtLoads, cAttachElev, cAttachArm, Units, aRisMemJointLoads, StringTable.GetString(97956), 1)
 						Dim a_LoadVector As Vector = myRiser.ExtLoads.LoadVector(FEA, StringTable.GetString(97956), False)
 						Ext_Load_Other += a_LoadVector
@@ -279,13 +279,13 @@ Partial Public Module Riser
 		''' Produces one combination for each pair of base combination and configuration. Numbering
 		''' carries on after the primary loads.
 		''' </summary>
-		Public Function Loads_Combo(ByVal LoadsPrimary As Valretro_Loading.clsLoadPrimary_Collection) As Valretro_Loading.clsLoadCombo_Collection
+		Public Function Loads_Combo(ByVal LoadsPrimary As Meca_Loading.clsLoadPrimary_Collection) As Meca_Loading.clsLoadCombo_Collection
 
-			Loads_Combo = New Valretro_Loading.clsLoadCombo_Collection
+			Loads_Combo = New Meca_Loading.clsLoadCombo_Collection
 
 			Try
 
-				Dim aLoadCombos As New Valretro_Loading.clsLoadCombo_Collection
+				Dim aLoadCombos As New Meca_Loading.clsLoadCombo_Collection
 
 				If LoadCombos.Automatic Then
 					' List(0) needs at least one riser. An empty collection raises an error here,
@@ -305,12 +305,12 @@ Partial Public Module Riser
 				' combinations are numbered 4 to 7.
 				Dim iCombo As Integer = LoadsPrimary.Count + 1
 
-				For Each aOldLoad As Valretro_Loading.clsLoadCombo In aLoadCombos
+				For Each aOldLoad As Meca_Loading.clsLoadCombo In aLoadCombos
 
 					aOldLoad.Load_Factors.Remove_Redundant_Entries()
 
 					' For each configarion, create a new load combo
-					For Each aConfig As Valretro_FEA.clsConfig In Configs
+					For Each aConfig As Meca_FEA.clsConfig In Configs
 
 						Dim sHot, sCorroded As String
 						If aConfig.Hot Then sHot = StringTable.GetString(108744) Else sHot = StringTable.GetString(107268)
@@ -340,13 +340,13 @@ Partial Public Module Riser
 		''' Builds two lifting combinations, numbered 1 and 2. The second keeps the first factor and
 		''' adds one more.
 		''' </summary>
-		Public Function Loads_Combo_Lift(ByVal FEA As Valretro_RisFEA.RisFea, ByVal LoadsPrimary As Valretro_Loading.clsLoadPrimary_Collection, ByVal Lift As Module_Lift.clsLift) As Valretro_Loading.clsLoadCombo_Collection
+		Public Function Loads_Combo_Lift(ByVal FEA As Meca_RisFEA.clsRisFEA, ByVal LoadsPrimary As Meca_Loading.clsLoadPrimary_Collection, ByVal Lift As Module_Lift.clsLift) As Meca_Loading.clsLoadCombo_Collection
 
-			Loads_Combo_Lift = New Valretro_Loading.clsLoadCombo_Collection
+			Loads_Combo_Lift = New Meca_Loading.clsLoadCombo_Collection
 
 			Try
 
-				Dim aLoadFacts As New Valretro_Loading.clsLoadFac_Collection
+				Dim aLoadFacts As New Meca_Loading.clsLoadFac_Collection
 
 				Loads_Combo_Lift.ASD = False
 				Loads_Combo_Lift.Automatic = True
@@ -399,7 +399,7 @@ Partial Public Module Riser
 		''' Columns hold the primary loads first, then every column of every combination matrix.
 		''' Rows hold six entries per joint.
 		''' </summary>
-		Public Function Create_Load_Matrix(ByVal Joints As Valretro_FEA.clsJoint_Collection, ByVal PrimaryLoads As Valretro_Loading.clsLoadPrimary_Collection, ByVal ComboLoads As Valretro_Loading.clsLoadCombo_Collection, ByRef LoadInfo As Valretro_LoadInfo.clsLoadInfo_Collection) As Matrix
+		Public Function Create_Load_Matrix(ByVal Joints As Meca_FEA.clsJoint_Collection, ByVal PrimaryLoads As Meca_Loading.clsLoadPrimary_Collection, ByVal ComboLoads As Meca_Loading.clsLoadCombo_Collection, ByRef LoadInfo As Meca_LoadInfo.clsLoadInfo_Collection) As Matrix
 
 			Create_Load_Matrix = New Matrix
 
@@ -420,7 +420,7 @@ Partial Public Module Riser
 
 
 				For ip As Integer = 0 To PrimaryLoads.Count - 1
-					Dim aPrimaryLoad As Valretro_Loading.clsLoadPrimary = PrimaryLoads.Item(ip)
+					Dim aPrimaryLoad As Meca_Loading.clsLoadPrimary = PrimaryLoads.Item(ip)
 
 					Create_Load_Matrix.SetColumn(ip, aPrimaryLoad.Forces)
 
@@ -436,7 +436,7 @@ Partial Public Module Riser
 
 					For ic As Integer = 0 To ComboLoads.Count - 1
 
-						Dim aComboLoad As Valretro_Loading.clsLoadCombo = ComboLoads.Item(ic)
+						Dim aComboLoad As Meca_Loading.clsLoadCombo = ComboLoads.Item(ic)
 
 
 						Dim aComboTempMatrix As Matrix = aComboLoad.LoadMatrix()

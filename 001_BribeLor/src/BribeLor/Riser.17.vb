@@ -10,7 +10,7 @@ Imports adVector3 = devDept.Geometry.Vector3
 Imports adPoint3 = devDept.Geometry.Point3
 Imports adPoint2 = devDept.Geometry.Point2
 Imports devDept.Geometry
-Imports ValretroLibrary
+Imports MecaLibrary
 Imports IxmeTo
 Imports AppState
 Imports ErrorLogging
@@ -28,22 +28,22 @@ Partial Public Module Riser
         ''' Builds one model per config in Configs, each holding every riser in this collection.
         ''' Lift switches restraints from supports to lift points and leaves out the guys.
         ''' </summary>
-        Public Function FEA_Setup_Col(ByVal Configs As Valretro_FEA.clsConfig_Collection,
+        Public Function FEA_Setup_Col(ByVal Configs As Meca_FEA.clsConfig_Collection,
                                       ByVal NatFreqAnalysis As Boolean,
                                       ByVal NonLinearAnalisis As Boolean,
                                       Optional ByVal JointStartNum As Integer = 1,
                                       Optional ByVal MembStartNum As Integer = 1,
-                                      Optional ByVal Lift As Module_Lift.clsLift = Nothing) As Valretro_RisFEA.clsRisFEA_Collection
+                                      Optional ByVal Lift As Module_Lift.clsLift = Nothing) As Meca_RisFEA.clsRisFEA_Collection
             '   Purpose:    To Setup the FEA Model with joints and members.
             '   Outputs:    Joints and Members
-            Dim FeaCol As New Valretro_RisFEA.clsRisFEA_Collection
+            Dim FeaCol As New Meca_RisFEA.clsRisFEA_Collection
 
             Try
 
-                Dim Config As Valretro_FEA.clsConfig
-                Dim FeaModel As Valretro_RisFEA.RisFea
+                Dim Config As Meca_FEA.clsConfig
+                Dim FeaModel As Meca_RisFEA.clsRisFEA
                 For CountConfig As Integer = 0 To Configs.Count - 1
-                    FeaModel = New Valretro_RisFEA.RisFea
+                    FeaModel = New Meca_RisFEA.clsRisFEA
                     ' A new model is made for every config, so joints, members and restraints
                     ' never carry over between configs.
                     Config = Configs.Item(CountConfig)
@@ -70,13 +70,13 @@ Partial Public Module Riser
                             FeaModel.Members.CalcGeometry(FeaModel.Joints)
                             With Riser
                                 If IsGuyed() And Lift Is Nothing Then
-                                    Dim RisLoads As New Valretro_Loading.clsLoadPrimary_Collection
+                                    Dim RisLoads As New Meca_Loading.clsLoadPrimary_Collection
                                     Dim VecLoads As New Bluebit.MatrixLibrary.Vector
                                     ' The load vector is sized from NEQ after the riser and guy
                                     ' joints exist, so its length matches the equation count of
                                     ' this model.
                                     Call VecLoads.Resize(FeaModel.NEQ)
-                                    Dim GuyLoadInfo As New Valretro_LoadInfo.clsLoadInfo
+                                    Dim GuyLoadInfo As New Meca_LoadInfo.clsLoadInfo
                                     ' Hot and cold pre-stress use different load case names.
                                     ' GuyLoadInfo carries the same name into Set_Initial_Tensions,
                                     ' together with the config direction.
@@ -139,8 +139,8 @@ Partial Public Module Riser
                                 ' the riser angle. For example, LiftUpr = 10 at 30 degrees gives X
                                 ' = 8.660 and Y = 5.000, and Z is always 0.
                                 Dim Radius As Double = Lift.LiftUpr
-                                Dim X As Double = Radius * Math.Cos(ValretroFunctions.DegToRad(RiserAngle))
-                                Dim Y As Double = Radius * Math.Sin(ValretroFunctions.DegToRad(RiserAngle))
+                                Dim X As Double = Radius * Math.Cos(MecaFunctions.DegToRad(RiserAngle))
+                                Dim Y As Double = Radius * Math.Sin(MecaFunctions.DegToRad(RiserAngle))
                                 Dim JntNumOS2 As Integer = FeaModel.Joints.FindJointNum(X, Y, 0)
                                 Dim JntIndOS2 As Integer = FeaModel.Joints.FindIndex(JntNumOS2)
                                 ' Below 90 degrees this is a two-point lift: the upper point holds
@@ -148,8 +148,8 @@ Partial Public Module Riser
                                 ' degrees or more the upper point alone is fully fixed.
                                 If FeaModel.Config.RiserAngle < 90 Then
                                     Radius = Lift.LiftLwr
-                                    Dim X2 As Double = Radius * Math.Cos(ValretroFunctions.DegToRad(RiserAngle))
-                                    Dim Y2 As Double = Radius * Math.Sin(ValretroFunctions.DegToRad(RiserAngle))
+                                    Dim X2 As Double = Radius * Math.Cos(MecaFunctions.DegToRad(RiserAngle))
+                                    Dim Y2 As Double = Radius * Math.Sin(MecaFunctions.DegToRad(RiserAngle))
                                     Dim JntNumOS1 As Integer
                                     ' A positive lower radial offset skips the coordinate search
                                     ' and takes the last joint in the collection, so the lower
@@ -232,16 +232,16 @@ Partial Public Module Riser
         ''' Builds one model for a single config, with every riser added to it. Restraints always
         ''' come from supports and guy deadmen; Lift only changes guy setup and top mass offsets.
         ''' </summary>
-        Public Function FEA_Setup(ByVal Config As Valretro_FEA.clsConfig,
+        Public Function FEA_Setup(ByVal Config As Meca_FEA.clsConfig,
                                   ByVal NatFreqAnalysis As Boolean,
                                   ByVal NonLinearAnalisis As Boolean,
                                   Optional ByVal JointStartNum As Integer = 1,
                                   Optional ByVal MembStartNum As Integer = 1,
-                                  Optional ByVal Lift As Module_Lift.clsLift = Nothing) As Valretro_RisFEA.RisFea
+                                  Optional ByVal Lift As Module_Lift.clsLift = Nothing) As Meca_RisFEA.clsRisFEA
             '   Purpose:    To Setup the FEA Model with joints and members.
             '   Outputs:    Joints and Members
             'Reset every scenario
-            Dim FeaModel As New Valretro_RisFEA.RisFea
+            Dim FeaModel As New Meca_RisFEA.clsRisFEA
             Try
                 With Config
                     Dim Corroded As Boolean = Config.Corroded

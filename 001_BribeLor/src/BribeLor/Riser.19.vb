@@ -1,8 +1,8 @@
-Imports ValretroLibrary
-Imports ValretroLibrary.ValretroTables
-Imports ValretroLibrary.ValretroOutput
-Imports ValretroLibrary.ValretroUnits
-Imports ValretroLibrary.ValretroGeneral
+Imports MecaLibrary
+Imports MecaLibrary.MecaTables
+Imports MecaLibrary.MecaOutput
+Imports MecaLibrary.MecaUnits
+Imports MecaLibrary.MecaGeneral
 
 Namespace BribeLor
 Partial Public Module Riser

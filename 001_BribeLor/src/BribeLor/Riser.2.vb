@@ -1,9 +1,9 @@
 Option Strict Off
 Option Explicit On
 
-Imports ValretroLibrary
+Imports MecaLibrary
 Imports Bluebit.MatrixLibrary
-Imports ValretroLibrary.MembJointLoads
+Imports MecaLibrary.MembJointLoads
 Imports AppState
 Imports ErrorLogging
 Namespace BribeLor
@@ -165,7 +165,7 @@ Partial Public Module Riser
                 Dim tmd As IxmeTo.Module_Damping.TunedMassDamper
                 Dim tmdsd As ArrayList
                 Dim ThisGuy As Module_Guys.clsGuySet
-                Dim ThisGuyLug As ValretroLibrary.Valretro_GuyLug.clsGuyLugDetail
+                Dim ThisGuyLug As MecaLibrary.Meca_GuyLug.clsGuyLugDetail
                 Dim n As Integer
 
                 Seq_List = New ArrayList
@@ -175,56 +175,56 @@ Partial Public Module Riser
                 If SeqDia Then
                     'Include ring elevs in case of Ring Dia equal existing Dia then remove
                     Seq_List_ElevAL = Diameters.Arraylist_Elev(DivideConesIntoElems, Diameters, Thickness, RiserStiffRings)
-                    ValretroFunctions.Arraylist_Add_Unique_AL(Seq_List, Seq_List_ElevAL)
+                    MecaFunctions.Arraylist_Add_Unique_AL(Seq_List, Seq_List_ElevAL)
                     ' Only added when diameters are sequenced. Without it the bottom segment down
                     ' to the base would not be split by Element_Size.
-                    ValretroFunctions.Arraylist_Add_Unique_Object(Seq_List, 0)
+                    MecaFunctions.Arraylist_Add_Unique_Object(Seq_List, 0)
                 End If
 
                 If SeqThk = True Then
                     Seq_List_ElevAL = Thickness.Arraylist_Elev
-                    ValretroFunctions.Arraylist_Add_Unique_AL(Seq_List, Seq_List_ElevAL)
+                    MecaFunctions.Arraylist_Add_Unique_AL(Seq_List, Seq_List_ElevAL)
                 End If
 
                 If SeqCor = True Then
                     Seq_List_ElevAL = Corrosion.Arraylist_Elev
-                    ValretroFunctions.Arraylist_Add_Unique_AL(Seq_List, Seq_List_ElevAL)
+                    MecaFunctions.Arraylist_Add_Unique_AL(Seq_List, Seq_List_ElevAL)
                 End If
 
                 If SeqRings = True Then
                     Seq_List_ElevAL = RiserStiffRings.Arraylist_Elev
-                    ValretroFunctions.Arraylist_Add_Unique_AL(Seq_List, Seq_List_ElevAL)
+                    MecaFunctions.Arraylist_Add_Unique_AL(Seq_List, Seq_List_ElevAL)
                 End If
 
 
                 If SeqFlanges = True Then
                     Seq_List_ElevAL = StrucFlanges.Arraylist_Elev
-                    ValretroFunctions.Arraylist_Add_Unique_AL(Seq_List, Seq_List_ElevAL)
+                    MecaFunctions.Arraylist_Add_Unique_AL(Seq_List, Seq_List_ElevAL)
                 End If
 
                 If SeqPlat = True Then
                     Seq_List_ElevAL = Platforms.Arraylist_Elev
-                    ValretroFunctions.Arraylist_Add_Unique_AL(Seq_List, Seq_List_ElevAL)
+                    MecaFunctions.Arraylist_Add_Unique_AL(Seq_List, Seq_List_ElevAL)
                 End If
 
                 If SeqLad = True Then
                     Seq_List_ElevAL = Ladders.Arraylist_Elev
-                    ValretroFunctions.Arraylist_Add_Unique_AL(Seq_List, Seq_List_ElevAL)
+                    MecaFunctions.Arraylist_Add_Unique_AL(Seq_List, Seq_List_ElevAL)
                 End If
 
                 If SeqPiping = True Then
                     Seq_List_ElevAL = Piping.Arraylist_Elev
-                    ValretroFunctions.Arraylist_Add_Unique_AL(Seq_List, Seq_List_ElevAL)
+                    MecaFunctions.Arraylist_Add_Unique_AL(Seq_List, Seq_List_ElevAL)
                 End If
 
                 If SeqPressures = True Then
                     Seq_List_ElevAL = Pressures.Arraylist_Elev
-                    ValretroFunctions.Arraylist_Add_Unique_AL(Seq_List, Seq_List_ElevAL)
+                    MecaFunctions.Arraylist_Add_Unique_AL(Seq_List, Seq_List_ElevAL)
                 End If
 
                 If SeqRefrac = True Then
                     Seq_List_ElevAL = Refractory.Arraylist_Elev
-                    ValretroFunctions.Arraylist_Add_Unique_AL(Seq_List, Seq_List_ElevAL)
+                    MecaFunctions.Arraylist_Add_Unique_AL(Seq_List, Seq_List_ElevAL)
                 End If
 
                 If SeqFlare = True Then
@@ -232,25 +232,25 @@ Partial Public Module Riser
                         ' Flare.Length is divided by 12 before being subtracted from Stack_Ht. A
                         ' point is added only for the "WOP" and "WOP A" types.
                         NewElev = Stack_Ht - Flare.Length / 12
-                        ValretroFunctions.Arraylist_Add_Unique_Object(Seq_List, NewElev)
+                        MecaFunctions.Arraylist_Add_Unique_Object(Seq_List, NewElev)
                     End If
                 End If
 
                 If SeqGenAttachUni = True Then
                     Seq_List_ElevAL = GenAttachUni.Arraylist_Elev
-                    ValretroFunctions.Arraylist_Add_Unique_AL(Seq_List, Seq_List_ElevAL)
+                    MecaFunctions.Arraylist_Add_Unique_AL(Seq_List, Seq_List_ElevAL)
                 End If
 
                 If SeqGenAttachConc = True Then
                     Seq_List_ElevAL = GenAttachConc.Arraylist_Elev
-                    ValretroFunctions.Arraylist_Add_Unique_AL(Seq_List, Seq_List_ElevAL)
+                    MecaFunctions.Arraylist_Add_Unique_AL(Seq_List, Seq_List_ElevAL)
                 End If
 
                 'Materials
 
                 If SeqMatl = True Then
                     Seq_List_ElevAL = RisMatls.Arraylist_Elev
-                    ValretroFunctions.Arraylist_Add_Unique_AL(Seq_List, Seq_List_ElevAL)
+                    MecaFunctions.Arraylist_Add_Unique_AL(Seq_List, Seq_List_ElevAL)
                 End If
 
                 If SeqGuy = True Then
@@ -259,7 +259,7 @@ Partial Public Module Riser
                         ' The guy elevation itself needs to be positive, but the lug offset points
                         ' are added regardless.
                         If ThisGuy.Elev > 0 Then
-                            ValretroFunctions.Arraylist_Add_Unique_Object(Seq_List, ThisGuy.Elev)
+                            MecaFunctions.Arraylist_Add_Unique_Object(Seq_List, ThisGuy.Elev)
                         End If
                         ThisGuyLug = ThisGuy.GuyLug
                         ' Lug dimensions are divided by 12 to match elevation units, and 3/12 is
@@ -272,8 +272,8 @@ Partial Public Module Riser
                                 If ToR = 0 And .H > 0 Then ToR = 3.0 / 12.0
                                 If ToL = 0 And .H > 0 Then ToL = 3.0 / 12.0
                             End With
-                            ValretroFunctions.Arraylist_Add_Unique_Object(Seq_List, ThisGuy.Elev + ToR)
-                            ValretroFunctions.Arraylist_Add_Unique_Object(Seq_List, ThisGuy.Elev - ToL)
+                            MecaFunctions.Arraylist_Add_Unique_Object(Seq_List, ThisGuy.Elev + ToR)
+                            MecaFunctions.Arraylist_Add_Unique_Object(Seq_List, ThisGuy.Elev - ToL)
                         ElseIf ThisGuyLug.EffGuyLugType = "SPR1" Then
                             With ThisGuyLug
                                 ' For SPR1, ToL is added above the guy elevation and ToR is
@@ -284,83 +284,83 @@ Partial Public Module Riser
                                 If ToR = 0 And .H > 0 Then ToR = 3.0 / 12.0
                                 If ToL = 0 And .H > 0 Then ToL = 3.0 / 12.0
                             End With
-                            ValretroFunctions.Arraylist_Add_Unique_Object(Seq_List, ThisGuy.Elev + ToL)
-                            ValretroFunctions.Arraylist_Add_Unique_Object(Seq_List, ThisGuy.Elev - ToR)
+                            MecaFunctions.Arraylist_Add_Unique_Object(Seq_List, ThisGuy.Elev + ToL)
+                            MecaFunctions.Arraylist_Add_Unique_Object(Seq_List, ThisGuy.Elev - ToR)
                         End If
                     Next
                 End If
                 If SeqJacket = True Then
                     For Each Jacket_Sol In Jackets
-                        ValretroFunctions.Arraylist_Add_Unique_Object(Seq_List, Jacket_Sol.Top_Elev)
-                        ValretroFunctions.Arraylist_Add_Unique_Object(Seq_List, Jacket_Sol.Bot_Elev)
+                        MecaFunctions.Arraylist_Add_Unique_Object(Seq_List, Jacket_Sol.Top_Elev)
+                        MecaFunctions.Arraylist_Add_Unique_Object(Seq_List, Jacket_Sol.Bot_Elev)
                     Next
                 End If
 
                 If SeqVerStiffs = True Then
                     'Add vert stiffeners so there will be a point where the stiffener ends.
                     Seq_List_ElevAL = VerStiffs.Arraylist_Elev
-                    ValretroFunctions.Arraylist_Add_Unique_AL(Seq_List, Seq_List_ElevAL)
+                    MecaFunctions.Arraylist_Add_Unique_AL(Seq_List, Seq_List_ElevAL)
                 End If
 
                 If SeqExtLoads = True Then
                     Seq_List_ElevAL = ExtLoads.Arraylist_Elev
-                    ValretroFunctions.Arraylist_Add_Unique_AL(Seq_List, Seq_List_ElevAL)
+                    MecaFunctions.Arraylist_Add_Unique_AL(Seq_List, Seq_List_ElevAL)
                 End If
 
                 If RisSupports.Count > 0 Then
                     Seq_List_ElevAL = RisSupports.Arraylist_Elev
-                    ValretroFunctions.Arraylist_Add_Unique_AL(Seq_List, Seq_List_ElevAL)
+                    MecaFunctions.Arraylist_Add_Unique_AL(Seq_List, Seq_List_ElevAL)
                 End If
 
                 If SeqBreech = True And Breech.Count > 0 Then
                     Seq_List_ElevAL = Breech.Arraylist_Elev
-                    ValretroFunctions.Arraylist_Add_Unique_AL(Seq_List, Seq_List_ElevAL)
+                    MecaFunctions.Arraylist_Add_Unique_AL(Seq_List, Seq_List_ElevAL)
                 End If
 
                 If SeqBreech = True And NozRound.Count > 0 Then
                     Seq_List_ElevAL = NozRound.Arraylist_Elev
-                    ValretroFunctions.Arraylist_Add_Unique_AL(Seq_List, Seq_List_ElevAL)
+                    MecaFunctions.Arraylist_Add_Unique_AL(Seq_List, Seq_List_ElevAL)
                 End If
 
                 ' Strakes, supports, the shape-factor override and the baseplate are added
                 ' whatever the Seq flags say.
                 Seq_List_ElevAL = Strakes.Arraylist_Elev
-                ValretroFunctions.Arraylist_Add_Unique_AL(Seq_List, Seq_List_ElevAL)
+                MecaFunctions.Arraylist_Add_Unique_AL(Seq_List, Seq_List_ElevAL)
 
                 If SeqDamper = True And Damper.Top > 0 Then
                     'Same for the damper if any
                     Seq_List_ElevAL = Damper.Arraylist_Elev
-                    ValretroFunctions.Arraylist_Add_Unique_AL(Seq_List, Seq_List_ElevAL)
+                    MecaFunctions.Arraylist_Add_Unique_AL(Seq_List, Seq_List_ElevAL)
                 End If
 
                 If SeqDamper = True Then
                     For Each tmd In TMDCol
                         If tmd.Elev > 0 Then
                             tmdsd = tmd.Arraylist_Elev
-                            ValretroFunctions.Arraylist_Add_Unique_AL(Seq_List, tmdsd)
+                            MecaFunctions.Arraylist_Add_Unique_AL(Seq_List, tmdsd)
                         End If
                     Next
                 End If
 
 
                 If SeqLift = True Then
-                    If Lift.LiftUpr > 0 Then ValretroFunctions.Arraylist_Add_Unique_Object(Seq_List, Lift.LiftUpr)
-                    If Lift.LiftLwr > 0 Then ValretroFunctions.Arraylist_Add_Unique_Object(Seq_List, Lift.LiftLwr)
+                    If Lift.LiftUpr > 0 Then MecaFunctions.Arraylist_Add_Unique_Object(Seq_List, Lift.LiftUpr)
+                    If Lift.LiftLwr > 0 Then MecaFunctions.Arraylist_Add_Unique_Object(Seq_List, Lift.LiftLwr)
                 End If
 
                 ' Only added when cones are divided, so the drawing and weight sequences skip it.
-                If Encl_Elev > 0 And DivideConesIntoElems = True Then ValretroFunctions.Arraylist_Add_Unique_Object(Seq_List, Encl_Elev)
+                If Encl_Elev > 0 And DivideConesIntoElems = True Then MecaFunctions.Arraylist_Add_Unique_Object(Seq_List, Encl_Elev)
 
                 'Only use if override is checked.
                 If Codes.Shape_Factors.Override_Riser Then
-                    ValretroFunctions.Arraylist_Add_Unique_AL(Seq_List, Codes.Shape_Factors.Riser_Elev)
+                    MecaFunctions.Arraylist_Add_Unique_AL(Seq_List, Codes.Shape_Factors.Riser_Elev)
                 End If
 
                 If SeqMinElem Then
                     If Codes.Wind = "WOP" Or Codes.Wind = "WOP A" Then
                         ' Adds a point at two thirds of the stack height for the WOP wind codes.
                         ' Example: Stack_Ht 90 gives 60.
-                        ValretroFunctions.Arraylist_Add_Unique_Object(Seq_List, 2 * Stack_Ht / 3)
+                        MecaFunctions.Arraylist_Add_Unique_Object(Seq_List, 2 * Stack_Ht / 3)
                     End If
                 End If
 
@@ -368,7 +368,7 @@ Partial Public Module Riser
                     Dim Seq_Ecc_Slope As New ArrayList
                     ' The baseplate Hg is divided by 12 and added as a single elevation.
                     Seq_Ecc_Slope.Add(Baseplate.Hg / 12) 'FtElev
-                    ValretroFunctions.Arraylist_Add_Unique_AL(Seq_List, Seq_Ecc_Slope)
+                    MecaFunctions.Arraylist_Add_Unique_AL(Seq_List, Seq_Ecc_Slope)
                 End If
 
                 ' make sure sort in Descending order. 
@@ -576,15 +576,15 @@ Partial Public Module Riser
                 Dim RisElem_Ln_Len As Double = 0
                 Dim dmyRisElem As Riser_Elements.clsRisElem
                 Dim CG_X As Double, CG_Y As Double
-                Dim RisOutput As ValretroOutput.clsOutput_Collection
+                Dim RisOutput As MecaOutput.clsOutput_Collection
                 Dim RisMJL As clsRisMembJointLoad_Collection
-                Dim TOCcol As ValretroOutput.clsTOC_Collection
+                Dim TOCcol As MecaOutput.clsTOC_Collection
 
 
-                RisOutput = New ValretroOutput.clsOutput_Collection
+                RisOutput = New MecaOutput.clsOutput_Collection
 
                 RisMJL = New clsRisMembJointLoad_Collection
-                TOCcol = New ValretroOutput.clsTOC_Collection
+                TOCcol = New MecaOutput.clsTOC_Collection
                 ' Called before the loop reads each element's Lined flag. The output, load and TOC
                 ' collections are local and discarded afterwards.
                 Refractory.WT_COG(RisOutput, CG_X, CG_Y, Units, RisElems, RisMJL, TOCcol)

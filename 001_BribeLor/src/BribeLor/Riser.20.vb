@@ -66,7 +66,7 @@ Partial Module Riser
 					End If
 					' The two bracketing points are passed in with a target ratio of 1.
 					Dim p_Selected_Corrosin As Double _
-						= ValretroLibrary.ValretroFunctions.InterpolateFunc(CSng(p_lowest_corrosion),
+						= MecaLibrary.MecaFunctions.InterpolateFunc(CSng(p_lowest_corrosion),
 																   CSng(p_highest_corrosion),
 																   CSng(p_lowest_ratio),
 																   1,
@@ -107,14 +107,14 @@ Partial Module Riser
 					' Sort a copy so that the indexes found below still point into the unsorted
 					' lists.
 					Dim p_sorted_dst_Target = CType(p_SR_dist.Clone, ArrayList)
-					ValretroLibrary.ValretroFunctions.Arraylist_Sort_Ascending(p_sorted_dst_Target)
-					Dim p_index_lowest As Integer = ValretroLibrary.ValretroFunctions.Arraylist_Find_Index(p_SR_dist, p_sorted_dst_Target.Item(0))
+					MecaLibrary.MecaFunctions.Arraylist_Sort_Ascending(p_sorted_dst_Target)
+					Dim p_index_lowest As Integer = MecaLibrary.MecaFunctions.Arraylist_Find_Index(p_SR_dist, p_sorted_dst_Target.Item(0))
 					' Item(1) needs at least two retirements.
-					Dim p_index_2nd_Lowest As Integer = ValretroLibrary.ValretroFunctions.Arraylist_Find_Index(p_SR_dist, p_sorted_dst_Target.Item(1))
+					Dim p_index_2nd_Lowest As Integer = MecaLibrary.MecaFunctions.Arraylist_Find_Index(p_SR_dist, p_sorted_dst_Target.Item(1))
 
-					Dim p_min_corrosion As Double = ValretroLibrary.ValretroFunctions.Arraylist_Min(p_Corrosion_Checks)
-					Dim p_max_corrosion As Double = ValretroLibrary.ValretroFunctions.Arraylist_Max(p_Corrosion_Checks, False)
-					Dim Selected_Corrosion As Double = ValretroLibrary.ValretroFunctions.InterpolateFunc(p_Corrosion_Checks(p_index_lowest),
+					Dim p_min_corrosion As Double = MecaLibrary.MecaFunctions.Arraylist_Min(p_Corrosion_Checks)
+					Dim p_max_corrosion As Double = MecaLibrary.MecaFunctions.Arraylist_Max(p_Corrosion_Checks, False)
+					Dim Selected_Corrosion As Double = MecaLibrary.MecaFunctions.InterpolateFunc(p_Corrosion_Checks(p_index_lowest),
 																		p_Corrosion_Checks(p_index_2nd_Lowest),
 																		p_SR(p_index_lowest),
 																		1,
@@ -122,7 +122,7 @@ Partial Module Riser
 
 					' Fit corrosion as a cubic of stress ratio across all retirements, then
 					' evaluate it at ratio 1.
-					Dim p_Corrosion_curve = New ValretroLibrary.Valretro_Poly_Curve_Fit.clsPoly_Curve_Fit
+					Dim p_Corrosion_curve = New MecaLibrary.Meca_Poly_Curve_Fit.clsPoly_Curve_Fit
 					p_Corrosion_curve.Degree = 3
 					For j = 0 To p_Corrosion_Checks.Count - 1
 						p_Corrosion_curve.XYAdd(p_SR.Item(j), p_Corrosion_Checks.Item(j))
@@ -227,9 +227,9 @@ Partial Module Riser
 					Corr_Arr.Add(CurrRetirement.Corrosion.Item(CorrPoint).Corrosion)
 					Ratio_Arr.Add(CurrRetirement.Worst_SR.Item(CorrPoint).Ratio)
 				Next
-				Dim IsCorrosionFound As Boolean = ValretroLibrary.ValretroFunctions.Arraylist_Found_Elem(Corr_Arr, Corr)
+				Dim IsCorrosionFound As Boolean = MecaLibrary.MecaFunctions.Arraylist_Found_Elem(Corr_Arr, Corr)
 				If IsCorrosionFound = True Then
-					Dim p_Index As Integer = ValretroLibrary.ValretroFunctions.Arraylist_Find_Index(Corr_Arr, Corr)
+					Dim p_Index As Integer = MecaLibrary.MecaFunctions.Arraylist_Find_Index(Corr_Arr, Corr)
 					p_Ratio = Ratio_Arr.Item(p_Index)
 				Else
 					p_Ratio = 0

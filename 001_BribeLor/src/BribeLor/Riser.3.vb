@@ -1,8 +1,8 @@
-Imports ValretroLibrary.MembJointLoads
-Imports ValretroLibrary.Riser_Elements
+Imports MecaLibrary.MembJointLoads
+Imports MecaLibrary.Riser_Elements
 
 Imports System.Math
-Imports ValretroLibrary
+Imports MecaLibrary
 Imports AppState
 Imports ErrorLogging
 

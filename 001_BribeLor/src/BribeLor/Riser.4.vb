@@ -1,17 +1,17 @@
 Imports BribeLor
-Imports ValretroLibrary
-Imports ValretroLibrary.ValretroUnits
-Imports ValretroLibrary.ValretroOutput
-Imports ValretroLibrary.ValretroTables
-Imports ValretroLibrary.Riser_Elements
-Imports ValretroLibrary.Valretro_Loading
-Imports ValretroLibrary.Valretro_CheckOutput
+Imports MecaLibrary
+Imports MecaLibrary.MecaUnits
+Imports MecaLibrary.MecaOutput
+Imports MecaLibrary.MecaTables
+Imports MecaLibrary.Riser_Elements
+Imports MecaLibrary.Meca_Loading
+Imports MecaLibrary.Meca_CheckOutput
 Imports IxmeTo
 Imports IxmeTo.Module_Damping
-Imports ValretroLibrary.Riser_Module
+Imports MecaLibrary.Riser_Module
 Imports IxmeTo.GenAttachUni
 Imports IxmeTo.GenAttachConc
-Imports ValretroLibrary.Baseplate_Module
+Imports MecaLibrary.Baseplate_Module
 Imports IxmeTo.Platform_Module
 
 Namespace BribeLor

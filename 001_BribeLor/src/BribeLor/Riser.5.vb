@@ -26,7 +26,7 @@ Partial Public Module Riser
                 ' ElevMatch compares elevations instead of using equality on Singles. If nothing
                 ' matches, flareIndex stays 0 and the cones start at the first element.
                 For i = 0 To Me.Elems_Drawing.Count - 1
-                    Dim TheElem = CType(Me.Elems_Drawing.Item(i), ValretroLibrary.Riser_Elements.clsRisElem)
+                    Dim TheElem = CType(Me.Elems_Drawing.Item(i), MecaLibrary.Riser_Elements.clsRisElem)
 
                     If Routines.ElevMatch(CSng(TheElem.Elev), flareStartElev) Then
                         flareIndex = i
@@ -39,7 +39,7 @@ Partial Public Module Riser
                 ' down.
                 For i = flareIndex To Me.Elems_Drawing.Count - 1
 
-                    Dim TheElem1 = CType(Me.Elems_Drawing.Item(i), ValretroLibrary.Riser_Elements.clsRisElem)
+                    Dim TheElem1 = CType(Me.Elems_Drawing.Item(i), MecaLibrary.Riser_Elements.clsRisElem)
 
                     Dim OD1 As Double = TheElem1.OD
                     Dim Thk1 As Double = TheElem1.Thk
@@ -48,11 +48,11 @@ Partial Public Module Riser
                     Dim OD2 As Double
                     Dim Thk2 As Double
                     Dim Elev2 As Double
-                    Dim TheElem2 = New ValretroLibrary.Riser_Elements.clsRisElem
+                    Dim TheElem2 = New MecaLibrary.Riser_Elements.clsRisElem
 
                     Elev2 = TheElem2.Elev
                     If i < Me.Elems_Drawing.Count - 1 Then
-                        TheElem2 = CType(Me.Elems_Drawing.Item(i + 1), ValretroLibrary.Riser_Elements.clsRisElem)
+                        TheElem2 = CType(Me.Elems_Drawing.Item(i + 1), MecaLibrary.Riser_Elements.clsRisElem)
                         OD2 = TheElem2.OD
                         Thk2 = TheElem2.Thk
                         Elev2 = TheElem2.Elev
@@ -71,12 +71,12 @@ Partial Public Module Riser
                         ' and leveling layer. Their combined thickness over 12 lifts it. Nothing
                         ' below this segment is drawn.
                         If Elev2 = 0 Then
-                            ValretroLibrary.Module_Eyeshot.DrawCone(MainMenu.MainViewport,
-                                                 CSng(OD1), CSng(OD2), CSng(Thk1 / 12), Height, 0, CSng(Elev2 + Elev_Adj + (Baseplate.Tb + DampPad.Pad_Thk + DampPad.Level_Thk) / 12), 0, ValretroLibrary.Module_Eyeshot.LayerStack)
+                            MecaLibrary.Module_Eyeshot.DrawCone(MainMenu.MainViewport,
+                                                 CSng(OD1), CSng(OD2), CSng(Thk1 / 12), Height, 0, CSng(Elev2 + Elev_Adj + (Baseplate.Tb + DampPad.Pad_Thk + DampPad.Level_Thk) / 12), 0, MecaLibrary.Module_Eyeshot.LayerStack)
                             Exit For
                         Else
-                            ValretroLibrary.Module_Eyeshot.DrawCone(MainMenu.MainViewport,
-                                                 CSng(OD1), CSng(OD2), CSng(Thk1 / 12), Height, 0, CSng(Elev2 + Elev_Adj), 0, ValretroLibrary.Module_Eyeshot.LayerStack)
+                            MecaLibrary.Module_Eyeshot.DrawCone(MainMenu.MainViewport,
+                                                 CSng(OD1), CSng(OD2), CSng(Thk1 / 12), Height, 0, CSng(Elev2 + Elev_Adj), 0, MecaLibrary.Module_Eyeshot.LayerStack)
                         End If
                     End If
                 Next
@@ -106,7 +106,7 @@ Partial Public Module Riser
                 For i = 0 To lines.Count - 1
 
                     Dim bForced As Boolean = False
-                    Dim TheDia1 = CType(lines.Item(i), ValretroLibrary.Riser_Diameters.clsDiameter)
+                    Dim TheDia1 = CType(lines.Item(i), MecaLibrary.Riser_Diameters.clsDiameter)
                     Dim elev1 As Double = TheDia1.Elevation
                     Dim dia1 As Double = TheDia1.Diameter
                     Dim elev2 As Double = 0
@@ -116,7 +116,7 @@ Partial Public Module Riser
                         elev2 = 0   'elev2 is needed for the z of the first insertion point
                         dia2 = dia1
                     Else
-                        Dim TheDia2 = CType(lines.Item(i + 1), ValretroLibrary.Riser_Diameters.clsDiameter)
+                        Dim TheDia2 = CType(lines.Item(i + 1), MecaLibrary.Riser_Diameters.clsDiameter)
                         elev2 = TheDia2.Elevation
                         dia2 = TheDia2.Diameter
                     End If
@@ -142,15 +142,15 @@ Partial Public Module Riser
                         If lines.Units_Small Then
                             ' In small units the diameter is multiplied by 12 before formatting.
                             ' The big-unit branch formats it as it is.
-                            Dim sOut As String = ValretroLibrary.ValretroUnits.Unit_Len.SendStrToForm(dia1 * 12, Units, True, False) & Space(10) & lines.Dia_Type
+                            Dim sOut As String = MecaLibrary.MecaUnits.Unit_Len.SendStrToForm(dia1 * 12, Units, True, False) & Space(10) & lines.Dia_Type
                             [dim].TextOverride = sOut
                         Else
-                            Dim sOut As String = ValretroLibrary.ValretroUnits.Unit_Len_Big.SendStrToForm(dia1, Units, True, False) & Space(10) & lines.Dia_Type
+                            Dim sOut As String = MecaLibrary.MecaUnits.Unit_Len_Big.SendStrToForm(dia1, Units, True, False) & Space(10) & lines.Dia_Type
                             [dim].TextOverride = sOut
                         End If
                         [dim].ArrowheadSize = AppState.GlobalState.MinRange
 
-                        viewport.Entities.Add([dim], ValretroLibrary.Module_Eyeshot.LayerDimension)
+                        viewport.Entities.Add([dim], MecaLibrary.Module_Eyeshot.LayerDimension)
                     End If
                 Next
                 lines = Nothing
@@ -192,10 +192,10 @@ Partial Public Module Riser
                                     New Point3D(X1 / 2, Elev_Adj, Y1 / 2), AppState.GlobalState.DefaultScale)
                             ' The radius is shown as text, so the dimension's own measured value
                             ' is not displayed.
-                            dDim.TextOverride = ValretroLibrary.ValretroUnits.Unit_Len_Big.SendStrToForm(CDbl(Val(.Radius(ii - 1))), Units, True, False)
+                            dDim.TextOverride = MecaLibrary.MecaUnits.Unit_Len_Big.SendStrToForm(CDbl(Val(.Radius(ii - 1))), Units, True, False)
                             dDim.Plane = devDept.Geometry.Plane.ZX
                             dDim.Translate(0, Elev_Adj, 0)
-                            viewport.Entities.Add(dDim, ValretroLibrary.Module_Eyeshot.LayerDimension)
+                            viewport.Entities.Add(dDim, MecaLibrary.Module_Eyeshot.LayerDimension)
 
                             'draw text with orientation
                             Dim ori As Single = CSng(.Orien(ii - 1))
@@ -204,7 +204,7 @@ Partial Public Module Riser
                             ' Y is the vertical axis in this model, so plan X/Y go to X/Z and the
                             ' guy elevation goes to Y.
                             OrienDim.InsertionPoint = New Point3D(X, Z, Y)
-                            viewport.Entities.Add(OrienDim, ValretroLibrary.Module_Eyeshot.LayerDimension)
+                            viewport.Entities.Add(OrienDim, MecaLibrary.Module_Eyeshot.LayerDimension)
                         End With
                     Next
 
@@ -226,22 +226,22 @@ Partial Public Module Riser
 
                 ' The layer is cleared first, so a redraw does not stack duplicate elevation
                 ' labels.
-                viewport.Layers.Empty(ValretroLibrary.Module_Eyeshot.LayerElevations)
+                viewport.Layers.Empty(MecaLibrary.Module_Eyeshot.LayerElevations)
 
                 If Me.Elems_Drawing.Count > 0 Then
 
                     ' The range runs one past the last index. The extra pass draws a line at
                     ' elevation 0 using the last element's OD.
                     For i As Integer = 0 To Me.Elems_Drawing.Count
-                        Dim TheElem = New ValretroLibrary.Riser_Elements.clsRisElem
+                        Dim TheElem = New MecaLibrary.Riser_Elements.clsRisElem
                         Dim OD As Double
                         Dim Elev As Double
                         If i <= Me.Elems_Drawing.Count - 1 Then
-                            TheElem = CType(Me.Elems_Drawing.Item(i), ValretroLibrary.Riser_Elements.clsRisElem)
+                            TheElem = CType(Me.Elems_Drawing.Item(i), MecaLibrary.Riser_Elements.clsRisElem)
                             OD = TheElem.OD
                             Elev = TheElem.Elev
                         Else
-                            TheElem = CType(Me.Elems_Drawing.Item(Me.Elems_Drawing.Count - 1), ValretroLibrary.Riser_Elements.clsRisElem)
+                            TheElem = CType(Me.Elems_Drawing.Item(Me.Elems_Drawing.Count - 1), MecaLibrary.Riser_Elements.clsRisElem)
                             OD = TheElem.OD
                             Elev = 0
                         End If
@@ -251,16 +251,16 @@ Partial Public Module Riser
                         ' undrawn.
                         If TheElem Is Nothing Then Exit Sub
 
-                        Dim str = site & ValretroLibrary.ValretroUnits.Unit_Elev2.SendStrToForm(Elev, Units, True, True)
+                        Dim str = site & MecaLibrary.MecaUnits.Unit_Elev2.SendStrToForm(Elev, Units, True, True)
 
                         ' The leader starts 0.25 outside the shell radius and runs to
                         ' LeftPosition, where the text is anchored.
                         Dim elevLine As New Line(OD / 2 + 0.25, Elev + Me.RefElevs.Elev_Adj, 0, AppState.GlobalState.LeftPosition, Elev + Me.RefElevs.Elev_Adj, 0)
-                        viewport.Entities.Add(elevLine, ValretroLibrary.Module_Eyeshot.LayerElevations)
+                        viewport.Entities.Add(elevLine, MecaLibrary.Module_Eyeshot.LayerElevations)
                         Dim elevDim As New Text(Plane.XY, str, AppState.GlobalState.DefaultScale, Text.alignmentType.TopLeft)
                         elevDim.InsertionPoint = New Point3D(AppState.GlobalState.LeftPosition, Elev + Me.RefElevs.Elev_Adj, 0)
 
-                        viewport.Entities.Add(elevDim, ValretroLibrary.Module_Eyeshot.LayerElevations)
+                        viewport.Entities.Add(elevDim, MecaLibrary.Module_Eyeshot.LayerElevations)
 
                     Next
 
@@ -287,7 +287,7 @@ Partial Public Module Riser
             Try
 
                 Dim Elev As Double = Elevation  'as single does funky things with text!!!
-                Dim elevStr = site & ValretroLibrary.ValretroUnits.Unit_Elev2.SendStrToForm(Elev, Units, True, True)
+                Dim elevStr = site & MecaLibrary.MecaUnits.Unit_Elev2.SendStrToForm(Elev, Units, True, True)
                 ' The diameter at this elevation sets where the leader starts, 0.25 clear of the
                 ' shell.
                 Dim elevDia As Single = CSng(FindDia(Elev - Elev_Adj, False))
@@ -425,7 +425,7 @@ Partial Public Module Riser
                             [dim].TextOverride = .Spec
                             [dim].ArrowheadSize = AppState.GlobalState.MinRange
 
-                            viewport.Entities.Add([dim], ValretroLibrary.Module_Eyeshot.LayerMaterial)
+                            viewport.Entities.Add([dim], MecaLibrary.Module_Eyeshot.LayerMaterial)
 
                         End If
                     End With
@@ -465,10 +465,10 @@ Partial Public Module Riser
 
                             Dim [dim] = New LinearDim(Plane.YX, pt1, pt2, pt3, AppState.GlobalState.DefaultScale)
 
-                            [dim].TextOverride = ValretroLibrary.ValretroUnits.Unit_Len.SendStrToForm(ThicknessVal, Units, True, False)
+                            [dim].TextOverride = MecaLibrary.MecaUnits.Unit_Len.SendStrToForm(ThicknessVal, Units, True, False)
                             [dim].ArrowheadSize = AppState.GlobalState.MinRange
 
-                            viewport.Entities.Add([dim], ValretroLibrary.Module_Eyeshot.LayerThickness)
+                            viewport.Entities.Add([dim], MecaLibrary.Module_Eyeshot.LayerThickness)
                         End If
                     Next
 

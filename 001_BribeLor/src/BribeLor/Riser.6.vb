@@ -4,7 +4,7 @@ Imports devDept.Eyeshot.Entities
 Imports devDept.Eyeshot.Translators
 Imports devDept.Geometry
 Imports devDept.Graphics
-Imports ValretroLibrary
+Imports MecaLibrary
 Imports IxmeTo
 Imports ErrorLogging
 Imports AppState
@@ -50,7 +50,7 @@ Partial Public Module Riser
 
             ' Tilting the opening stretches its vertical height at the shell to Ht/cos(tilt), so
             ' Ht 4 at tilt 60° gives 8. Tilt is not checked, and 90° divides by zero.
-            cht = bx.Ht / Cos(ValretroFunctions.DegToRad(bx.Tilt))
+            cht = bx.Ht / Cos(MecaFunctions.DegToRad(bx.Tilt))
 
             ' X where a chord of width Wid meets the shell, so the side plate starts on the shell
             ' surface. Example: diameter 10 and Wid 6 give sqrt(25 - 9) = 4.
@@ -59,10 +59,10 @@ Partial Public Module Riser
 
             cx_pnt(2) = cx_pnt(1) : cy_pnt(2) = -cht / 2
 
-            cx_pnt(3) = (elevation / 2) + bx.Proj / 12 * Cos(ValretroFunctions.DegToRad(bx.Tilt)) - bx.Ht / 2 * Sin(ValretroFunctions.DegToRad(bx.Tilt))
-            cy_pnt(3) = -bx.Proj / 12 * Sin(ValretroFunctions.DegToRad(bx.Tilt)) - bx.Ht / 2 * Cos(ValretroFunctions.DegToRad(bx.Tilt))
-            cx_pnt(4) = cx_pnt(3) + bx.Ht * Sin(ValretroFunctions.DegToRad(bx.Tilt))
-            cy_pnt(4) = cy_pnt(3) + bx.Ht * Cos(ValretroFunctions.DegToRad(bx.Tilt))
+            cx_pnt(3) = (elevation / 2) + bx.Proj / 12 * Cos(MecaFunctions.DegToRad(bx.Tilt)) - bx.Ht / 2 * Sin(MecaFunctions.DegToRad(bx.Tilt))
+            cy_pnt(3) = -bx.Proj / 12 * Sin(MecaFunctions.DegToRad(bx.Tilt)) - bx.Ht / 2 * Cos(MecaFunctions.DegToRad(bx.Tilt))
+            cx_pnt(4) = cx_pnt(3) + bx.Ht * Sin(MecaFunctions.DegToRad(bx.Tilt))
+            cy_pnt(4) = cy_pnt(3) + bx.Ht * Cos(MecaFunctions.DegToRad(bx.Tilt))
 
             For ix = 1 To 3
               bcurves.Add(New Line(cx_pnt(ix), cy_pnt(ix), cx_pnt(ix + 1), cy_pnt(ix + 1)))
@@ -85,14 +85,14 @@ Partial Public Module Riser
             ' Thickness measured vertically at the shell is Thk/12/cos(tilt), which matches Thk/12
             ' across the tilted plate. At the shell the bottom plate straddles the lower edge by
             ' half of that.
-            cy_pnt(1) = -cht / 2 + 0.5 * bx.Thk / 12 / Cos(ValretroFunctions.DegToRad(bx.Tilt))
+            cy_pnt(1) = -cht / 2 + 0.5 * bx.Thk / 12 / Cos(MecaFunctions.DegToRad(bx.Tilt))
             cx_pnt(2) = cx_pnt(1)
-            cy_pnt(2) = cy_pnt(1) - bx.Thk / 12 / Cos(ValretroFunctions.DegToRad(bx.Tilt))
+            cy_pnt(2) = cy_pnt(1) - bx.Thk / 12 / Cos(MecaFunctions.DegToRad(bx.Tilt))
 
-            cx_pnt(3) = (elevation / 2) + bx.Proj / 12 * Cos(ValretroFunctions.DegToRad(bx.Tilt)) - bx.Ht / 2 * Sin(ValretroFunctions.DegToRad(bx.Tilt))
-            cy_pnt(3) = -bx.Proj / 12 * Sin(ValretroFunctions.DegToRad(bx.Tilt)) - bx.Ht / 2 * Cos(ValretroFunctions.DegToRad(bx.Tilt))
-            cx_pnt(4) = cx_pnt(3) + bx.Thk / 12 * Sin(ValretroFunctions.DegToRad(bx.Tilt))
-            cy_pnt(4) = cy_pnt(3) + bx.Thk / 12 * Cos(ValretroFunctions.DegToRad(bx.Tilt))
+            cx_pnt(3) = (elevation / 2) + bx.Proj / 12 * Cos(MecaFunctions.DegToRad(bx.Tilt)) - bx.Ht / 2 * Sin(MecaFunctions.DegToRad(bx.Tilt))
+            cy_pnt(3) = -bx.Proj / 12 * Sin(MecaFunctions.DegToRad(bx.Tilt)) - bx.Ht / 2 * Cos(MecaFunctions.DegToRad(bx.Tilt))
+            cx_pnt(4) = cx_pnt(3) + bx.Thk / 12 * Sin(MecaFunctions.DegToRad(bx.Tilt))
+            cy_pnt(4) = cy_pnt(3) + bx.Thk / 12 * Cos(MecaFunctions.DegToRad(bx.Tilt))
 
             bcurves.Clear()
 
@@ -114,14 +114,14 @@ Partial Public Module Riser
             cx_pnt(1) = cx_pnt(1)
             cy_pnt(1) = cht / 2
             cx_pnt(2) = cx_pnt(1)
-            cy_pnt(2) = cy_pnt(1) - bx.Thk / 12 / Cos(ValretroFunctions.DegToRad(bx.Tilt))
+            cy_pnt(2) = cy_pnt(1) - bx.Thk / 12 / Cos(MecaFunctions.DegToRad(bx.Tilt))
 
             ' At the outer end the top plate sits Thk/12 inside the upper edge. At the shell it
             ' hangs its full thickness below the top edge.
-            cx_pnt(3) = (elevation / 2) + bx.Proj / 12 * Cos(ValretroFunctions.DegToRad(bx.Tilt)) + (bx.Ht / 2 - bx.Thk / 12) * Sin(ValretroFunctions.DegToRad(bx.Tilt))
-            cy_pnt(3) = -bx.Proj / 12 * Sin(ValretroFunctions.DegToRad(bx.Tilt)) + (bx.Ht / 2 - bx.Thk / 12) * Cos(ValretroFunctions.DegToRad(bx.Tilt))
-            cx_pnt(4) = cx_pnt(3) + bx.Thk / 12 * Sin(ValretroFunctions.DegToRad(bx.Tilt))
-            cy_pnt(4) = cy_pnt(3) + bx.Thk / 12 * Cos(ValretroFunctions.DegToRad(bx.Tilt))
+            cx_pnt(3) = (elevation / 2) + bx.Proj / 12 * Cos(MecaFunctions.DegToRad(bx.Tilt)) + (bx.Ht / 2 - bx.Thk / 12) * Sin(MecaFunctions.DegToRad(bx.Tilt))
+            cy_pnt(3) = -bx.Proj / 12 * Sin(MecaFunctions.DegToRad(bx.Tilt)) + (bx.Ht / 2 - bx.Thk / 12) * Cos(MecaFunctions.DegToRad(bx.Tilt))
+            cx_pnt(4) = cx_pnt(3) + bx.Thk / 12 * Sin(MecaFunctions.DegToRad(bx.Tilt))
+            cy_pnt(4) = cy_pnt(3) + bx.Thk / 12 * Cos(MecaFunctions.DegToRad(bx.Tilt))
 
             bcurves.Clear()
             For ix = 1 To 3
@@ -138,10 +138,10 @@ Partial Public Module Riser
             ' The Y axis through the origin is the stack axis used by the elevation translations.
             ' Rotating after placement swings the plates around the stack without changing their
             ' height.
-            bsolid1.Rotate(ValretroFunctions.DegToRad(bx.Orien), Vector3D.AxisY)
-            bsolid2.Rotate(ValretroFunctions.DegToRad(bx.Orien), Vector3D.AxisY)
-            bsolid3.Rotate(ValretroFunctions.DegToRad(bx.Orien), Vector3D.AxisY)
-            bsolid4.Rotate(ValretroFunctions.DegToRad(bx.Orien), Vector3D.AxisY)
+            bsolid1.Rotate(MecaFunctions.DegToRad(bx.Orien), Vector3D.AxisY)
+            bsolid2.Rotate(MecaFunctions.DegToRad(bx.Orien), Vector3D.AxisY)
+            bsolid3.Rotate(MecaFunctions.DegToRad(bx.Orien), Vector3D.AxisY)
+            bsolid4.Rotate(MecaFunctions.DegToRad(bx.Orien), Vector3D.AxisY)
 
             viewport.Entities.Add(bsolid1, LayerBreech)
             viewport.Entities.Add(bsolid2, LayerBreech)
@@ -216,7 +216,7 @@ Partial Public Module Riser
             elevation = FindDia(cx.Elev, False)
 
             c_plane = Plane.ZY
-            c_plane.Rotate(ValretroFunctions.DegToRad(-cx.Tilt), Vector3D.AxisZ, New Point3D(0, 0, 0))
+            c_plane.Rotate(MecaFunctions.DegToRad(-cx.Tilt), Vector3D.AxisZ, New Point3D(0, 0, 0))
 
             ' The same clamp as for breeches, done in inches against the diameter times 12, keeps
             ' the square root below real.
@@ -242,7 +242,7 @@ Partial Public Module Riser
             Dim bsolid2 As New Solid
 
             bsolid1.Translate(dellen, cx.Elev + Elev_Adj, 0)
-            bsolid1.Rotate(ValretroFunctions.DegToRad(cx.Orientation), Vector3D.AxisY)
+            bsolid1.Rotate(MecaFunctions.DegToRad(cx.Orientation), Vector3D.AxisY)
 
             ' Zero tilt needs no wedge. The jump still draws the elevation marker and adds the
             ' main nozzle.
@@ -251,10 +251,10 @@ Partial Public Module Riser
             ' Tilting the circle pushes one edge of the nozzle end back by r·sin(tilt) along X.
             ' Extruding r·tan(tilt) the other way along the tilted axis covers that gap. Example:
             ' OD 24 (r 1) at tilt 30° gives 0.577 along the axis, 0.5 in X.
-            Dim ct_len As Double = (cx.OD / 24) * Tan(ValretroFunctions.DegToRad(cx.Tilt))
+            Dim ct_len As Double = (cx.OD / 24) * Tan(MecaFunctions.DegToRad(cx.Tilt))
             bsolid2 = bRegion1.ExtrudeAsSolid(ct_len, 0.01)
             bsolid2.Translate(dellen, cx.Elev + Elev_Adj, 0)
-            bsolid2.Rotate(ValretroFunctions.DegToRad(cx.Orientation), Vector3D.AxisY)
+            bsolid2.Rotate(MecaFunctions.DegToRad(cx.Orientation), Vector3D.AxisY)
 
             viewport.Entities.Add(bsolid2, LayerBreech)
 101:        DrawElev(viewport, LayerBreech, cx.Elev)

@@ -1,13 +1,13 @@
 Imports System.Text
-Imports ValretroLibrary
+Imports MecaLibrary
 Imports PLUSManaged.clsPLUSFEModel
 Imports devDept.Eyeshot
 Imports devDept.Eyeshot.Entities
 Imports devDept.Geometry
 Imports devDept.Geometry.Utility
 Imports Bluebit.MatrixLibrary
-Imports ValretroLibrary.Module_Eyeshot
-Imports ValretroLibrary.ValretroUnits
+Imports MecaLibrary.Module_Eyeshot
+Imports MecaLibrary.MecaUnits
 Imports ErrorLogging
 Imports AppState
 Imports Resources2
@@ -443,11 +443,11 @@ Draw_Side_Poles:
 
 #Region "ReadOnly Properties"
 
-        Public Property CheckOut As ValretroLibrary.Valretro_CheckOutput.clsCheckOutput_Collection
+        Public Property CheckOut As MecaLibrary.Meca_CheckOutput.clsCheckOutput_Collection
             Get
                 Return _checkOutputs
             End Get
-            Set(value As ValretroLibrary.Valretro_CheckOutput.clsCheckOutput_Collection)
+            Set(value As MecaLibrary.Meca_CheckOutput.clsCheckOutput_Collection)
                 _checkOutputs = value
             End Set
         End Property
@@ -474,8 +474,8 @@ Draw_Side_Poles:
 
         ' this property when set, will help calculate elevations of all the refrence elevations in riser collection
         ' so when settings is changed, just call this property to set it and it will automatically calculate
-        Public Property RefElevs As ValretroLibrary.Valretro_RefElevs.clsRefElevs
-            Set(value As ValretroLibrary.Valretro_RefElevs.clsRefElevs)
+        Public Property RefElevs As MecaLibrary.Meca_RefElevs.clsRefElevs
+            Set(value As MecaLibrary.Meca_RefElevs.clsRefElevs)
                 _refElevations = value
                 ' The same RefElevs instance is handed to every riser and to the three Unit_Elev
                 ' holders, so later changes to it are shared by all of them.
@@ -516,29 +516,29 @@ Draw_Side_Poles:
             End Get
         End Property
 
-        Public Property Configs_NF As ValretroLibrary.Valretro_FEA.clsConfig_Collection
+        Public Property Configs_NF As MecaLibrary.Meca_FEA.clsConfig_Collection
             Get
                 Return _configsNf
             End Get
-            Set(value As ValretroLibrary.Valretro_FEA.clsConfig_Collection)
+            Set(value As MecaLibrary.Meca_FEA.clsConfig_Collection)
                 _configsNf = value
             End Set
         End Property
 
-        Public Property Configs As ValretroLibrary.Valretro_FEA.clsConfig_Collection
+        Public Property Configs As MecaLibrary.Meca_FEA.clsConfig_Collection
             Get
                 Return _configs
             End Get
-            Set(value As ValretroLibrary.Valretro_FEA.clsConfig_Collection)
+            Set(value As MecaLibrary.Meca_FEA.clsConfig_Collection)
                 _configs = value
             End Set
         End Property
 
-        Public Property chg_MainViewport As ValretroLibrary.Module_Eyeshot.clsEntityChange_Collection
+        Public Property chg_MainViewport As MecaLibrary.Module_Eyeshot.clsEntityChange_Collection
             Get
                 Return _entityChanges
             End Get
-            Set(value As ValretroLibrary.Module_Eyeshot.clsEntityChange_Collection)
+            Set(value As MecaLibrary.Module_Eyeshot.clsEntityChange_Collection)
                 _entityChanges = value
             End Set
         End Property
@@ -552,11 +552,11 @@ Draw_Side_Poles:
             End Set
         End Property
 
-        Public Property DynModes_All As ValretroLibrary.Valretro_FEA.clsDynMode_Collection
+        Public Property DynModes_All As MecaLibrary.Meca_FEA.clsDynMode_Collection
             Get
                 Return _dynModes
             End Get
-            Set(value As ValretroLibrary.Valretro_FEA.clsDynMode_Collection)
+            Set(value As MecaLibrary.Meca_FEA.clsDynMode_Collection)
                 _dynModes = value
             End Set
         End Property

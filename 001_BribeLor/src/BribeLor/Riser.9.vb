@@ -1,13 +1,13 @@
 Imports AppState
 Imports ErrorLogging
-Imports ValretroLibrary
-Imports ValretroLibrary.Valretro_CheckOutput
-Imports ValretroLibrary.Valretro_DesignTips
-Imports ValretroLibrary.Valretro_FEA
-Imports ValretroLibrary.Valretro_Loading
-Imports ValretroLibrary.Valretro_RefElevs
-Imports ValretroLibrary.ValretroOutput
-Imports ValretroLibrary.Module_Eyeshot
+Imports MecaLibrary
+Imports MecaLibrary.Meca_CheckOutput
+Imports MecaLibrary.Meca_DesignTips
+Imports MecaLibrary.Meca_FEA
+Imports MecaLibrary.Meca_Loading
+Imports MecaLibrary.Meca_RefElevs
+Imports MecaLibrary.MecaOutput
+Imports MecaLibrary.Module_Eyeshot
 Imports IxmeTo
 Imports IxmeTo.Module_Codes
 Imports IxmeTo.Module_Defl_Criteria
@@ -64,7 +64,7 @@ Partial Public Module Riser
 
             'this doesn't get set to a default value like the constructors in the classes do
             Stack_Ht = 0
-            If RefElevs Is Nothing Then RefElevs = New Valretro_RefElevs.clsRefElevs
+            If RefElevs Is Nothing Then RefElevs = New Meca_RefElevs.clsRefElevs
 
             If Settings Is Nothing Then Settings = New Classes_Settings.clsSettings_Analysis
 

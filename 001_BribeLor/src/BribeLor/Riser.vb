@@ -6,13 +6,13 @@ Imports System.Math
 Imports devDept.Eyeshot
 Imports devDept.Geometry
 Imports devDept.Graphics
-Imports ValretroLibrary.Module_Eyeshot
-Imports ValretroLibrary.Module_Code_Enum
-Imports ValretroLibrary.Riser_Diameters
-Imports ValretroLibrary.Riser_Elements
-Imports ValretroLibrary.Riser_Thickness
-Imports ValretroLibrary.Module_Layers
-Imports ValretroLibrary.MembJointLoads
+Imports MecaLibrary.Module_Eyeshot
+Imports MecaLibrary.Module_Code_Enum
+Imports MecaLibrary.Riser_Diameters
+Imports MecaLibrary.Riser_Elements
+Imports MecaLibrary.Riser_Thickness
+Imports MecaLibrary.Module_Layers
+Imports MecaLibrary.MembJointLoads
 
 Namespace BribeLor
 Partial Public Module Riser
@@ -39,7 +39,7 @@ Partial Public Module Riser
         ''' therefore begins with these empty rather than Nothing, and they become Nothing only if a
         ''' setter is passed Nothing.
         ''' </summary>
-        Private _refElevs As New ValretroLibrary.Valretro_RefElevs.clsRefElevs
+        Private _refElevs As New MecaLibrary.Meca_RefElevs.clsRefElevs
 
         Private _numOfCones As Integer
 
@@ -53,21 +53,21 @@ Partial Public Module Riser
         Private _cogUncorroded As Double
         Private _cogCorroded As Double
 
-        Private _diameters As New ValretroLibrary.Riser_Diameters.clsDiameter_Collection
-        Private _thickness As New ValretroLibrary.Riser_Thickness.clsThickness_Collection
+        Private _diameters As New MecaLibrary.Riser_Diameters.clsDiameter_Collection
+        Private _thickness As New MecaLibrary.Riser_Thickness.clsThickness_Collection
 
         Private _corrosion As New IxmeTo.Riser_Corrosion.clsCorrosion_Collection
         Private _risMatls As New IxmeTo.Riser_Material.clsRisMatl_Collection
 
-        Private _stiffRings As New ValretroLibrary.Stiffening_Rings.clsStiffener_Collection
+        Private _stiffRings As New MecaLibrary.Stiffening_Rings.clsStiffener_Collection
         ''' <summary>
         ''' This collection is separate from StiffRings and holds a different type. Adding a ring to
         ''' one does not add it to the other.
         ''' </summary>
-        Private _riserStiffRings As New ValretroLibrary.Stiffening_Rings.clsRiserStiffeningRing_Collection
+        Private _riserStiffRings As New MecaLibrary.Stiffening_Rings.clsRiserStiffeningRing_Collection
 
         Private _verStiffs As New IxmeTo.VerStiff_Module.clsVerStiff_Collection
-        Private _strucFlanges As New ValretroLibrary.StrucFlanges.clsStrucFlange_Collection
+        Private _strucFlanges As New MecaLibrary.StrucFlanges.clsStrucFlange_Collection
 
         Private _ladders As New IxmeTo.Ladder.clsLadder_Collection
         Private _platforms As New IxmeTo.Platform_Module.clsPlatform_Collection
@@ -84,25 +84,25 @@ Partial Public Module Riser
 
         Private _extLoads As New IxmeTo.ExtLoad_Module.clsExtLoad_Collection
 
-        Private _basePlate As New ValretroLibrary.Baseplate_Module.clsBaseplate
+        Private _basePlate As New MecaLibrary.Baseplate_Module.clsBaseplate
 
-        Private _risSupports As New ValretroLibrary.Module_Support.clsSupport_Collection
+        Private _risSupports As New MecaLibrary.Module_Support.clsSupport_Collection
         Private _breech As New IxmeTo.Module_Breech.clsBreech_Collection
         Private _nozzles As New IxmeTo.Module_Nozzle.clsNozzle_Collection
 
         Private _dampCriteria As New IxmeTo.Damp_Criteria_Module.clsDamp_Criteria
 
-        Private _guys As New ValretroLibrary.Module_Guys.GuySystem
+        Private _guys As New MecaLibrary.Module_Guys.clsGuySys
 
         ''' <summary>
         ''' These three element collections are separate instances. Filling or clearing one has no
         ''' effect on the other two.
         ''' </summary>
-        Private _risElems As New ValretroLibrary.Riser_Elements.clsRisElem_Collection
-        Private _elemsDrawing As New ValretroLibrary.Riser_Elements.clsRisElem_Collection
-        Private _elemsWt As New ValretroLibrary.Riser_Elements.clsRisElem_Collection
+        Private _risElems As New MecaLibrary.Riser_Elements.clsRisElem_Collection
+        Private _elemsDrawing As New MecaLibrary.Riser_Elements.clsRisElem_Collection
+        Private _elemsWt As New MecaLibrary.Riser_Elements.clsRisElem_Collection
 
-        Private _risMasses As New ValretroLibrary.MembJointLoads.clsRisMembJointLoad_Collection
+        Private _risMasses As New MecaLibrary.MembJointLoads.clsRisMembJointLoad_Collection
 
         Private _backGroundColor As New IxmeTo.clsBackGroundColor
 
@@ -114,7 +114,7 @@ Partial Public Module Riser
         ''' Each model has its own change list for the main viewport, so changes recorded for one
         ''' model are not seen by another.
         ''' </summary>
-        Private _chgMainViewportCol As New ValretroLibrary.Module_Eyeshot.clsEntityChange_Collection
+        Private _chgMainViewportCol As New MecaLibrary.Module_Eyeshot.clsEntityChange_Collection
 
         '---------------------------------------------------------------------------
         '   Units System
@@ -165,11 +165,11 @@ Partial Public Module Riser
                 Me.RisMatls.Item(0).Elev = Value
             End Set
         End Property
-        Public Property RefElevs() As ValretroLibrary.Valretro_RefElevs.clsRefElevs
+        Public Property RefElevs() As MecaLibrary.Meca_RefElevs.clsRefElevs
             Get
                 Return Me._refElevs
             End Get
-            Set(ByVal value As ValretroLibrary.Valretro_RefElevs.clsRefElevs)
+            Set(ByVal value As MecaLibrary.Meca_RefElevs.clsRefElevs)
                 ' Replacing this object also changes what Elev_Adj and Encl_Elev return, since
                 ' both read through it.
                 Me._refElevs = value
@@ -232,13 +232,13 @@ Partial Public Module Riser
         '================================================================
         '   Diameter Collection
         '================================================================
-        Public Property Diameters() As ValretroLibrary.Riser_Diameters.clsDiameter_Collection
+        Public Property Diameters() As MecaLibrary.Riser_Diameters.clsDiameter_Collection
             Get
                 ' Like the other collection getters, this returns the model's own instance, not a
                 ' copy, so a caller that edits the result edits the model.
                 Diameters = _diameters
             End Get
-            Set(ByVal value As ValretroLibrary.Riser_Diameters.clsDiameter_Collection)
+            Set(ByVal value As MecaLibrary.Riser_Diameters.clsDiameter_Collection)
                 ' Only the reference is stored. The caller and the model then share one
                 ' collection, and later edits through either one are seen by both.
                 _diameters = value
@@ -248,11 +248,11 @@ Partial Public Module Riser
         '================================================================
         '   Thickness Collection
         '================================================================
-        Public Property Thickness() As ValretroLibrary.Riser_Thickness.clsThickness_Collection
+        Public Property Thickness() As MecaLibrary.Riser_Thickness.clsThickness_Collection
             Get
                 Thickness = _thickness
             End Get
-            Set(ByVal value As ValretroLibrary.Riser_Thickness.clsThickness_Collection)
+            Set(ByVal value As MecaLibrary.Riser_Thickness.clsThickness_Collection)
                 _thickness = value
             End Set
         End Property
@@ -286,11 +286,11 @@ Partial Public Module Riser
         '================================================================
         '   Stiffening Ring Collection
         '================================================================
-        Public Property StiffRings() As ValretroLibrary.Stiffening_Rings.clsStiffener_Collection
+        Public Property StiffRings() As MecaLibrary.Stiffening_Rings.clsStiffener_Collection
             Get
                 StiffRings = _stiffRings
             End Get
-            Set(ByVal Value As ValretroLibrary.Stiffening_Rings.clsStiffener_Collection)
+            Set(ByVal Value As MecaLibrary.Stiffening_Rings.clsStiffener_Collection)
                 _stiffRings = Value
             End Set
         End Property
@@ -298,11 +298,11 @@ Partial Public Module Riser
         '================================================================
         '   Riser Stiffening Rings
         '================================================================
-        Public Property RiserStiffRings() As ValretroLibrary.Stiffening_Rings.clsRiserStiffeningRing_Collection
+        Public Property RiserStiffRings() As MecaLibrary.Stiffening_Rings.clsRiserStiffeningRing_Collection
             Get
                 Return _riserStiffRings
             End Get
-            Set(ByVal value As ValretroLibrary.Stiffening_Rings.clsRiserStiffeningRing_Collection)
+            Set(ByVal value As MecaLibrary.Stiffening_Rings.clsRiserStiffeningRing_Collection)
                 _riserStiffRings = value
             End Set
         End Property
@@ -322,11 +322,11 @@ Partial Public Module Riser
         '================================================================
         '   Structural Flange Collection
         '================================================================
-        Public Property StrucFlanges() As ValretroLibrary.StrucFlanges.clsStrucFlange_Collection
+        Public Property StrucFlanges() As MecaLibrary.StrucFlanges.clsStrucFlange_Collection
             Get
                 Return _strucFlanges
             End Get
-            Set(ByVal value As ValretroLibrary.StrucFlanges.clsStrucFlange_Collection)
+            Set(ByVal value As MecaLibrary.StrucFlanges.clsStrucFlange_Collection)
                 _strucFlanges = value
             End Set
         End Property
@@ -444,11 +444,11 @@ Partial Public Module Riser
         '================================================================
         '   Baseplate Object
         '================================================================
-        Public Property Baseplate() As ValretroLibrary.Baseplate_Module.clsBaseplate
+        Public Property Baseplate() As MecaLibrary.Baseplate_Module.clsBaseplate
             Get
                 Return _basePlate
             End Get
-            Set(ByVal value As ValretroLibrary.Baseplate_Module.clsBaseplate)
+            Set(ByVal value As MecaLibrary.Baseplate_Module.clsBaseplate)
                 _basePlate = value
             End Set
         End Property
@@ -456,11 +456,11 @@ Partial Public Module Riser
         '================================================================
         '   Elevated Support Collection
         '================================================================
-        Public Property RisSupports() As ValretroLibrary.Module_Support.clsSupport_Collection
+        Public Property RisSupports() As MecaLibrary.Module_Support.clsSupport_Collection
             Get
                 RisSupports = _risSupports
             End Get
-            Set(ByVal value As ValretroLibrary.Module_Support.clsSupport_Collection)
+            Set(ByVal value As MecaLibrary.Module_Support.clsSupport_Collection)
                 _risSupports = value
             End Set
         End Property
@@ -507,11 +507,11 @@ Partial Public Module Riser
         '================================================================
         '   Guy System
         '================================================================
-        Public Property Guys() As ValretroLibrary.Module_Guys.GuySystem
+        Public Property Guys() As MecaLibrary.Module_Guys.clsGuySys
             Get
                 Return _guys
             End Get
-            Set(ByVal value As ValretroLibrary.Module_Guys.GuySystem)
+            Set(ByVal value As MecaLibrary.Module_Guys.clsGuySys)
                 _guys = value
             End Set
         End Property
@@ -519,27 +519,27 @@ Partial Public Module Riser
         '************************************************************************
         '   Element Collections
         '************************************************************************
-        Public Property RisElems() As ValretroLibrary.Riser_Elements.clsRisElem_Collection
+        Public Property RisElems() As MecaLibrary.Riser_Elements.clsRisElem_Collection
             Get
                 RisElems = _risElems
             End Get
-            Set(ByVal value As ValretroLibrary.Riser_Elements.clsRisElem_Collection)
+            Set(ByVal value As MecaLibrary.Riser_Elements.clsRisElem_Collection)
                 _risElems = value
             End Set
         End Property
-        Public Property Elems_Drawing() As ValretroLibrary.Riser_Elements.clsRisElem_Collection
+        Public Property Elems_Drawing() As MecaLibrary.Riser_Elements.clsRisElem_Collection
             Get
                 Elems_Drawing = _elemsDrawing
             End Get
-            Set(ByVal value As ValretroLibrary.Riser_Elements.clsRisElem_Collection)
+            Set(ByVal value As MecaLibrary.Riser_Elements.clsRisElem_Collection)
                 _elemsDrawing = value
             End Set
         End Property
-        Public Property Elems_Wt() As ValretroLibrary.Riser_Elements.clsRisElem_Collection
+        Public Property Elems_Wt() As MecaLibrary.Riser_Elements.clsRisElem_Collection
             Get
                 Elems_Wt = _elemsWt
             End Get
-            Set(ByVal value As ValretroLibrary.Riser_Elements.clsRisElem_Collection)
+            Set(ByVal value As MecaLibrary.Riser_Elements.clsRisElem_Collection)
                 _elemsWt = value
             End Set
         End Property
@@ -547,11 +547,11 @@ Partial Public Module Riser
         '============================================================================================
         '   Masses
         '============================================================================================
-        Public Property RisMasses() As ValretroLibrary.MembJointLoads.clsRisMembJointLoad_Collection
+        Public Property RisMasses() As MecaLibrary.MembJointLoads.clsRisMembJointLoad_Collection
             Get
                 Return _risMasses
             End Get
-            Set(ByVal value As ValretroLibrary.MembJointLoads.clsRisMembJointLoad_Collection)
+            Set(ByVal value As MecaLibrary.MembJointLoads.clsRisMembJointLoad_Collection)
                 _risMasses = value
             End Set
         End Property
@@ -637,11 +637,11 @@ Partial Public Module Riser
         '================================================================
         '   Eyeshot Change Collection
         '================================================================
-        Public Property chg_MainViewport() As ValretroLibrary.Module_Eyeshot.clsEntityChange_Collection
+        Public Property chg_MainViewport() As MecaLibrary.Module_Eyeshot.clsEntityChange_Collection
             Get
                 chg_MainViewport = _chgMainViewportCol
             End Get
-            Set(ByVal value As ValretroLibrary.Module_Eyeshot.clsEntityChange_Collection)
+            Set(ByVal value As MecaLibrary.Module_Eyeshot.clsEntityChange_Collection)
                 _chgMainViewportCol = value
             End Set
         End Property

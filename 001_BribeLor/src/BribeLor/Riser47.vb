@@ -1,14 +1,14 @@
 Imports Bluebit.MatrixLibrary
 
-Imports ValretroLibrary.FEA_MathFunctions
-Imports ValretroLibrary.ValretroFunctions
-Imports ValretroLibrary.ValretroErrors
-Imports ValretroLibrary.ValretroEnums
-Imports ValretroLibrary.ValretroObjects
-Imports ValretroLibrary.Valretro_RecFoundation
-Imports ValretroLibrary.Valretro_RisFEA
-Imports ValretroLibrary.ValretroOutput
-Imports ValretroLibrary.Valretro_Loading
+Imports MecaLibrary.FEA_MathFunctions
+Imports MecaLibrary.MecaFunctions
+Imports MecaLibrary.ValretroErrors
+Imports MecaLibrary.ValretroEnums
+Imports MecaLibrary.ValretroObjects
+Imports MecaLibrary.Valretro_RecFoundation
+Imports MecaLibrary.Meca_RisFEA
+Imports MecaLibrary.MecaOutput
+Imports MecaLibrary.Meca_Loading
 Imports IxmeTo.Damp_Criteria_Module
 
 Imports devDept
@@ -25,7 +25,7 @@ Partial Public Module Riser
         ''' <summary>
         ''' Load the Seismic loads onto the model.
         ''' </summary>
-        Public Function Load_Seismic(FEA As RisFea, ByRef TOC As clsTOC_Collection, Units As String, ByRef Output As clsOutput_Collection) As Matrix
+        Public Function Load_Seismic(FEA As clsRisFEA, ByRef TOC As clsTOC_Collection, Units As String, ByRef Output As clsOutput_Collection) As Matrix
             Dim Seismic As New Vector
             Dim VertSeismic As New Vector
 
@@ -40,7 +40,7 @@ Partial Public Module Riser
             Dim LF As New clsLoadFac_Collection
             ' Masses are attached to tFEA and each code routine runs on tFEA, while every load
             ' vector is built against FEA.
-            Dim tFEA As RisFea = FEA.Clone
+            Dim tFEA As clsRisFEA = FEA.Clone
 
             Try
                 ' The match is on the exact string. Any value not listed falls to Case Else, and

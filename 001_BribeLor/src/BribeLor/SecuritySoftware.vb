@@ -8,7 +8,7 @@ Imports com.softwarekey.Client.WebService.XmlActivationService
 Imports com.softwarekey.Client.WebService.XmlLicenseService
 Imports com.softwarekey.Client.WebService
 Imports System.Net
-Imports ValretroLibrary
+Imports MecaLibrary
 Imports com.softwarekey.Client.Licensing
 Imports System.Text
 Imports System.Text.RegularExpressions
@@ -40,7 +40,7 @@ Public Module SecuritySoftware
             'https://stackoverflow.com/questions/2641442/set-current-threads-culture-in-code-but-on-new-threads-dont-change-it
             Application.CurrentCulture = New System.Globalization.CultureInfo(StringTable.GetString(3848))
 
-            Valretro_Version.Ver.SetVer(5, 4, 8, 6, DateSerial(2019, 7, 31))
+            Meca_Version.Ver.SetVer(5, 4, 8, 6, DateSerial(2019, 7, 31))
 
 
             'Set up mecacalc special options
@@ -58,7 +58,7 @@ Public Module SecuritySoftware
             GlobalState.IsDirty = True
             ' -----------------------------------------------
 
-            GlobalState.IsSaved = ValretroFileIO.IsValretroMasterUser()
+            GlobalState.IsSaved = MecaFileIO.IsValretroMasterUser()
             If GlobalState.IsDirty = False Then
                 GlobalState.IsSaved = True
             End If
@@ -77,7 +77,7 @@ Public Module SecuritySoftware
                 GlobalState.IsLicensed = True
 
                 mecalogappend(StringTable.GetString(14562))
-                mecalogappend(StringTable.GetString(14638) & Valretro_Version.Ver.VerNum.ToString)
+                mecalogappend(StringTable.GetString(14638) & Meca_Version.Ver.VerNum.ToString)
 
                 GlobalState.InternetNotAvailable = InternetConnection()
                 mecalogappend(StringTable.GetString(14690) & Convert.ToString(GlobalState.InternetNotAvailable))
@@ -612,7 +612,7 @@ Public Module SecuritySoftware
 
             requestUrl &= StringTable.GetString(20974) & GlobalState.MachineId
 
-            requestUrl &= StringTable.GetString(20996) & Valretro_Version.Ver.VerNum.ToString
+            requestUrl &= StringTable.GetString(20996) & Meca_Version.Ver.VerNum.ToString
 
             requestUrl &= StringTable.GetString(21018) & Status
 
@@ -691,7 +691,7 @@ Public Module SecuritySoftware
             Exit Function
         End If
 
-        SVer = LTrim(Valretro_Version.Ver.VerNum.ToString)
+        SVer = LTrim(Meca_Version.Ver.VerNum.ToString)
 
         If MsgBox(StringTable.GetString(21350), vbYesNo, StringTable.GetString(21746)) = vbYes Then
             UpdateLocation = ""
@@ -756,7 +756,7 @@ Public Module SecuritySoftware
         updateCheck1.WebServiceClient = svc
         updateCheck1.LicenseID = GlobalState.LastErrorCode
         updateCheck1.Password = GlobalState.LicenseStatus
-        updateCheck1.CurrentVersion = Valretro_Version.Ver.VerNum_String
+        updateCheck1.CurrentVersion = Meca_Version.Ver.VerNum_String
         updateCheck1.ProductUpdateName = StringTable.GetString(152)
 
         updateCheck1.WebServiceClient.Url = StringTable.GetString(22004)
@@ -780,14 +780,14 @@ Public Module SecuritySoftware
             End If
 
 
-        ElseIf updateCheck1.ActionToTake = UpdateCheck.UpdateAction.UpdateRecommended And LTrim(Valretro_Version.Ver.VerNum_String) < updateCheck1.LatestVersion Then
+        ElseIf updateCheck1.ActionToTake = UpdateCheck.UpdateAction.UpdateRecommended And LTrim(Meca_Version.Ver.VerNum_String) < updateCheck1.LatestVersion Then
 
             'User may not switch to the current version (the version check isn't exact here.  Allow time in the future to fix the update check above).
 
             Dim y As String
             y = HTMLToText(updateCheck1.ShortMessage)
 
-            Dim x As String = StringTable.GetString(22374) & Valretro_Version.Ver.VerNum_String & StringTable.GetString(22394) & updateCheck1.LatestVersion & StringTable.GetString(22522) & y & StringTable.GetString(22626)
+            Dim x As String = StringTable.GetString(22374) & Meca_Version.Ver.VerNum_String & StringTable.GetString(22394) & updateCheck1.LatestVersion & StringTable.GetString(22522) & y & StringTable.GetString(22626)
 
             Dim dat1 As Date
 
@@ -797,12 +797,12 @@ Public Module SecuritySoftware
                 dat1 = Date.Now
 
 
-                ValretroFunctions.LoadValretroUpdateVersionDate(StringTable.GetString(152))
+                MecaFunctions.LoadValretroUpdateVersionDate(StringTable.GetString(152))
 
-                If ValretroFunctions.ValretroNewUpdateVersion = Nothing Then
+                If MecaFunctions.ValretroNewUpdateVersion = Nothing Then
 
                 Else
-                    If dat1.Subtract(ValretroFunctions.ValretroNewUpdateVersion).TotalDays <= 15 Then
+                    If dat1.Subtract(MecaFunctions.ValretroNewUpdateVersion).TotalDays <= 15 Then
                         ' Skip this one
                         Return True
                     Else
@@ -891,7 +891,7 @@ Public Module SecuritySoftware
         If Units = StringTable.GetString(2008) Then
             Return 260
         Else
-            Return 80 * ValretroUnits.Unit_Elev.English_Per_Metric
+            Return 80 * MecaUnits.Unit_Elev.English_Per_Metric
 
         End If
     End Function

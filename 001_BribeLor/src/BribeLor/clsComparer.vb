@@ -15,10 +15,10 @@ Public Class clsComparerRisStiffRing_Ascending
 
 
             'convert x in clsRiserStiffeningRing
-            Dim CompX As ValretroLibrary.Stiffening_Rings.clsRiserStiffeningRing = CType(x, ValretroLibrary.Stiffening_Rings.clsRiserStiffeningRing)
+            Dim CompX As MecaLibrary.Stiffening_Rings.clsRiserStiffeningRing = CType(x, MecaLibrary.Stiffening_Rings.clsRiserStiffeningRing)
 
             'convert y in clsRiserStiffeningRing
-            Dim CompY As ValretroLibrary.Stiffening_Rings.clsRiserStiffeningRing = CType(y, ValretroLibrary.Stiffening_Rings.clsRiserStiffeningRing)
+            Dim CompY As MecaLibrary.Stiffening_Rings.clsRiserStiffeningRing = CType(y, MecaLibrary.Stiffening_Rings.clsRiserStiffeningRing)
 
             ' A Nothing item passes the cast and fails here when Elevation is read. The handler
             ' below then deals with the error.
@@ -56,10 +56,10 @@ Public Class clsComparerRisStiffRing_Descending
 
 
             'convert x in clsRiserStiffeningRing
-            Dim CompX As ValretroLibrary.Stiffening_Rings.clsRiserStiffeningRing = CType(x, ValretroLibrary.Stiffening_Rings.clsRiserStiffeningRing)
+            Dim CompX As MecaLibrary.Stiffening_Rings.clsRiserStiffeningRing = CType(x, MecaLibrary.Stiffening_Rings.clsRiserStiffeningRing)
 
             'convert y in clsRiserStiffeningRing
-            Dim CompY As ValretroLibrary.Stiffening_Rings.clsRiserStiffeningRing = CType(y, ValretroLibrary.Stiffening_Rings.clsRiserStiffeningRing)
+            Dim CompY As MecaLibrary.Stiffening_Rings.clsRiserStiffeningRing = CType(y, MecaLibrary.Stiffening_Rings.clsRiserStiffeningRing)
 
             Dim ElevX As Double = CompX.Elevation
             Dim ElevY As Double = CompY.Elevation

@@ -1,23 +1,23 @@
 Option Strict Off
 Option Explicit On
 
-Imports ValretroLibrary.Riser_Elements
-Imports ValretroLibrary.Support_Reactions
-Imports ValretroLibrary.StrucFlanges
-Imports ValretroLibrary.Valretro_GuyLug
-Imports ValretroLibrary.Stiffening_Rings
+Imports MecaLibrary.Riser_Elements
+Imports MecaLibrary.Support_Reactions
+Imports MecaLibrary.StrucFlanges
+Imports MecaLibrary.Meca_GuyLug
+Imports MecaLibrary.Stiffening_Rings
 Imports devDept.Eyeshot.Entities
 Imports devDept.Graphics
-Imports ValretroLibrary.Module_Guys
+Imports MecaLibrary.Module_Guys
 Imports devDept.Eyeshot
 Imports devDept.Eyeshot.Translators
 Imports devDept.Serialization
-Imports ValretroLibrary.Riser_Thickness
-Imports ValretroLibrary.Skirt_Module
-Imports ValretroLibrary.Module_Junction
-Imports ValretroLibrary.Damper_Support_Module
-Imports ValretroLibrary.Riser_Diameters
-Imports ValretroLibrary.Module_Rectangle
+Imports MecaLibrary.Riser_Thickness
+Imports MecaLibrary.Skirt_Module
+Imports MecaLibrary.Module_Junction
+Imports MecaLibrary.Damper_Support_Module
+Imports MecaLibrary.Riser_Diameters
+Imports MecaLibrary.Module_Rectangle
 Imports devDept.Geometry
 
 Namespace BribeLor

@@ -1,21 +1,21 @@
 Option Explicit On
-Imports ValretroLibrary.ExportFileModule
+Imports MecaLibrary.ExportFileModule
 Imports Databases.TableModule
 Imports devDept.Eyeshot
 Imports devDept.Geometry
 Imports devDept.Eyeshot.Entities
 Imports devDept.Graphics
 Imports System.Drawing
-Imports ValretroLibrary
-Imports ValretroLibrary.Beams
-Imports ValretroLibrary.Plates
-Imports ValretroLibrary.Module_Eyeshot
-Imports ValretroLibrary.Shapes
-Imports ValretroLibrary.BoltGroups
-Imports ValretroLibrary.utilities
-Imports ValretroLibrary.MaterialsProperties
-Imports ValretroLibrary.StrucFlanges
-Imports ValretroLibrary.Baseplate_Module
+Imports MecaLibrary
+Imports MecaLibrary.Beams
+Imports MecaLibrary.Plates
+Imports MecaLibrary.Module_Eyeshot
+Imports MecaLibrary.Shapes
+Imports MecaLibrary.BoltGroups
+Imports MecaLibrary.utilities
+Imports MecaLibrary.MaterialsProperties
+Imports MecaLibrary.StrucFlanges
+Imports MecaLibrary.Baseplate_Module
 
 Namespace BribeLor
 Partial Public Module Riser

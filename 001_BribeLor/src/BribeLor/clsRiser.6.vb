@@ -1,22 +1,22 @@
 Option Strict Off
 Option Explicit On
 
-Imports ValretroLibrary.Angle_Module
-Imports ValretroLibrary.Baseplate_Module
-Imports ValretroLibrary.BoltKind_Module
+Imports MecaLibrary.Angle_Module
+Imports MecaLibrary.Baseplate_Module
+Imports MecaLibrary.BoltKind_Module
 Imports IxmeTo
-Imports ValretroLibrary.Code_Module
-Imports ValretroLibrary.Ecc_Module
-Imports ValretroLibrary.Load_Module
-Imports ValretroLibrary.OilField_Module
-Imports ValretroLibrary.PipeSch_Module
-Imports ValretroLibrary.Riser_Module
-Imports ValretroLibrary.Stiffener_Module
-Imports ValretroLibrary.Support_Module
-Imports ValretroLibrary.Trunnion_Module
-Imports ValretroLibrary.Vbrace_Module
-Imports ValretroLibrary.Module_Eyeshot
-Imports ValretroLibrary
+Imports MecaLibrary.Code_Module
+Imports MecaLibrary.Ecc_Module
+Imports MecaLibrary.Load_Module
+Imports MecaLibrary.OilField_Module
+Imports MecaLibrary.PipeSch_Module
+Imports MecaLibrary.Riser_Module
+Imports MecaLibrary.Stiffener_Module
+Imports MecaLibrary.Support_Module
+Imports MecaLibrary.Trunnion_Module
+Imports MecaLibrary.Vbrace_Module
+Imports MecaLibrary.Module_Eyeshot
+Imports MecaLibrary
 Imports devDept.Eyeshot
 Imports devDept.Eyeshot.Control
 Imports devDept.Eyeshot.Entities

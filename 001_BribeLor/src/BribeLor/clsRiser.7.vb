@@ -1,14 +1,14 @@
 Option Strict Off
 Option Explicit On
-Imports ValretroLibrary.My.Resources
-Imports ValretroLibrary.Tnx_Model
-Imports ValretroLibrary.Modal_Analysis
-Imports ValretroLibrary.Tnx_Reader
+Imports MecaLibrary.My.Resources
+Imports MecaLibrary.Tnx_Model
+Imports MecaLibrary.Modal_Analysis
+Imports MecaLibrary.Tnx_Reader
 Imports IxmeTo.Module_Damping
-Imports ValretroLibrary.Module_Guys
-Imports ValretroLibrary.Valretro_Reactions
-Imports ValretroLibrary.Valretro_GuyLug
-Imports ValretroLibrary.Module_Eyeshot
+Imports MecaLibrary.Module_Guys
+Imports MecaLibrary.Valretro_Reactions
+Imports MecaLibrary.Meca_GuyLug
+Imports MecaLibrary.Module_Eyeshot
 Imports devDept
 Imports devDept.Eyeshot.Entities
 Imports devDept.Eyeshot

@@ -57,7 +57,7 @@ Partial Public Module Riser
                 If Not String.IsNullOrEmpty(zzLine.Trim) Then
                     ' Only this heading row passes an explicit color and font style; the rows
                     ' below leave them out.
-                    ValretroLibrary.ValretroRTB.RTB_Norm_Line(zzRTB, 0, zzLine, Resources2.StringTable.GetString(96496), Color.Blue, FontStyle.Regular)
+                    MecaLibrary.MecaRTB.RTB_Norm_Line(zzRTB, 0, zzLine, Resources2.StringTable.GetString(96496), Color.Blue, FontStyle.Regular)
                 End If
 
                 If Not String.IsNullOrEmpty(ProjectInfo.ClientName.Trim) Then
@@ -69,7 +69,7 @@ Partial Public Module Riser
                 End If
 
                 If Not String.IsNullOrEmpty(zzLine.Trim) Then
-                    ValretroLibrary.ValretroRTB.RTB_Norm_Line(zzRTB, 0, zzLine, Resources2.StringTable.GetString(96496))
+                    MecaLibrary.MecaRTB.RTB_Norm_Line(zzRTB, 0, zzLine, Resources2.StringTable.GetString(96496))
                 End If
 
                 If Not String.IsNullOrEmpty(CompanyInfo.CompanyAddress1.Trim) Then
@@ -142,7 +142,7 @@ Partial Public Module Riser
                 zzAddress = ""
                 zzDesc = ""
                 If Not String.IsNullOrEmpty(zzLine.Trim) Then
-                    ValretroLibrary.ValretroRTB.RTB_Norm_Line(zzRTB, 0, zzLine, Resources2.StringTable.GetString(96496))
+                    MecaLibrary.MecaRTB.RTB_Norm_Line(zzRTB, 0, zzLine, Resources2.StringTable.GetString(96496))
                 End If
 
                 If Not String.IsNullOrEmpty(CompanyInfo.CompanyAddress2.Trim) Then
@@ -216,7 +216,7 @@ Partial Public Module Riser
                 zzAddress = ""
                 zzDesc = ""
                 If Not String.IsNullOrEmpty(zzLine.Trim) Then
-                    ValretroLibrary.ValretroRTB.RTB_Norm_Line(zzRTB, 0, zzLine, Resources2.StringTable.GetString(96496))
+                    MecaLibrary.MecaRTB.RTB_Norm_Line(zzRTB, 0, zzLine, Resources2.StringTable.GetString(96496))
                 End If
 
                 'If the RichTextBox is too long for the requisite area.
@@ -279,7 +279,7 @@ Partial Public Module Riser
                 zzAddress = ""
                 zzDesc = ""
                 If Not String.IsNullOrEmpty(zzLine.Trim) Then
-                    ValretroLibrary.ValretroRTB.RTB_Norm_Line(zzRTB, 0, zzLine, Resources2.StringTable.GetString(96496))
+                    MecaLibrary.MecaRTB.RTB_Norm_Line(zzRTB, 0, zzLine, Resources2.StringTable.GetString(96496))
                 End If
 
 
@@ -349,7 +349,7 @@ Partial Public Module Riser
                 zzAddress = ""
                 zzDesc = ""
                 If Not String.IsNullOrEmpty(zzLine.Trim) Then
-                    ValretroLibrary.ValretroRTB.RTB_Norm_Line(zzRTB, 0, zzLine, Resources2.StringTable.GetString(96496))
+                    MecaLibrary.MecaRTB.RTB_Norm_Line(zzRTB, 0, zzLine, Resources2.StringTable.GetString(96496))
                 End If
 
                 ' The date is written here if no earlier slot has already shown it. Otherwise the
@@ -375,7 +375,7 @@ Partial Public Module Riser
                 zzAddress = ""
                 zzDesc = ""
                 If Not String.IsNullOrEmpty(zzLine.Trim) Then
-                    ValretroLibrary.ValretroRTB.RTB_Norm_Line(zzRTB, 0, zzLine, Resources2.StringTable.GetString(96496))
+                    MecaLibrary.MecaRTB.RTB_Norm_Line(zzRTB, 0, zzLine, Resources2.StringTable.GetString(96496))
                 End If
 
                 ' The designer is written on this last row only when all three address lines and
@@ -397,7 +397,7 @@ Partial Public Module Riser
                 zzAddress = ""
                 zzDesc = ""
                 If Not String.IsNullOrEmpty(zzLine.Trim) Then
-                    ValretroLibrary.ValretroRTB.RTB_Norm_Line(zzRTB, 0, zzLine, Resources2.StringTable.GetString(96496))
+                    MecaLibrary.MecaRTB.RTB_Norm_Line(zzRTB, 0, zzLine, Resources2.StringTable.GetString(96496))
                 End If
 
 

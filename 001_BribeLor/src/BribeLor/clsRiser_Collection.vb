@@ -3,11 +3,11 @@ Imports Devdept.Eyeshot
 Imports devDept.Eyeshot.Translators
 Imports devDept.Geometry
 Imports System.Drawing.Drawing2D
-Imports ValretroLibrary
-Imports ValretroLibrary.ExcelCode
-Imports ValretroLibrary.ValretroFunctions
-Imports ValretroLibrary.ValretroOutput
-Imports ValretroLibrary.ValretroPlot3D
+Imports MecaLibrary
+Imports MecaLibrary.ExcelCode
+Imports MecaLibrary.MecaFunctions
+Imports MecaLibrary.MecaOutput
+Imports MecaLibrary.ValretroPlot3D
 Imports IxmeTo
 Imports IxmeTo.Module_Codes
 Imports IxmeTo.Module_GeneralInfo
@@ -22,16 +22,16 @@ Partial Public Class clsRiser_Collection
     ''' Builds the whole report, appending sections in print order. The result is created before the
     ''' Try, so a caught error returns the sections built so far.
     ''' </summary>
-    Public Function Generate_Output(ByVal Units As String, ByRef TOC As ValretroLibrary.ValretroOutput.clsTOC_Collection, ByVal LiftAnal As Boolean) As ValretroLibrary.ValretroOutput.clsOutput_Collection
+    Public Function Generate_Output(ByVal Units As String, ByRef TOC As MecaLibrary.MecaOutput.clsTOC_Collection, ByVal LiftAnal As Boolean) As MecaLibrary.MecaOutput.clsOutput_Collection
 
         Dim myRangeName As String = ""
 
-        Generate_Output = New ValretroLibrary.ValretroOutput.clsOutput_Collection
+        Generate_Output = New MecaLibrary.MecaOutput.clsOutput_Collection
 
         Try
 
             ' Licensed runs add a suffix to the title.
-            Dim strTitle As String = ValretroLibrary.Valretro_Version.Ver.SoftwareTitle(My.Resources.Pre_38, AppState.GlobalState.IsLicensed)
+            Dim strTitle As String = MecaLibrary.Meca_Version.Ver.SoftwareTitle(My.Resources.Pre_38, AppState.GlobalState.IsLicensed)
             If AppState.GlobalState.IsLicensed = True Then
                 strTitle += My.Resources.Pre_104506
             End If
@@ -64,7 +64,7 @@ Partial Public Class clsRiser_Collection
             End If
             Generate_Output.AddBlank()
 
-            Generate_Output.AddHdr(My.Resources.Pre_104840, My.Resources.Pre_104876, , My.Resources.Elipses, HorizontalAlignment.Left, ValretroGeneral.ColorHdr, , FontStyle.Bold)
+            Generate_Output.AddHdr(My.Resources.Pre_104840, My.Resources.Pre_104876, , My.Resources.Elipses, HorizontalAlignment.Left, MecaGeneral.ColorHdr, , FontStyle.Bold)
 
             ' Guyed stacks, and unguyed ones with the nonlinear setting, report the nonlinear
             ' method and its load step count. The rest take the other line.

@@ -301,7 +301,7 @@ Public Class frmActivateOnline
     '----------------------------
     Private Sub txtLicense_MouseEnter(ByVal sender As Object, ByVal e As EventArgs) Handles txtLicense.MouseEnter
         ' MultiLine takes 35 arguments. Unused lines are passed as Nothing.
-        Dim strToolTip As String = ValretroLibrary.ValretroFunctions.MultiLine("Must be Numeric", "Purchaseable versions are listed in the Order Now Area of the Website Main Page", _
+        Dim strToolTip As String = MecaLibrary.MecaFunctions.MultiLine("Must be Numeric", "Purchaseable versions are listed in the Order Now Area of the Website Main Page", _
                                                                         "The Prefix for the License must be uppercase B", _
                                                                         Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, _
                                                                         Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, _
@@ -314,7 +314,7 @@ Public Class frmActivateOnline
     '----------------------------
     Private Sub txtPassword_MouseEnter(ByVal sender As Object, ByVal e As EventArgs) Handles txtPassword.MouseEnter
         ' Four lines of text here, so one fewer Nothing keeps the total at 35.
-        Dim strToolTip As String = ValretroLibrary.ValretroFunctions.MultiLine("This is the Password Assigned to Your Valretro Software", _
+        Dim strToolTip As String = MecaLibrary.MecaFunctions.MultiLine("This is the Password Assigned to Your Valretro Software", _
                                                                        "Purchaseable versions are listed in the Order Now Area of the Website Main Page", _
                                                                        "This is Not the Login Password to access the ValretroSupport Site.", _
                                                                        "For that go to the Customer Service Tab on the Company website and select ValretroSupport", _
@@ -327,7 +327,7 @@ Public Class frmActivateOnline
     '----------------------------
 
     Private Sub txtCompEmail_MouseEnter(sender As Object, e As EventArgs) Handles txtCompEmail.MouseEnter
-        Dim sTxt As String = ValretroLibrary.ValretroFunctions.MultiLine("This is the Point of Contact for Valretro", _
+        Dim sTxt As String = MecaLibrary.MecaFunctions.MultiLine("This is the Point of Contact for Valretro", _
                                                                        "Suggested ToolTip Information", _
                                                                        "Suggested ToolTip Information", _
                                                                         Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, _
@@ -338,7 +338,7 @@ Public Class frmActivateOnline
     End Sub
 
     Private Sub txtCompDesc_MouseEnter(sender As Object, e As EventArgs) Handles txtCompDesc.MouseEnter
-        Dim sTxt As String = ValretroLibrary.ValretroFunctions.MultiLine("This is the Computer Name of where the ValretroCAD is being Installed", _
+        Dim sTxt As String = MecaLibrary.MecaFunctions.MultiLine("This is the Computer Name of where the ValretroCAD is being Installed", _
                                                                    "Suggested ToolTip Information", _
                                                                    "Suggested ToolTip Information", _
                                                                             Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, _

@@ -1,9 +1,9 @@
 Namespace BribeLor
 Public Class frmDampPadEst
 
-    Public Property DampPad As IxmeTo.Module_Damping.clsDampPadMeca
+    Public Property DampPad As IxmeTo.Module_Damping.clsDampPadValretro
 
-    Sub LaunchForm(ByRef _DampPadMeca As IxmeTo.Module_Damping.clsDampPadMeca)
+    Sub LaunchForm(ByRef _DampPadMeca As IxmeTo.Module_Damping.clsDampPadValretro)
         DampPad = _DampPadMeca
         Me.ShowDialog()
         _DampPadMeca = DampPad

@@ -18,14 +18,14 @@ Partial Class frmDesignTips
     'Requise par le Concepteur Windows Form
     Private components As System.ComponentModel.IContainer
 
-    Friend _outputBox As ValretroLibrary.RTBPrintCtrl.RichTextBoxPrintCtrl
+    Friend _outputBox As MecaLibrary.RTBPrintCtrl.RichTextBoxPrintCtrl
     'REMARQUE : la procédure suivante est requise par le Concepteur Windows Form
     'Elle peut être modifiée à l'aide du Concepteur Windows Form.  
     'Ne la modifiez pas à l'aide de l'éditeur de code.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmDesignTips))
-        Me._outputBox = New ValretroLibrary.RTBPrintCtrl.RichTextBoxPrintCtrl()
+        Me._outputBox = New MecaLibrary.RTBPrintCtrl.RichTextBoxPrintCtrl()
         Me.btnClose = New System.Windows.Forms.Button()
         Me.btnPrint = New System.Windows.Forms.Button()
         Me.PrintDialog2 = New System.Windows.Forms.PrintDialog()

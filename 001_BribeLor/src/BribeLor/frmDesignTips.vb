@@ -3,7 +3,7 @@ Public Class frmDesignTips
     Private iPrint As Integer
     Private sr As System.IO.StreamReader
     Private TextFont As Font
-    Private DesignTips As ValretroLibrary.Valretro_DesignTips.clsDesignTip_Collection = New ValretroLibrary.Valretro_DesignTips.clsDesignTip_Collection
+    Private DesignTips As MecaLibrary.Meca_DesignTips.clsDesignTip_Collection = New MecaLibrary.Meca_DesignTips.clsDesignTip_Collection
 
     Private Sub frmDesignTips_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me._outputBox.Clear()
@@ -32,7 +32,7 @@ Public Class frmDesignTips
                 End With
             End If
             For index As Integer = 0 To DesignTips.Count - 1
-                Dim DesignTip As ValretroLibrary.Valretro_DesignTips.clsDesignTip = DesignTips.Item(index)
+                Dim DesignTip As MecaLibrary.Meca_DesignTips.clsDesignTip = DesignTips.Item(index)
 
                 With Me._outputBox
                     Dim LastIndex As Integer

@@ -67,7 +67,7 @@ Public Class frmDownload
 			'----------------------------------------
 
 		Catch ex As Exception
-			frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+			frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
 		End Try
 	End Sub
 
@@ -92,7 +92,7 @@ Public Class frmDownload
 			End If
 			Me.Dispose()
 		Catch ex As Exception
-			frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+			frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
 		End Try
 	End Sub
 

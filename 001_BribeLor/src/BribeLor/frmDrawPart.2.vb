@@ -3,7 +3,7 @@ Imports devDept.Eyeshot.Entities
 Imports devDept.Graphics
 Imports devDept.Eyeshot
 Imports devDept.Eyeshot.Translators
-Imports ValretroLibrary
+Imports MecaLibrary
 Imports IxmeTo
 Imports AppState
 
@@ -80,9 +80,9 @@ SkipLine:
             Dim OD_Match_ODmin__B As Single
             Dim OD_Match_ODmin__C As Single
 
-            OD_Match_ODmin__A = ValretroFunctions.InterpolateFunc(1.0, 1.5, 15, CSng(ODia), 2.7!)
-            OD_Match_ODmin__B = ValretroFunctions.InterpolateFunc(1.15, 1.65, 15, CSng(ODia), 2.7!)
-            OD_Match_ODmin__C = ValretroFunctions.InterpolateFunc(1.3, 1.8, 15, CSng(ODia), 2.7!)
+            OD_Match_ODmin__A = MecaFunctions.InterpolateFunc(1.0, 1.5, 15, CSng(ODia), 2.7!)
+            OD_Match_ODmin__B = MecaFunctions.InterpolateFunc(1.15, 1.65, 15, CSng(ODia), 2.7!)
+            OD_Match_ODmin__C = MecaFunctions.InterpolateFunc(1.3, 1.8, 15, CSng(ODia), 2.7!)
 
             ' Each offset is the hsPlanDim value divided by 12, then scaled by its factor. For
             ' example, 24 / 12 * 1.2 gives 2.4.
@@ -107,15 +107,15 @@ SkipLine:
             Dim ledimOD As New LinearDim(dimPlane, New Point3D(ODia / 2.0, BaseDist, 0), New Point3D(-ODia / 2.0, BaseDist, 0), New Point3D(0, BaseDist, dID), _dimensionScale)
             ' Diameters are multiplied by 12 before formatting, the same factor that divides
             ' hsPlanDim above.
-            ledimOD.TextOverride = "OD = " + ValretroUnits.Unit_Len.SendStrToForm(ODia * 12, Units_Form, True, False)
+            ledimOD.TextOverride = "OD = " + MecaUnits.Unit_Len.SendStrToForm(ODia * 12, Units_Form, True, False)
 
             ' The widest span takes the largest offset row and the narrowest takes the smallest,
             ' so the three dimensions nest without crossing.
             Dim ledimID As New LinearDim(dimPlane, New Point3D(BCD / 2.0, BaseDist, 0), New Point3D(-BCD / 2.0, BaseDist, 0), New Point3D(0, BaseDist, dBCD), _dimensionScale)
-            ledimID.TextOverride = "BCD = " + ValretroUnits.Unit_Len.SendStrToForm(BCD * 12, Units_Form, True, False)
+            ledimID.TextOverride = "BCD = " + MecaUnits.Unit_Len.SendStrToForm(BCD * 12, Units_Form, True, False)
 
             Dim ledimBCD As New LinearDim(dimPlane, New Point3D(ID / 2.0, BaseDist, 0), New Point3D(-ID / 2.0, BaseDist, 0), New Point3D(0, BaseDist, dOD), _dimensionScale)
-            ledimBCD.TextOverride = "ID = " + ValretroUnits.Unit_Len.SendStrToForm(ID * 12, Units_Form, True, False)
+            ledimBCD.TextOverride = "ID = " + MecaUnits.Unit_Len.SendStrToForm(ID * 12, Units_Form, True, False)
 
             '=================================================
             Dim RotAngle As Single

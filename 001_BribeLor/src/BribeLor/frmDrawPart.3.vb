@@ -1,10 +1,10 @@
 Imports devDept.Eyeshot.Entities
 Imports devDept.Eyeshot
 Imports devDept.Geometry
-Imports ValretroLibrary
-Imports ValretroLibrary.Module_Eyeshot
-Imports ValretroLibrary.ValretroFunctions
-Imports ValretroLibrary.ValretroUnits
+Imports MecaLibrary
+Imports MecaLibrary.Module_Eyeshot
+Imports MecaLibrary.MecaFunctions
+Imports MecaLibrary.MecaUnits
 Namespace BribeLor
 Partial Public Class frmDrawPart
     Inherits System.Windows.Forms.Form
@@ -363,7 +363,7 @@ Partial Public Class frmDrawPart
                 Dim indx As Integer
                 ' The scroll bar value is 1-based, while StrucFlanges is indexed from 0.
                 indx = HScrollBar1.Value
-                Dim fl As ValretroLibrary.StrucFlanges.clsStrucFlange
+                Dim fl As MecaLibrary.StrucFlanges.clsStrucFlange
                 Dim Thick As Double
                 fl = RiserData.StrucFlanges(indx - 1)
                 ' FindDia result at the flange elevation, passed in the inner diameter position of

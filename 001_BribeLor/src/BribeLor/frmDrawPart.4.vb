@@ -57,7 +57,7 @@ Partial Public Class frmDrawPart
 		Catch ex As Exception
 			' Every handler sends its exceptions to the shared message dialog, so a drawing or
 			' export error does not close the form.
-			frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+			frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
 		End Try
 		
 	End Sub
@@ -74,7 +74,7 @@ Partial Public Class frmDrawPart
 			PartViewport.Invalidate()
 			PartViewport.Entities.Regen(Nothing)
 		Catch ex As Exception
-			frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+			frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
 		End Try
 	End Sub
 
@@ -88,7 +88,7 @@ Partial Public Class frmDrawPart
 			PartViewport.Invalidate()
 			PartViewport.Entities.Regen(Nothing)
 		Catch ex As Exception
-			frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+			frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
 		End Try
     End Sub
 
@@ -101,7 +101,7 @@ Partial Public Class frmDrawPart
 			PartViewport.Invalidate()
 			PartViewport.Entities.Regen(Nothing)
 		Catch ex As Exception
-			frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+			frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
 		End Try
     End Sub
 
@@ -115,7 +115,7 @@ Partial Public Class frmDrawPart
 			PartViewport.Invalidate()
 			PartViewport.Entities.Regen(Nothing)
 		Catch ex As Exception
-			frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+			frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
 		End Try
     End Sub
 
@@ -126,7 +126,7 @@ Partial Public Class frmDrawPart
 			PartViewport.Invalidate()
 			PartViewport.Entities.Regen(Nothing)
 		Catch ex As Exception
-			frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+			frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
 		End Try
     End Sub
 
@@ -141,7 +141,7 @@ Partial Public Class frmDrawPart
 			PartViewport.ZoomFit()
 			PartViewport.Invalidate()
 		Catch ex As Exception
-			frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+			frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
 		End Try
 	End Sub
 
@@ -149,7 +149,7 @@ Partial Public Class frmDrawPart
 		Try
 			PartViewport.PrintPreview(PartViewport.Size, False)
 		Catch ex As Exception
-			frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+			frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
 		End Try
 	End Sub
 
@@ -157,7 +157,7 @@ Partial Public Class frmDrawPart
 		Try
 			PartViewport.Print(False)
 		Catch ex As Exception
-			frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+			frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
 		End Try
 	End Sub
 
@@ -167,7 +167,7 @@ Partial Public Class frmDrawPart
 			PartViewport.ZoomFit()
 			PartViewport.Invalidate()
 		Catch ex As Exception
-			frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+			frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
 		End Try
 	End Sub
 
@@ -177,7 +177,7 @@ Partial Public Class frmDrawPart
 			PartViewport.ZoomFit()
 			PartViewport.Invalidate()
 		Catch ex As Exception
-			frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+			frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
 		End Try
 	End Sub
 
@@ -187,7 +187,7 @@ Partial Public Class frmDrawPart
 			PartViewport.ZoomFit()
 			PartViewport.Invalidate()
 		Catch ex As Exception
-			frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+			frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
 		End Try
 	End Sub
 
@@ -198,7 +198,7 @@ Partial Public Class frmDrawPart
 			PartViewport.ZoomFit()
 			PartViewport.Invalidate()
 		Catch ex As Exception
-			frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+			frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
 		End Try
 	End Sub
 
@@ -208,7 +208,7 @@ Partial Public Class frmDrawPart
 			PartViewport.ZoomFit()
 			PartViewport.Invalidate()
 		Catch ex As Exception
-			frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+			frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
 		End Try
 	End Sub
 
@@ -218,7 +218,7 @@ Partial Public Class frmDrawPart
 			PartViewport.ZoomFit()
 			PartViewport.Invalidate()
 		Catch ex As Exception
-			frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+			frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
 		End Try
 	End Sub
 
@@ -226,7 +226,7 @@ Partial Public Class frmDrawPart
 		Try
 			PartViewport.CopyToClipboardRaster()
 		Catch ex As Exception
-			frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+			frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
 		End Try
 	End Sub
 
@@ -255,7 +255,7 @@ Partial Public Class frmDrawPart
 				End If
 			End If
 		Catch ex As Exception
-			frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+			frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
 		End Try
 	End Sub
 
@@ -275,7 +275,7 @@ Partial Public Class frmDrawPart
 				PartViewport.Cursor = Cursors.Default
 			End If
 		Catch ex As Exception
-			frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+			frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
 		End Try
 	End Sub
 
@@ -298,7 +298,7 @@ Partial Public Class frmDrawPart
 				End If
 			End If
 		Catch ex As Exception
-			frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+			frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
 		End Try
 	End Sub
 
@@ -306,7 +306,7 @@ Partial Public Class frmDrawPart
 		Try
 			PartViewport.PageSetup(False, True, Nothing, Nothing, Nothing)
 		Catch ex As Exception
-			frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+			frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
 		End Try
 	End Sub
 
@@ -314,7 +314,7 @@ Partial Public Class frmDrawPart
 		Try
 			PartViewport.PageSetup(False, True, Nothing, Nothing, Nothing)
 		Catch ex As Exception
-			frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+			frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
 		End Try
     End Sub
 
@@ -338,7 +338,7 @@ Partial Public Class frmDrawPart
 				PartViewport.Invalidate()
 			End If
 		Catch ex As Exception
-			frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+			frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
 		End Try
 	End Sub
 
@@ -351,7 +351,7 @@ Partial Public Class frmDrawPart
 				PartViewport.Invalidate()
 			End If
 		Catch ex As Exception
-			frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+			frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
 		End Try
 	End Sub
 
@@ -361,7 +361,7 @@ Partial Public Class frmDrawPart
 			PartViewport.DisplayMode = displayType.Rendered
 			PartViewport.Invalidate()
 		Catch ex As Exception
-			frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+			frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
 		End Try
 	End Sub
 
@@ -371,7 +371,7 @@ Partial Public Class frmDrawPart
 			PartViewport.DisplayMode = displayType.Wireframe
 			PartViewport.Invalidate()
 		Catch ex As Exception
-			frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+			frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
 		End Try
     End Sub
 
@@ -382,7 +382,7 @@ Partial Public Class frmDrawPart
 			PartViewport.DisplayMode = displayType.Shaded
 			PartViewport.Invalidate()
 		Catch ex As Exception
-			frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+			frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
 		End Try
 	End Sub
 
@@ -392,7 +392,7 @@ Partial Public Class frmDrawPart
 			PartViewport.DisplayMode = displayType.HiddenLines
 			PartViewport.Invalidate()
 		Catch ex As Exception
-			frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+			frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
 		End Try
 	End Sub
 
@@ -403,7 +403,7 @@ Partial Public Class frmDrawPart
 			PartViewport.Clear()
 			DrawPart()
 		Catch ex As Exception
-			frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+			frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
 		End Try
     End Sub
 
@@ -418,7 +418,7 @@ Partial Public Class frmDrawPart
 			myPen3.SetLineCap(Drawing2D.LineCap.Round, Drawing2D.LineCap.Round, Drawing2D.DashCap.Round)
 			Print()
         Catch ex As Exception
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
 

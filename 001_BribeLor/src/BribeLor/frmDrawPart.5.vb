@@ -1,5 +1,5 @@
 Option Explicit On
-Imports ValretroLibrary
+Imports MecaLibrary
 Imports devDept.Eyeshot
 Imports devDept.Geometry
 Imports devDept.Graphics
@@ -72,10 +72,10 @@ Partial Public Class frmDrawPart
                 strTitle = GetString(29382)
             ElseIf rdStrucFlg.Checked = True Then
                 Dim SF As StrucFlanges.clsStrucFlange = RiserData.StrucFlanges(iStrucFlg)
-                strTitle = GetString(35284) & ValretroUnits.Unit_Elev.SendStrToForm(SF.Elev, Units_Form, True, True)
+                strTitle = GetString(35284) & MecaUnits.Unit_Elev.SendStrToForm(SF.Elev, Units_Form, True, True)
             Else
-                Dim GuyLug As Valretro_GuyLug.clsGuyLugDetail = RiserData.Guys.GuySets(iStrucFlg).GuyLug
-                strTitle = GetString(35338) & ValretroUnits.Unit_Elev.SendStrToForm(GuyLug.Elevation, Units_Form, True, True)
+                Dim GuyLug As Meca_GuyLug.clsGuyLugDetail = RiserData.Guys.GuySets(iStrucFlg).GuyLug
+                strTitle = GetString(35338) & MecaUnits.Unit_Elev.SendStrToForm(GuyLug.Elevation, Units_Form, True, True)
             End If
             Dim fontTitle As New Font(Font.FontFamily, 16, FontStyle.Bold)
             Dim fontSizeTitle As SizeF = e.Graphics.MeasureString(strTitle, fontTitle)

@@ -11,10 +11,10 @@ Imports devDept.DxfReader
 Imports devDept.Serialization
 Imports System.Data.OleDb
 
-Imports ValretroLibrary.Module_Eyeshot
+Imports MecaLibrary.Module_Eyeshot
 
-Imports ValretroLibrary.Riser_BaseClasses
-Imports ValretroLibrary.Module_Guys
+Imports MecaLibrary.Riser_BaseClasses
+Imports MecaLibrary.Module_Guys
 Imports BribeLor.Riser
 Imports IxmeTo
 

@@ -13,9 +13,9 @@ Public Class frmProgress
     Public DampPadEst As Boolean
     Public Retirement As Boolean
     Public StartBGWorker As Boolean = False
-    Public TOC As ValretroLibrary.ValretroOutput.clsTOC_Collection = New ValretroLibrary.ValretroOutput.clsTOC_Collection
-    Public Output As ValretroLibrary.ValretroOutput.clsOutput_Collection = New ValretroLibrary.ValretroOutput.clsOutput_Collection
-    Public Output_Override As ValretroLibrary.ValretroOutput.clsOutput_Collection = New ValretroLibrary.ValretroOutput.clsOutput_Collection
+    Public TOC As MecaLibrary.MecaOutput.clsTOC_Collection = New MecaLibrary.MecaOutput.clsTOC_Collection
+    Public Output As MecaLibrary.MecaOutput.clsOutput_Collection = New MecaLibrary.MecaOutput.clsOutput_Collection
+    Public Output_Override As MecaLibrary.MecaOutput.clsOutput_Collection = New MecaLibrary.MecaOutput.clsOutput_Collection
     Public mainmenu As Mainmenu
     Private frm As IxmeTo.frmAnalOutput
 

@@ -1,6 +1,6 @@
 Imports IxmeTo.Tracker_Module
-Imports ValretroLibrary
-Imports ValretroLibrary.ValretroUnits
+Imports MecaLibrary
+Imports MecaLibrary.MecaUnits
 Imports IxmeTo
 Imports AppState
 

@@ -1,6 +1,6 @@
 Imports System.Drawing.Imaging
 Imports System.Drawing.Printing
-Imports ValretroLibrary.ValretroUnits
+Imports MecaLibrary.MecaUnits
 
 Namespace BribeLor
 ''' <summary>
@@ -164,9 +164,9 @@ Public Class frmShellProp
             lblElev.Text = Unit_Elev.SendStrToForm(Elev, Units_Form, True, True)
 
             'creating stack including nodes from start node to end node (the next node following the "end node" if not directly covered by the end node)
-            Dim Uncorroded_Stack As New ValretroLibrary.clsRectangle_Collection
+            Dim Uncorroded_Stack As New MecaLibrary.Module_Rectangle.clsRectangle_Collection
 
-            Dim Corroded_Stack As New ValretroLibrary.clsRectangle_Collection
+            Dim Corroded_Stack As New MecaLibrary.Module_Rectangle.clsRectangle_Collection
 
             'defining stack for uncorroded and corroded cases
             Dim IsCircular As Boolean = Riser.Shell_Composite_Elev(Elev, Corroded_Stack, Uncorroded_Stack)    'filling the current elevation and composite stack
@@ -184,7 +184,7 @@ Public Class frmShellProp
 
             'defining the thickness to consider corroded or uncorroded
             Dim Thickness As Double
-            Dim Work_Stack As New ValretroLibrary.clsRectangle_Collection
+            Dim Work_Stack As New MecaLibrary.Module_Rectangle.clsRectangle_Collection
 
             ' Only the selected case is drawn, and only it feeds the table.
             If rdCorroded.Checked Then

@@ -165,7 +165,7 @@ Public Class frmStartup
         Catch ex As Exception
             ' Nothing is rolled back. Files or aliases deleted before the failure stay deleted,
             ' and the form stays open.
-            frmCustomMessage.ShowCustomMessage(ex, ex.Message, Module_Main.MecaProjectName, Me)
+            frmCustomMessage.ShowCustomMessage(ex, ex.Message, Module_Main.ValretroProjectName, Me)
         End Try
 
 

@@ -1,4 +1,4 @@
-Imports ValretroLibrary
+Imports MecaLibrary
 Imports IxmeTo
 
 Namespace ElevationInput
@@ -71,11 +71,11 @@ Friend Class RiserElevationDialog
 
             ' The top box shows the converted top elevation plus the bottom elevation, so it reads
             ' as a level like the bottom box.
-            txtTop.Text = CStr(CDbl(ValretroUnits.Unit_Elev.SendStrToForm(GetTopElevation(), GetUnitName(), False, False)) + GetBottomElevation())
-            txtBot.Text = ValretroUnits.Unit_Elev.SendStrToForm(GetBottomElevation(), GetUnitName(), False, False)
+            txtTop.Text = CStr(CDbl(MecaUnits.Unit_Elev.SendStrToForm(GetTopElevation(), GetUnitName(), False, False)) + GetBottomElevation())
+            txtBot.Text = MecaUnits.Unit_Elev.SendStrToForm(GetBottomElevation(), GetUnitName(), False, False)
 
-            lblLen1.Text = ValretroUnits.Unit_Elev.UnitStr(GetUnitName())
-            lblLen2.Text = ValretroUnits.Unit_Elev.UnitStr(GetUnitName())
+            lblLen1.Text = MecaUnits.Unit_Elev.UnitStr(GetUnitName())
+            lblLen2.Text = MecaUnits.Unit_Elev.UnitStr(GetUnitName())
 
             If IsDataChanged = False Then
                 'Initialize form tracking class
@@ -106,8 +106,8 @@ Friend Class RiserElevationDialog
             ' Both heights are taken relative to the bottom elevation. With a unit needing no
             ' conversion, a bottom elevation of 100 and a top entry of 120 give RiserElev 20, and
             ' a bottom entry of 100 gives 0.
-            RiserElev = CSng(ValretroUnits.Unit_Elev.GetValFromForm(txtTop.Text, GetUnitName(), False) - GetBottomElevation())
-            RiserDPVAGL = CSng(ValretroUnits.Unit_Elev.GetValFromForm(txtBot.Text, GetUnitName(), False) - GetBottomElevation())
+            RiserElev = CSng(MecaUnits.Unit_Elev.GetValFromForm(txtTop.Text, GetUnitName(), False) - GetBottomElevation())
+            RiserDPVAGL = CSng(MecaUnits.Unit_Elev.GetValFromForm(txtBot.Text, GetUnitName(), False) - GetBottomElevation())
 
             myUnitStr = AppState.GlobalState.OutputPath
 

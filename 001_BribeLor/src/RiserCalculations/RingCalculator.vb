@@ -105,7 +105,7 @@ Module RingCalculator
                     ' exactly 3 uses the 1 to 3 pair.
                     If value > limits(i) And value <= limits(i + 1) Then
                         ' The arguments are narrowed to Single before interpolation.
-                        LookupAmplification = ValretroLibrary.ValretroFunctions.InterpolateFunc(CSng(factors(i)), CSng(factors(i + 1)), CSng(limits(i)), CSng(value), CSng(limits(i + 1)))
+                        LookupAmplification = MecaLibrary.MecaFunctions.InterpolateFunc(CSng(factors(i)), CSng(factors(i + 1)), CSng(limits(i)), CSng(value), CSng(limits(i + 1)))
                         Return LookupAmplification
                     End If
                 Next

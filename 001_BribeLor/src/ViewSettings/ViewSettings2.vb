@@ -1,10 +1,10 @@
 Imports System.Globalization
 Imports System.IO
-Imports ValretroLibrary
-Imports ValretroLibrary.Module_constante
-Imports ValretroLibrary.DotNetEnv
-Imports ValretroLibrary.Managers
-Imports ValretroLibrary.Module_Eyeshot
+Imports MecaLibrary
+Imports MecaLibrary.Module_constante
+Imports MecaLibrary.DotNetEnv
+Imports MecaLibrary.Managers
+Imports MecaLibrary.Module_Eyeshot
 Imports devDept.Eyeshot
 Imports BribeLor
 Imports AppState
@@ -210,7 +210,7 @@ Partial Module ViewSettings2
             file = AppDataFileSetup.GetAppDataPath() & xIni
             FileOpen(1, file, OpenMode.Output, OpenAccess.Write)
 
-            PrintLine(1, Trim(ValretroLibrary.Valretro_Version.Ver.VerNum))
+            PrintLine(1, Trim(MecaLibrary.Meca_Version.Ver.VerNum))
             PrintLine(1, GlobalState.AverageValue)
             PrintLine(1, GlobalState.Offset)
             ' Colours are stored as signed ARGB integers. Color.Red, for example, is stored as
@@ -264,7 +264,7 @@ Partial Module ViewSettings2
             file = AppDataFileSetup.GetAppDataPath() & rFraise
             ' A missing file means there are no saved sizes yet, so defaults are applied before
             ' the first write.
-            If Not ValretroFileIO.FileExists(file) Then
+            If Not MecaFileIO.FileExists(file) Then
                 ApplyDefaultSizes()
             End If
             ' The handle from FreeFile is kept in GlobalState.Priority so the catch can close it.
@@ -288,7 +288,7 @@ Partial Module ViewSettings2
         Dim file As String
         Try
             file = AppDataFileSetup.GetAppDataPath() & rForme
-            If Not ValretroFileIO.FileExists(file) Then
+            If Not MecaFileIO.FileExists(file) Then
                 ApplyDefaultSizes()
             End If
             GlobalState.Priority = FreeFile()
@@ -307,7 +307,7 @@ Partial Module ViewSettings2
         Dim file As String
         Try
             file = AppDataFileSetup.GetAppDataPath() & rForme
-            If Not ValretroFileIO.FileExists(file) Then
+            If Not MecaFileIO.FileExists(file) Then
                 Exit Sub
             End If
 
@@ -341,7 +341,7 @@ Partial Module ViewSettings2
         Dim filePath As String
         Try
             filePath = AppDataFileSetup.GetAppDataPath() & rLastSavedDir
-            If Not ValretroFileIO.FileExists(filePath) Then
+            If Not MecaFileIO.FileExists(filePath) Then
                 File.Delete(filePath)
             End If
 
@@ -367,7 +367,7 @@ Partial Module ViewSettings2
         Dim filePath As String
         Try
             filePath = AppDataFileSetup.GetAppDataPath() & RParamProd
-            If Not ValretroFileIO.FileExists(filePath) Then
+            If Not MecaFileIO.FileExists(filePath) Then
                 File.Delete(filePath)
             End If
 
@@ -390,7 +390,7 @@ Partial Module ViewSettings2
         Dim file As String
         Try
             file = AppDataFileSetup.GetAppDataPath() & RParamProd
-            If Not ValretroFileIO.FileExists(file) Then
+            If Not MecaFileIO.FileExists(file) Then
                 GlobalState.BackupName = ""
                 Exit Sub
             End If
@@ -426,7 +426,7 @@ endinput:
         Dim file As String
         Try
             file = AppDataFileSetup.GetAppDataPath() & rLastSavedDir
-            If Not ValretroFileIO.FileExists(file) Then
+            If Not MecaFileIO.FileExists(file) Then
                 Exit Sub
             End If
 
@@ -594,7 +594,7 @@ endinput:
         Try
             file = AppDataFileSetup.GetAppDataPath() & rFraise
             ' A missing file is created at once with the default sizes.
-            If Not ValretroFileIO.FileExists(file) Then
+            If Not MecaFileIO.FileExists(file) Then
                 ApplyDefaultSizes()
                 SaveWindowSize()
                 Exit Sub
@@ -771,7 +771,7 @@ endinput:
         ' Reads under en-US to match the culture SaveViewSettings writes with.
         Application.CurrentCulture = New CultureInfo("en-US")   'en_US
 
-        If Not ValretroFileIO.FileExists(file) Then
+        If Not MecaFileIO.FileExists(file) Then
             ApplyDefaultColors(e)
             SaveViewSettings()
             Exit Sub

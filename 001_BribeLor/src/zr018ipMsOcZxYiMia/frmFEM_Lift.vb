@@ -1,11 +1,11 @@
 Option Strict On
 Option Explicit On
 
-Imports ValretroLibrary
-Imports ValretroLibrary.ValretroUnits
-Imports ValretroLibrary.Valretro_RefElevs
-Imports ValretroLibrary.Riser_Thickness
-Imports ValretroLibrary.Riser_Diameters
+Imports MecaLibrary
+Imports MecaLibrary.MecaUnits
+Imports MecaLibrary.Meca_RefElevs
+Imports MecaLibrary.Riser_Thickness
+Imports MecaLibrary.Riser_Diameters
 Imports IxmeTo
 Imports IxmeTo.Module_Lift
 Imports IxmeTo.Module_Codes
@@ -317,11 +317,11 @@ Friend Class frmFEM_Lift
         pLongLength = value
     End Sub
 
-    Public Function GetElevationRefs() As ValretroLibrary.Valretro_RefElevs.clsRefElevs
+    Public Function GetElevationRefs() As MecaLibrary.Meca_RefElevs.clsRefElevs
         GetElevationRefs = c_RefElevs
     End Function
 
-    Public Sub SetElevationRefs(value As ValretroLibrary.Valretro_RefElevs.clsRefElevs)
+    Public Sub SetElevationRefs(value As MecaLibrary.Meca_RefElevs.clsRefElevs)
         c_RefElevs = value
     End Sub
 
@@ -333,11 +333,11 @@ Friend Class frmFEM_Lift
         c_Codes = value
     End Sub
 
-    Public Property Diameters As ValretroLibrary.Riser_Diameters.clsDiameter_Collection
+    Public Property Diameters As MecaLibrary.Riser_Diameters.clsDiameter_Collection
         Get
             Diameters = c_Diams
         End Get
-        Set(value As ValretroLibrary.Riser_Diameters.clsDiameter_Collection)
+        Set(value As MecaLibrary.Riser_Diameters.clsDiameter_Collection)
             c_Diams = value
         End Set
     End Property

@@ -592,7 +592,7 @@ Public Class frmFloatingNetwork
                 End If
 
                 RefreshSessionInformation()
-                lblTitle.Text = ValretroLibrary.Valretro_Version.Ver.SoftwareTitle("FileOpē Floating", GlobalState.IsLicensed)
+                lblTitle.Text = MecaLibrary.Meca_Version.Ver.SoftwareTitle("FileOpē Floating", GlobalState.IsLicensed)
 
                 ' The computer name box ends up holding the DNS host name, replacing the stored
                 ' value filled in just above.
@@ -624,7 +624,7 @@ Public Class frmFloatingNetwork
             inputLine = inputLine & "&n=" & QueryValue(NetInfo)
             inputLine = inputLine & "&e=" & QueryValue(GlobalState.LicenseServer)
             inputLine = inputLine & "&r=" & QueryValue(GlobalState.MachineId)
-            inputLine = inputLine & "&v=" & QueryValue(ValretroLibrary.Valretro_Version.Ver.VerString)
+            inputLine = inputLine & "&v=" & QueryValue(MecaLibrary.Meca_Version.Ver.VerString)
             inputLine = inputLine & "&c=" & QueryValue(Status)
 
 
@@ -964,22 +964,22 @@ Public Class frmFloatingNetwork
     End Sub
 
     Private Sub txtLicenseID_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtLicenseID.MouseEnter
-        Dim Strmsg As String = ValretroLibrary.ValretroFunctions.MultiLine(Resources2.StringTable.GetString(56556), Resources2.StringTable.GetString(56692), Resources2.StringTable.GetString(56852))
+        Dim Strmsg As String = MecaLibrary.MecaFunctions.MultiLine(Resources2.StringTable.GetString(56556), Resources2.StringTable.GetString(56692), Resources2.StringTable.GetString(56852))
         NewToolTip(txtLicenseID, Strmsg)
     End Sub
 
     Private Sub txtPassword_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPassword.MouseEnter
-        Dim Strmsg As String = ValretroLibrary.ValretroFunctions.MultiLine(Resources2.StringTable.GetString(57010), Resources2.StringTable.GetString(57180), Resources2.StringTable.GetString(57370), Resources2.StringTable.GetString(57552))
+        Dim Strmsg As String = MecaLibrary.MecaFunctions.MultiLine(Resources2.StringTable.GetString(57010), Resources2.StringTable.GetString(57180), Resources2.StringTable.GetString(57370), Resources2.StringTable.GetString(57552))
         NewToolTip(txtPassword, Strmsg)
     End Sub
 
     Private Sub txtEmail_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtEmail.MouseEnter
-        Dim Strmsg As String = ValretroLibrary.ValretroFunctions.MultiLine(Resources2.StringTable.GetString(57712), Resources2.StringTable.GetString(57844), Resources2.StringTable.GetString(58002))
+        Dim Strmsg As String = MecaLibrary.MecaFunctions.MultiLine(Resources2.StringTable.GetString(57712), Resources2.StringTable.GetString(57844), Resources2.StringTable.GetString(58002))
         NewToolTip(txtEmail, Strmsg)
     End Sub
 
     Private Sub txtCompDesc_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCompDesc.MouseEnter
-        Dim strMsg As String = ValretroLibrary.ValretroFunctions.MultiLine(Resources2.StringTable.GetString(58148), Resources2.StringTable.GetString(58380), Resources2.StringTable.GetString(58618))
+        Dim strMsg As String = MecaLibrary.MecaFunctions.MultiLine(Resources2.StringTable.GetString(58148), Resources2.StringTable.GetString(58380), Resources2.StringTable.GetString(58618))
         NewToolTip(txtCompDesc, strMsg)
     End Sub
 End Class
