@@ -9,25 +9,8 @@ Partial Public Module Code_BS
         '--- Declare Private Variables
         '----------------------------------------------------
         '--- Create Collections of Input Parameters
-        Public Property Vb As Double
-        Public Property Ds As Double
-        Public Property Dt As Double
-        Public Property Se As Double
-        Public Property s As Double
-        Public Property Ss As Double
-        Public Property Sp As Double
-        Public Property Kt As Double
-        Public Property Dist_To_Sea As Double
-        Public Property Terrain As String
         '----------------------------------------------------
-        Public Property UserInput As MecaInput.clsUserInputCollection
-        Public Property FEA As MecaLibrary.Meca_RisFEA.clsRisFEA
-        Public Property DampCriteria As Damp_Criteria_Module.clsDamp_Criteria
-        Public Property DynMode As Meca_FEA.clsDynMode
-        Public Property WindLoads As MembJointLoads.clsMembJointLoad_Collection
-        Public Property Fac_BS4076 As Double
 
-        Public Property WindPress As ArrayList
 
         '----------------------------------------------------
         '--- Set values in User_Input Collection from Form DataGridView

@@ -1,4 +1,4 @@
-Module Module_BoltMaterial
+Public Module Module_BoltMaterial
 
     ''' <summary>
     ''' No validation; unset values default to 0 and Material to Nothing.

@@ -8,7 +8,7 @@ Imports Bluebit.MatrixLibrary
 Imports MecaLibrary
 Imports MecaLibrary.MecaFileIO
 
-Module Module_Damping
+Public Module Module_Damping
 
 #Region "Damping Variables"
 

@@ -13,7 +13,7 @@ Imports MecaLibrary.Riser_Elements
 Imports System.Collections
 Imports Bluebit.MatrixLibrary
 
-Module Module_EQ_Response
+Public Module Module_EQ_Response
 
     ''' <summary>
     ''' One point of the response spectrum: a period in seconds and the spectral acceleration in g

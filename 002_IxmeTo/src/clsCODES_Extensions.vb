@@ -6,7 +6,7 @@ Imports MecaLibrary.Meca_WindConversion
 
 Imports MecaLibrary.MecaInput
 
-Module Code_CICIND99
+Public Module Code_CICIND99
     ''' <summary>
     ''' Holds the CICIND 1999 wind inputs (speed, topographical and interference factors) and moves
     ''' them between project files and the input grid.

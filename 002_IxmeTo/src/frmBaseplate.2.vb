@@ -9,13 +9,10 @@ Partial Public Class frmBaseplate
     'Required by the Windows Form Designer
 
     'Riser Object
-    Private _Diameters As New clsDiameter_Collection
     ''' <summary>
     ''' Field initializers run before InitializeComponent, so these collections already exist when
     ''' designer setup runs.
     ''' </summary>
-    Private _Thickness As New clsThickness_Collection
-    Private _RisMatls As New Riser_Material.clsRisMatl_Collection
 
     'Loading State
     Private IsGeneralTrue As Boolean = False

@@ -50,9 +50,9 @@ Partial Public Class frmBaseplate
     Public Property Elev_Max As Double
     Public Property Elev_Min As Double
     Public Property Elev_Adj As Double
-    Public Property Diameters As MecaLibrary.Riser_Diameters.clsDiameter_Collection
-    Public Property Thickness As MecaLibrary.Riser_Thickness.clsThickness_Collection
-    Public Property RisMatls As Riser_Material.clsRisMatl_Collection
+    Public Property Diameters As MecaLibrary.Riser_Diameters.clsDiameter_Collection = New MecaLibrary.Riser_Diameters.clsDiameter_Collection
+    Public Property Thickness As MecaLibrary.Riser_Thickness.clsThickness_Collection = New MecaLibrary.Riser_Thickness.clsThickness_Collection
+    Public Property RisMatls As Riser_Material.clsRisMatl_Collection = New Riser_Material.clsRisMatl_Collection
 #End Region
 
     ''' <summary>

@@ -286,8 +286,8 @@ Public Class frmDampingMenu
 
         Try
 
-            Dim Frm_Ref As frmDamping
-            Frm_Ref = New frmDamping
+            Dim Frm_Ref As frmInfo
+            Frm_Ref = New frmInfo
             Frm_Ref.ShowDialog()
         Catch ex As Exception
             frmCustomMessage.ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)

@@ -10,8 +10,6 @@ Imports MecaLibrary.BeamEightMechanicalProperties
 Partial Public Class frmDesignCodes
     Inherits System.Windows.Forms.Form
 
-    Public Property Codes As Module_Codes.clsCodes
-    Public Property Units_Form As String
     Public Property Defl_Criteria As Module_Defl_Criteria.clsDefl_Criteria
     Public Property Elev_Max As Double
     Public Property Elev_Min As Double
@@ -249,7 +247,7 @@ Partial Public Class frmDesignCodes
                     Case "None"
                         rdNone_Static.Checked = True
                     Case "Meca"
-                        rdMeca_Static.Checked = True
+                        rdValretro_Static.Checked = True
                     Case "Height"
                         rdHeight_Static.Checked = True
                     Case "Diameter"
@@ -264,7 +262,7 @@ Partial Public Class frmDesignCodes
                     Case "None"
                         rdNone_Vortex.Checked = True
                     Case "Meca"
-                        rdMeca_Vortex.Checked = True
+                        rdValretro_Vortex.Checked = True
                     Case "Height"
                         rdHeight_Vortex.Checked = True
                     Case "Diameter"
@@ -291,7 +289,7 @@ Partial Public Class frmDesignCodes
 
                 If rdNone_Static.Checked Then
                     .Static_Criteria = "None"
-                ElseIf rdMeca_Static.Checked Then
+                ElseIf rdValretro_Static.Checked Then
                     .Static_Criteria = "Meca"
                 ElseIf rdHeight_Static.Checked Then
                     .Static_Criteria = "Height"
@@ -308,7 +306,7 @@ Partial Public Class frmDesignCodes
 
                 If rdNone_Vortex.Checked Then
                     .Vortex_Criteria = "None"
-                ElseIf rdMeca_Vortex.Checked Then
+                ElseIf rdValretro_Vortex.Checked Then
                     .Vortex_Criteria = "Meca"
                 ElseIf rdHeight_Vortex.Checked Then
                     .Vortex_Criteria = "Height"

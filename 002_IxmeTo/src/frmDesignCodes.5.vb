@@ -17,7 +17,7 @@ Partial Public Class frmDesignCodes
                 ' suffix, lower-cased. Each check is a separate If, so every matching dialog
                 ' opens.
                 If dgFatigue.Item(e.ColumnIndex, e.RowIndex).Tag.ToString.Trim.ToLower.Equals(Codes.Fatigue.ToLower & "Category Help".ToLower) Then
-                    Dim ofrmCatMenu As New frmCatMenu
+                    Dim ofrmCatMenu As New frmInfo
                     Call ofrmCatMenu.ShowDialog()
                 End If
 

@@ -23,7 +23,6 @@ Partial Public Class frmDesignCodes
         Dim BackColor As Drawing.Color
     End Structure
 
-    Public Property Codes As Module_Codes.clsCodes
 
 #End Region
 

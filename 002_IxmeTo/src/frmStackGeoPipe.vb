@@ -83,7 +83,7 @@ Public Class frmStackGeoPipe
 
     Private Sub btnAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdd.Click
         Try
-            Dim unit_elev As String = "", unit_len As String = ""
+            Dim elev_unit As String = "", len_unit As String = ""
             Dim elev As Double, thk As Double
             Dim _Diameters_Col As clsDiameter_Collection, _Thickness_Col As clsThickness_Collection
             Dim _Diameters_Col_new As clsDiameter_Collection, _Thickness_Col_new As clsThickness_Collection
@@ -95,15 +95,15 @@ Public Class frmStackGeoPipe
                         ' Units_Small picks the length unit instead of the elevation unit for the
                         ' diameter conversion.
                         If Form_Dia_Col.Units_Small = True Then
-                            unit_elev = Unit_Len.UnitStr(Units_Form)
+                            elev_unit = Unit_Len.UnitStr(Units_Form)
                         Else
-                            unit_elev = Unit_Elev.UnitStr(Units_Form)
+                            elev_unit = Unit_Elev.UnitStr(Units_Form)
                         End If
 
-                        If unit_elev = "ft" Then   'convert inch to ft
+                        If elev_unit = "ft" Then   'convert inch to ft
                             ' The OD cell is in inches. For example, 24 in * 0.0833333 = 2 ft.
                             elev = .Rows(i).Cells(3).Value * 0.0833333
-                        ElseIf unit_elev = "m" Or unit_elev = "mm" Then    'convert inch to m
+                        ElseIf elev_unit = "m" Or elev_unit = "mm" Then    'convert inch to m
                             elev = (.Rows(i).Cells(3).Value * 3.280829131138021) / 1000
                         Else
                             ' Any other unit string divides by 12. For example, 24 in gives 2.

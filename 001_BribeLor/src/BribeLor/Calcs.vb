@@ -129,7 +129,7 @@ Public Module Calcs
             End If
             Exit Function
         Catch Exp As Exception
-            If Not GlobalState.HandleErrors Then Throw Exp
+            If Not GlobalState.ShowErrors Then Throw Exp
             ErrorLogger.WriteLog(Exp.Message.ToString(), GlobalState.ExportFolder, Nothing, True)
             GlobalState.IsAutoSave = False
         End Try
@@ -303,7 +303,7 @@ Public Module Calcs
             FCICIND = Fyld_p / 1.1
             Exit Function
         Catch Exp As Exception
-            If Not GlobalState.HandleErrors Then Throw Exp
+            If Not GlobalState.ShowErrors Then Throw Exp
             ErrorLogger.WriteLog(Exp.Message.ToString(), GlobalState.ExportFolder, Nothing, True)
             GlobalState.IsAutoSave = False
         End Try
@@ -343,7 +343,7 @@ Public Module Calcs
             FIndian = 0.5 * Fyld * s11 * s12
             Exit Function
         Catch Exp As Exception
-            If Not GlobalState.HandleErrors Then Throw Exp
+            If Not GlobalState.ShowErrors Then Throw Exp
             ErrorLogger.WriteLog(Exp.Message.ToString(), GlobalState.ExportFolder, Nothing, True)
             GlobalState.IsAutoSave = False
         End Try
@@ -451,7 +451,7 @@ Public Module Calcs
 
             Exit Function
         Catch Exp As Exception
-            If Not GlobalState.HandleErrors Then Throw Exp
+            If Not GlobalState.ShowErrors Then Throw Exp
             ErrorLogger.WriteLog(Exp.Message.ToString(), GlobalState.ExportFolder, Nothing, True)
             GlobalState.IsAutoSave = False
         End Try
@@ -495,7 +495,7 @@ Public Module Calcs
 
             Exit Function
         Catch Exp As Exception
-            If Not GlobalState.HandleErrors Then Throw Exp
+            If Not GlobalState.ShowErrors Then Throw Exp
             ErrorLogger.WriteLog(Exp.Message.ToString(), GlobalState.ExportFolder, Nothing, True)
             GlobalState.IsAutoSave = False
         End Try
@@ -591,7 +591,7 @@ Public Module Calcs
 
             Exit Function
         Catch Exp As Exception
-            If Not GlobalState.HandleErrors Then Throw Exp
+            If Not GlobalState.ShowErrors Then Throw Exp
             ErrorLogger.WriteLog(Exp.Message.ToString(), GlobalState.ExportFolder, Nothing, True)
             GlobalState.IsAutoSave = False
         End Try
@@ -642,7 +642,7 @@ Public Module Calcs
 
             Exit Function
         Catch Exp As Exception
-            If Not GlobalState.HandleErrors Then Throw Exp
+            If Not GlobalState.ShowErrors Then Throw Exp
             ErrorLogger.WriteLog(Exp.Message.ToString(), GlobalState.ExportFolder, Nothing, True)
             GlobalState.IsAutoSave = False
         End Try
@@ -681,7 +681,7 @@ Public Module Calcs
             End If
             Exit Function
         Catch Exp As Exception
-            If Not GlobalState.HandleErrors Then Throw Exp
+            If Not GlobalState.ShowErrors Then Throw Exp
             ErrorLogger.WriteLog(Exp.Message.ToString(), GlobalState.ExportFolder, Nothing, True)
             GlobalState.IsAutoSave = False
         End Try

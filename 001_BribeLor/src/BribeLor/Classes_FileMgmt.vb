@@ -101,7 +101,7 @@ Public Module Classes_FileMgmt
         Catch excpt As Exception
             ' With GeneralErrorFlag set, the failure is logged, autosave is turned off and False
             ' is returned, the same as when the open succeeds. Otherwise it is rethrown.
-            If AppState.GlobalState.GeneralErrorFlag = True Then
+            If AppState.GlobalState.ShowErrors = True Then
                 Call ErrorLogging.ErrorLogger.WriteLog(excpt.Message.ToString, AppState.GlobalState.ExportFolder, Nothing, True)
                 AppState.GlobalState.IsAutoSave = False
             Else

@@ -265,7 +265,7 @@ Public Module Classes_StaadPro
         Catch ex As Exception
             ' Logged errors leave a partial section in the result, and clearing IsAutoSave keeps
             ' that result from being autosaved.
-            If GlobalState.mustIgnoreErrors Then
+            If GlobalState.ShowErrors Then
                 ErrorLogger.WriteLog(ex.Message.ToString, GlobalState.ExportFolder, Nothing, True)
                 GlobalState.IsAutoSave = False
             Else
@@ -419,7 +419,7 @@ Public Module Classes_StaadPro
             End With
 
         Catch ex As Exception
-            If GlobalState.mustIgnoreErrors Then
+            If GlobalState.ShowErrors Then
                 ErrorLogger.WriteLog(ex.Message.ToString, GlobalState.ExportFolder, Nothing, True)
                 GlobalState.IsAutoSave = False
             Else
@@ -608,7 +608,7 @@ Public Module Classes_StaadPro
             StaadPro_LoadCases = sb
 
         Catch ex As Exception
-            If GlobalState.mustIgnoreErrors Then
+            If GlobalState.ShowErrors Then
                 ErrorLogger.WriteLog(ex.Message.ToString, GlobalState.ExportFolder, Nothing, True)
                 GlobalState.IsAutoSave = False
             Else

@@ -112,7 +112,7 @@ not_object:
 
             'Initial response is not to look at readings
             tbSelfSupported.Checked = True
-            Dim frmsettings As New zr018ipMsOcZxYiMia.frmRiserWeight
+            Dim frmsettings As New zr018ipMsOcZxYiMia.frmFEM_Lift
             frmsettings.ShowLiftInput(Risers.Lift, Risers.Stack_Ht, Risers.RefElevs, Risers.Codes, CurrentRiser.Diameters, Risers.Settings, Units)
             If Not frmsettings.GetIsModified() Then
 
@@ -253,7 +253,7 @@ not_object:
             ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try
     End Sub
-    Public Sub mnuGL_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuGL.Click
+    Public Sub mnuGL_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles GuyLengthMenuItem.Click
         Try
 
 

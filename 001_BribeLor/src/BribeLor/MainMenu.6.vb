@@ -21,7 +21,7 @@ Partial Public Class Mainmenu
     Public WithEvents File As System.Windows.Forms.ToolStripMenuItem
     Public WithEvents Refractory As System.Windows.Forms.ToolStripMenuItem
 
-    Sub PrnDwg_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles PrnGWDwg.Click
+    Sub PrnDwg_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles PrintGuyWireMenuItem.Click
         Try
             Dim CollOpt As New Meca_FEA.clsConfig_Collection
             CollOpt.Add(False, False, 0, 90, "Reference Upwind")

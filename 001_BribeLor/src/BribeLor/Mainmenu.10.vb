@@ -103,7 +103,7 @@ Partial Public Class Mainmenu
 
 	End Sub
 
-	Private Sub OnViewTrimetricClick(sender As Object, e As EventArgs) Handles tbIso.Click
+	Private Sub OnViewTrimetricClick(sender As Object, e As EventArgs) Handles IsoButton.Click
 
 		Try
 			'Isometric view

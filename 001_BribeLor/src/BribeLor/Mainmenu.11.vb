@@ -60,13 +60,13 @@ Partial Public Class Mainmenu
 
         Try
 
-            GlobalState.SetPendingMessage(GlobalState.OutputPath)
+            GlobalState.PendingMessage = GlobalState.OutputPath
 
             ' An empty file is created only when the pending path is missing and contains the
             ' resource-140 text. Any other missing path is left as is.
-            If System.IO.File.Exists(GlobalState.GetPendingMessage()) = False Then
-                If GlobalState.GetPendingMessage().Contains(Resources2.StringTable.GetString(140)) = True Then
-                    Using stream As System.IO.Stream = System.IO.File.Create(GlobalState.GetPendingMessage())
+            If System.IO.File.Exists(GlobalState.PendingMessage) = False Then
+                If GlobalState.PendingMessage.Contains(Resources2.StringTable.GetString(140)) = True Then
+                    Using stream As System.IO.Stream = System.IO.File.Create(GlobalState.PendingMessage)
                     End Using
                 End If
             End If
@@ -75,7 +75,7 @@ Partial Public Class Mainmenu
             ' the open project keeps its own path.
             Dim Save As String = GlobalState.OutputPath
 
-            GlobalState.OutputPath = GlobalState.GetPendingMessage()
+            GlobalState.OutputPath = GlobalState.PendingMessage
 
             If Len(GlobalState.OutputPath) <> 0 Or GlobalState.OutputPath <> Resources2.StringTable.GetString(1640) Then
 
@@ -437,7 +437,7 @@ Partial Public Class Mainmenu
 
     Private Sub OnCheckForUpdatesClick(sender As Object, e As EventArgs) Handles CheckForUpdatesToolStripMenuItem.Click
         ' CStr(True) stores the text "True".
-        GlobalState.SetUpdateCheckedText(CStr(True))
+        GlobalState.UpdateCheckedText = CStr(True)
 
         ' The log entry and message appear only when the update check returns False.
         If SecuritySoftware.CheckForUpdates = False Then
@@ -545,7 +545,7 @@ Partial Public Class Mainmenu
                                                         CurrentRiser.RisElems, True, True)
 
         ' When the error check reports a problem, no analysis runs.
-        If Error_Checking(Check_Flag:=False) = True Then
+        If Error_Checking(IsShowMsg:=False) = True Then
             Exit Sub
         End If
 

@@ -10,7 +10,6 @@ Namespace BribeLor
 Partial Public Class Mainmenu
     Inherits Form
 
-    Public Property Risers As Riser.clsRiser_Collection
 
     ''' <summary>
     ''' Runs the whole batch on the UI thread. Any exception ends the run in the Catch below, so

@@ -96,7 +96,7 @@ L0:
             ' tracker both report changes.
             If IxmeTo.Tracker_Module.IsDataChanged Then
                 If ControlTracker.IsDirty Then
-                    Dim frmExitSave As New ExitPrompts.ExitConfirmDialog
+                    Dim frmExitSave As New StackRiser.ExitConfirmDialog
                     frmExitSave.ShowWithCollection(Risers)
                     ' Only Cancel keeps the program running. Yes and any other answer both close.
                     If frmExitSave.Cancel Then
@@ -336,7 +336,7 @@ L0:
             If IsInitialized Then Exit Sub
             If IxmeTo.Tracker_Module.IsDataChanged Then
                 If ControlTracker.IsDirty Then
-                    Dim frmExitSave As New ExitPrompts.ExitConfirmDialog
+                    Dim frmExitSave As New StackRiser.ExitConfirmDialog
                     frmExitSave.ShowWithCollection(Risers)
                     If frmExitSave.Cancel Then
                         ' Cancelling the FormClosing event keeps the window open.

@@ -331,9 +331,9 @@ Partial Public Class Mainmenu
             Else
                 ViewSettings2.CheckFileName()
                 ' A pending message holds the path of the file to open on start.
-                If Not String.IsNullOrEmpty(GlobalState.GetPendingMessage()) Then
-                    GlobalState.OutputPath = GlobalState.GetPendingMessage()
-                    CustomFileName = GlobalState.GetPendingMessage()
+                If Not String.IsNullOrEmpty(GlobalState.PendingMessage) Then
+                    GlobalState.OutputPath = GlobalState.PendingMessage
+                    CustomFileName = GlobalState.PendingMessage
 
                     ' Cuts the last three characters and appends "bkp", so "Plant.m4stk" gives the
                     ' backup path "Plant.m4bkp". A path shorter than three characters makes Left

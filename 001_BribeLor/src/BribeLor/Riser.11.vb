@@ -429,7 +429,7 @@ Partial Public Module Riser
 		Catch ex As Exception
 			' When errors are handled, the message is logged, autosave is turned off and the
 			' partial output is returned.
-			If Not GlobalState.HandleErrors Then Throw ex Else ErrorLogger.WriteLog(ex.Message.ToString(), GlobalState.ExportFolder, Nothing, True)
+			If Not GlobalState.ShowErrors Then Throw ex Else ErrorLogger.WriteLog(ex.Message.ToString(), GlobalState.ExportFolder, Nothing, True)
 			GlobalState.IsAutoSave = False
 		Finally
 			' The full collection runs after both success and failure.

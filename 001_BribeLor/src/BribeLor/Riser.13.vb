@@ -213,7 +213,7 @@ Partial Public Module Riser
             Catch ex As Exception
                 ' When errors are handled, the failure is logged, autosave is turned off and
                 ' whatever output was built so far is returned.
-                If Not GlobalState.HandleErrors Then Throw ex
+                If Not GlobalState.ShowErrors Then Throw ex
                 ErrorLogger.WriteLog(ex.Message.ToString, GlobalState.ExportFolder, Nothing, True)
                 GlobalState.IsAutoSave = False
             End Try
@@ -279,7 +279,7 @@ Partial Public Module Riser
 
                 Output.Add(RetControl.Generate_Output(TOC, Units))
             Catch ex As Exception
-                If Not GlobalState.HandleErrors Then Throw ex
+                If Not GlobalState.ShowErrors Then Throw ex
                 ErrorLogger.WriteLog(ex.Message.ToString, GlobalState.ExportFolder, Nothing, True)
                 GlobalState.IsAutoSave = False
             End Try
@@ -303,7 +303,7 @@ Partial Public Module Riser
                 Next
 
             Catch ex As Exception
-                If Not GlobalState.HandleErrors Then Throw ex
+                If Not GlobalState.ShowErrors Then Throw ex
                 ErrorLogger.WriteLog(ex.Message.ToString, GlobalState.ExportFolder, Nothing, True)
                 GlobalState.IsAutoSave = False
             End Try
@@ -326,7 +326,7 @@ Partial Public Module Riser
 
 
             Catch ex As Exception
-                If Not GlobalState.HandleErrors Then Throw ex
+                If Not GlobalState.ShowErrors Then Throw ex
                 ErrorLogger.WriteLog(ex.Message.ToString, GlobalState.ExportFolder, Nothing, True)
                 GlobalState.IsAutoSave = False
             End Try

@@ -165,7 +165,7 @@ Partial Module Riser
         Catch ex As Exception
             ' With CatchErrors set, the message is logged, autosave is switched off and the
             ' partial result is returned. Otherwise the exception propagates.
-            If AppState.GlobalState.CatchErrors Then
+            If AppState.GlobalState.ShowErrors Then
                 ErrorLogging.ErrorLogger.WriteLog(ex.Message.ToString, AppState.GlobalState.ExportFolder, Nothing, True)
                 AppState.GlobalState.IsAutoSave = False
             Else
@@ -211,7 +211,7 @@ Partial Module Riser
         Catch ex As Exception
             ' With CatchErrors set, a failure logs the message, disables autosave and returns
             ' whichever lift cases were already added.
-            If AppState.GlobalState.CatchErrors Then
+            If AppState.GlobalState.ShowErrors Then
                 ErrorLogging.ErrorLogger.WriteLog(ex.Message.ToString, AppState.GlobalState.ExportFolder, Nothing, True)
                 AppState.GlobalState.IsAutoSave = False
             Else

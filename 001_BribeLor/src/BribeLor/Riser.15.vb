@@ -282,7 +282,7 @@ Partial Public Module Riser
                 ' When FormError is set, the exception is logged and autosave is turned off. The
                 ' function then returns whatever Load_Wind holds at that point, which may be empty
                 ' or partly filled. Otherwise the exception goes to the caller.
-                If GlobalState.FormError = True Then
+                If GlobalState.ShowErrors = True Then
                     ErrorLogger.WriteLog(ex.Message.ToString, GlobalState.ExportFolder, Nothing, True)
                     GlobalState.IsAutoSave = False
                     Exit Function

@@ -142,7 +142,7 @@ Partial Public Module Riser
 			Catch ex As Exception
 				' When CatchErrors is off the error goes to the caller. Otherwise it is logged and
 				' auto-save is switched off.
-				If Not GlobalState.CatchErrors Then Throw ex
+				If Not GlobalState.ShowErrors Then Throw ex
 				ErrorLogger.WriteLog(ex.Message.ToString, GlobalState.ExportFolder, Nothing, True)
 				GlobalState.IsAutoSave = False
 			End Try
@@ -268,7 +268,7 @@ Partial Public Module Riser
 				Next
 
 			Catch ex As Exception
-				If Not GlobalState.CatchErrors Then Throw ex
+				If Not GlobalState.ShowErrors Then Throw ex
 				ErrorLogger.WriteLog(ex.Message.ToString, GlobalState.ExportFolder, Nothing, True)
 				GlobalState.IsAutoSave = False
 			End Try
@@ -329,7 +329,7 @@ Partial Public Module Riser
 				Next
 
 			Catch ex As Exception
-				If Not GlobalState.CatchErrors Then Throw ex
+				If Not GlobalState.ShowErrors Then Throw ex
 				ErrorLogger.WriteLog(ex.Message.ToString, GlobalState.ExportFolder, Nothing, True)
 				GlobalState.IsAutoSave = False
 			End Try
@@ -388,7 +388,7 @@ Partial Public Module Riser
 				End With
 
 			Catch ex As Exception
-				If Not GlobalState.CatchErrors Then Throw ex
+				If Not GlobalState.ShowErrors Then Throw ex
 				ErrorLogger.WriteLog(ex.Message.ToString, GlobalState.ExportFolder, Nothing, True)
 				GlobalState.IsAutoSave = False
 			End Try
@@ -463,7 +463,7 @@ Partial Public Module Riser
 
 
 			Catch ex As Exception
-				If Not GlobalState.CatchErrors Then Throw ex
+				If Not GlobalState.ShowErrors Then Throw ex
 				ErrorLogger.WriteLog(ex.Message.ToString, GlobalState.ExportFolder, Nothing, True)
 				GlobalState.IsAutoSave = False
 			End Try

@@ -222,7 +222,7 @@ Partial Public Module Riser
                 ' When HandleErrors is off the exception goes to the caller. Otherwise it is
                 ' logged, autosave is turned off, and the collection is returned holding only the
                 ' models finished before the failure.
-                If Not GlobalState.HandleErrors Then Throw ex
+                If Not GlobalState.ShowErrors Then Throw ex
                 ErrorLogger.WriteLog(ex.Message.ToString, GlobalState.ExportFolder, Nothing, True)
                 GlobalState.IsAutoSave = False
             End Try
@@ -350,7 +350,7 @@ Partial Public Module Riser
                 ' When HandleErrors is off the exception goes to the caller. Otherwise the error
                 ' is logged, autosave is turned off, and the model is returned as far as it was
                 ' built.
-                If Not GlobalState.HandleErrors Then Throw ex
+                If Not GlobalState.ShowErrors Then Throw ex
                 ErrorLogger.WriteLog(ex.Message.ToString, GlobalState.ExportFolder, Nothing, True)
                 GlobalState.IsAutoSave = False
             End Try

@@ -438,7 +438,7 @@ Partial Public Module Riser
             Catch ex As Exception
                 ' With HandleErrors off, the exception is rethrown. Otherwise only its message is
                 ' logged to the export folder and autosave is turned off.
-                If Not AppState.GlobalState.HandleErrors Then Throw ex
+                If Not AppState.GlobalState.ShowErrors Then Throw ex
                 ErrorLogging.ErrorLogger.WriteLog(ex.Message.ToString, AppState.GlobalState.ExportFolder, Nothing, True)
                 AppState.GlobalState.IsAutoSave = False
             End Try
@@ -523,7 +523,7 @@ Partial Public Module Riser
                 ' Failures are logged here. So when HandleErrors is on, one bad case does not stop
                 ' the loop in clsRetirement_Collection.Generate_Output; its section gets a header
                 ' but no table.
-                If Not AppState.GlobalState.HandleErrors Then Throw ex
+                If Not AppState.GlobalState.ShowErrors Then Throw ex
                 ErrorLogging.ErrorLogger.WriteLog(ex.Message.ToString, AppState.GlobalState.ExportFolder, Nothing, True)
                 AppState.GlobalState.IsAutoSave = False
             End Try
@@ -580,7 +580,7 @@ Partial Public Module Riser
             Catch ex As Exception
                 ' An exception here stops the remaining cases. Sections already added stay in
                 ' Output.
-                If Not AppState.GlobalState.HandleErrors Then Throw ex
+                If Not AppState.GlobalState.ShowErrors Then Throw ex
                 ErrorLogging.ErrorLogger.WriteLog(ex.Message.ToString, AppState.GlobalState.ExportFolder, Nothing, True)
                 AppState.GlobalState.IsAutoSave = False
             End Try

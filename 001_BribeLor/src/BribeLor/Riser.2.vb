@@ -59,7 +59,7 @@ Partial Public Module Riser
             Catch ex As Exception
                 ' With CheckErr set, the error is logged, autosave is turned off and the exception
                 ' is not passed on. Otherwise it is thrown again.
-                If GlobalState.CheckErr = True Then
+                If GlobalState.ShowErrors = True Then
                     ErrorLogger.WriteLog(ex.Message.ToString, GlobalState.ExportFolder, Nothing, True)
                     GlobalState.IsAutoSave = False
                 Else
@@ -78,7 +78,7 @@ Partial Public Module Riser
                 Corrosion.Delete_Zeros()
                 Pressures.Delete_Zeros()
             Catch ex As Exception
-                If GlobalState.CheckErr = True Then
+                If GlobalState.ShowErrors = True Then
                     ErrorLogger.WriteLog(ex.Message.ToString, GlobalState.ExportFolder, Nothing, True)
                     GlobalState.IsAutoSave = False
                 Else
@@ -116,7 +116,7 @@ Partial Public Module Riser
                     Elems_Wt = Sequence(True, True, True, True, True, True, True, False, False, False, False, False, False, False, False, False, False, False, False, False, False, False, False)
                 End If
             Catch ex As Exception
-                If GlobalState.CheckErr = True Then
+                If GlobalState.ShowErrors = True Then
                     ErrorLogger.WriteLog(ex.Message.ToString, GlobalState.ExportFolder, Nothing, True)
                     GlobalState.IsAutoSave = False
                 Else
@@ -540,7 +540,7 @@ Partial Public Module Riser
 
                 Return TempRisElems
             Catch ex As Exception
-                If GlobalState.CheckErr = True Then
+                If GlobalState.ShowErrors = True Then
                     ErrorLogger.WriteLog(ex.Message.ToString, GlobalState.ExportFolder, Nothing, True)
                     GlobalState.IsAutoSave = False
                 Else
@@ -606,7 +606,7 @@ Partial Public Module Riser
                 Return Lined
             Catch ex As Exception
                 ' A swallowed exception makes the function return the default False.
-                If GlobalState.CheckErr = True Then
+                If GlobalState.ShowErrors = True Then
                     ErrorLogger.WriteLog(ex.Message.ToString, GlobalState.ExportFolder, Nothing, True)
                     GlobalState.IsAutoSave = False
                 Else

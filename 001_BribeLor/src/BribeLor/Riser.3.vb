@@ -171,7 +171,7 @@ Partial Public Module Riser
             Catch ex As Exception
                 ' When error handling is off the exception goes to the caller. Otherwise it is
                 ' logged and auto-save is turned off.
-                If GlobalState.HandleErrors = False Then Throw ex
+                If GlobalState.ShowErrors = False Then Throw ex
                 ErrorLogger.WriteLog(ex.Message.ToString, GlobalState.ExportFolder, Nothing, True)
                 GlobalState.IsAutoSave = False
             End Try

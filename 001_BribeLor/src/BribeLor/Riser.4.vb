@@ -597,7 +597,7 @@ Namespace BribeLor
                     ' Unless error handling is on, the exception goes to the caller. Otherwise it
                     ' is logged, autosave is turned off, and whatever summary was built so far is
                     ' returned.
-                    If Not AppState.GlobalState.HandleErrors Then Throw ex
+                    If Not AppState.GlobalState.ShowErrors Then Throw ex
                     ErrorLogging.ErrorLogger.WriteLog(ex.Message.ToString, AppState.GlobalState.ExportFolder, Nothing, True)
                     AppState.GlobalState.IsAutoSave = False
                 End Try

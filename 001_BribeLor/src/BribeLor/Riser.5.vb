@@ -84,7 +84,7 @@ Partial Public Module Riser
             Catch ex As Exception
                 ' When no_error is set, the error is logged and autosave is turned off instead of
                 ' raising it. Every drawing method here handles errors this way.
-                If AppState.GlobalState.no_error Then
+                If AppState.GlobalState.ShowErrors Then
                     ErrorLogging.ErrorLogger.WriteLog(ex.Message.ToString, AppState.GlobalState.ExportFolder, Nothing, True)
                     AppState.GlobalState.IsAutoSave = False
                 Else
@@ -211,7 +211,7 @@ Partial Public Module Riser
                 Next
 
             Catch ex As Exception
-                If AppState.GlobalState.no_error Then
+                If AppState.GlobalState.ShowErrors Then
                     ErrorLogging.ErrorLogger.WriteLog(ex.Message.ToString, AppState.GlobalState.ExportFolder, Nothing, True)
                     AppState.GlobalState.IsAutoSave = False
                 Else
@@ -266,7 +266,7 @@ Partial Public Module Riser
 
                 End If
             Catch ex As Exception
-                If AppState.GlobalState.no_error Then
+                If AppState.GlobalState.ShowErrors Then
                     ErrorLogging.ErrorLogger.WriteLog(ex.Message.ToString, AppState.GlobalState.ExportFolder, Nothing, True)
                     AppState.GlobalState.IsAutoSave = False
                 Else
@@ -301,7 +301,7 @@ Partial Public Module Riser
                 viewport.Entities.Add(elevDim, tempLayer)
 
             Catch ex As Exception
-                If AppState.GlobalState.no_error Then
+                If AppState.GlobalState.ShowErrors Then
                     ErrorLogging.ErrorLogger.WriteLog(ex.Message.ToString, AppState.GlobalState.ExportFolder, Nothing, True)
                     AppState.GlobalState.IsAutoSave = False
                 Else
@@ -380,7 +380,7 @@ Partial Public Module Riser
                 End If
 
             Catch ex As Exception
-                If AppState.GlobalState.no_error Then
+                If AppState.GlobalState.ShowErrors Then
                     ErrorLogging.ErrorLogger.WriteLog(ex.Message.ToString, AppState.GlobalState.ExportFolder, Nothing, True)
                     AppState.GlobalState.IsAutoSave = False
                 Else
@@ -433,7 +433,7 @@ Partial Public Module Riser
                 Next
 
             Catch ex As Exception
-                If AppState.GlobalState.no_error Then
+                If AppState.GlobalState.ShowErrors Then
                     ErrorLogging.ErrorLogger.WriteLog(ex.Message.ToString, AppState.GlobalState.ExportFolder, Nothing, True)
                     AppState.GlobalState.IsAutoSave = False
                 Else
@@ -474,7 +474,7 @@ Partial Public Module Riser
 
                 End With
             Catch ex As Exception
-                If AppState.GlobalState.no_error Then
+                If AppState.GlobalState.ShowErrors Then
                     ErrorLogging.ErrorLogger.WriteLog(ex.Message.ToString, AppState.GlobalState.ExportFolder, Nothing, True)
                     AppState.GlobalState.IsAutoSave = False
                 Else

@@ -178,7 +178,7 @@ Partial Public Module Riser
         ' The Try wraps the whole loop, so one failing entry stops the rest from drawing. With
         ' CatchErrors off the error goes to the caller. Otherwise it is logged and autosave is
         ' turned off.
-        If Not GlobalState.CatchErrors Then Throw ex
+        If Not GlobalState.ShowErrors Then Throw ex
         ErrorLogger.WriteLog(ex.Message.ToString, GlobalState.ExportFolder, Nothing, True)
         GlobalState.IsAutoSave = False
 
@@ -266,7 +266,7 @@ Partial Public Module Riser
         Next i
 
       Catch ex As Exception
-        If Not GlobalState.CatchErrors Then Throw ex
+        If Not GlobalState.ShowErrors Then Throw ex
         ErrorLogger.WriteLog(ex.Message.ToString, GlobalState.ExportFolder, Nothing, True)
         GlobalState.IsAutoSave = False
 
@@ -299,7 +299,7 @@ Partial Public Module Riser
         End With
 
       Catch ex As Exception
-        If Not GlobalState.CatchErrors Then Throw ex
+        If Not GlobalState.ShowErrors Then Throw ex
         ErrorLogger.WriteLog(ex.Message.ToString, GlobalState.ExportFolder, Nothing, True)
         GlobalState.IsAutoSave = False
 
@@ -431,7 +431,7 @@ Partial Public Module Riser
         End With
 
       Catch ex As Exception
-        If Not GlobalState.CatchErrors Then Throw ex
+        If Not GlobalState.ShowErrors Then Throw ex
         ErrorLogger.WriteLog(ex.Message.ToString, GlobalState.ExportFolder, Nothing, True)
         GlobalState.IsAutoSave = False
 

@@ -102,7 +102,7 @@ Partial Module Riser
             Catch ex As Exception
                 ' With CatchErrors off the exception goes to the caller unlogged; otherwise it is
                 ' logged and autosave is turned off.
-                If Not GlobalState.CatchErrors Then Throw ex
+                If Not GlobalState.ShowErrors Then Throw ex
                 ErrorLogger.WriteLog(ex.Message.ToString, GlobalState.ExportFolder, Nothing, True)
                 GlobalState.IsAutoSave = False
             End Try
@@ -191,7 +191,7 @@ Partial Module Riser
 
             Catch ex As Exception
                 DrawStrakes = False
-                If Not GlobalState.CatchErrors Then Throw ex
+                If Not GlobalState.ShowErrors Then Throw ex
                 ErrorLogger.WriteLog(ex.Message.ToString, GlobalState.ExportFolder, Nothing, True)
                 GlobalState.IsAutoSave = False
                 Return False
@@ -425,7 +425,7 @@ Partial Module Riser
                 End If
 
             Catch ex As Exception
-                If Not GlobalState.CatchErrors Then Throw ex
+                If Not GlobalState.ShowErrors Then Throw ex
                 ErrorLogger.WriteLog(ex.Message.ToString, GlobalState.ExportFolder, Nothing, True)
                 GlobalState.IsAutoSave = False
             End Try

@@ -400,7 +400,7 @@ Partial Public Module Riser
                 ' With error trapping off, the exception goes to the caller. With it on, the error
                 ' is logged, autosave is turned off, and Load_Seismic is returned as far as it was
                 ' built, possibly still an empty matrix.
-                If Not AppState.GlobalState.TrapErrors Then Throw ex
+                If Not AppState.GlobalState.ShowErrors Then Throw ex
                 ErrorLogging.ErrorLogger.WriteLog(ex.Message.ToString(), AppState.GlobalState.ExportFolder, Nothing, True)
                 AppState.GlobalState.IsAutoSave = False
             End Try

@@ -772,9 +772,9 @@ Public Module SecuritySoftware
 
         If updateCheck1.ActionToTake = UpdateCheck.UpdateAction.NoUpdate Then
 
-            If GlobalState.GetUpdateCheckedText() Then
+            If GlobalState.UpdateCheckedText Then
                 MessageBox.Show(StringTable.GetString(22272), StringTable.GetString(22346), MessageBoxButtons.OK, MessageBoxIcon.Information)
-                GlobalState.SetUpdateCheckedText(False)
+                GlobalState.UpdateCheckedText = False
 
                 Return True
             End If
@@ -791,7 +791,7 @@ Public Module SecuritySoftware
 
             Dim dat1 As Date
 
-            If GlobalState.GetUpdateCheckedText() Then
+            If GlobalState.UpdateCheckedText Then
 
             Else
                 dat1 = Date.Now

@@ -36,7 +36,7 @@ Public Class clsComparerRisStiffRing_Ascending
         Catch ex As Exception
             ' Outside debug mode the error goes back to the caller. In debug mode it is logged,
             ' autosave is switched off and the function returns 0.
-            If Not GlobalState.debug Then Throw ex
+            If Not GlobalState.ShowErrors Then Throw ex
             ErrorLogger.WriteLog(ex.Message.ToString, GlobalState.ExportFolder, Nothing, True)
             GlobalState.IsAutoSave = False
         End Try
@@ -70,7 +70,7 @@ Public Class clsComparerRisStiffRing_Descending
             If ElevX < ElevY Then Return 1
 
         Catch ex As Exception
-            If Not GlobalState.debug Then Throw ex
+            If Not GlobalState.ShowErrors Then Throw ex
             ErrorLogger.WriteLog(ex.Message.ToString, GlobalState.ExportFolder, Nothing, True)
             GlobalState.IsAutoSave = False
         End Try
@@ -98,7 +98,7 @@ Public Class clsCompareArrayList_Ascending
 
 
         Catch ex As Exception
-            If Not GlobalState.debug Then Throw ex
+            If Not GlobalState.ShowErrors Then Throw ex
             ErrorLogger.WriteLog(ex.Message.ToString, GlobalState.ExportFolder, Nothing, True)
             GlobalState.IsAutoSave = False
         End Try
@@ -123,7 +123,7 @@ Public Class clsCompareArrayList_Descending
             If CompX < CompY Then Return 1
 
         Catch ex As Exception
-            If Not GlobalState.debug Then Throw ex
+            If Not GlobalState.ShowErrors Then Throw ex
             ErrorLogger.WriteLog(ex.Message.ToString, GlobalState.ExportFolder, Nothing, True)
             GlobalState.IsAutoSave = False
         End Try

@@ -337,7 +337,7 @@ Partial Module Riser
 
                 ' When errors are handled, the error is logged, autosave is turned off and
                 ' whatever MyOutput holds so far is returned. That can be an empty collection.
-                If Not GlobalState.HandleErrors Then Throw ex
+                If Not GlobalState.ShowErrors Then Throw ex
                 ErrorLogger.WriteLog(ex.Message.ToString(), GlobalState.ExportFolder, Nothing, True)
                 GlobalState.IsAutoSave = False
 
@@ -385,7 +385,7 @@ Partial Module Riser
 
             Catch ex As Exception
 
-                If Not GlobalState.HandleErrors Then Throw ex
+                If Not GlobalState.ShowErrors Then Throw ex
                 ErrorLogger.WriteLog(ex.Message.ToString(), GlobalState.ExportFolder, Nothing, True)
                 GlobalState.IsAutoSave = False
 
@@ -505,7 +505,7 @@ Partial Module Riser
 
             Catch ex As Exception
 
-                If Not GlobalState.HandleErrors Then Throw ex
+                If Not GlobalState.ShowErrors Then Throw ex
                 ErrorLogger.WriteLog(ex.Message.ToString(), GlobalState.ExportFolder, Nothing, True)
                 GlobalState.IsAutoSave = False
 
@@ -568,7 +568,7 @@ Partial Module Riser
 
             Catch ex As Exception
 
-                If Not GlobalState.HandleErrors Then Throw ex
+                If Not GlobalState.ShowErrors Then Throw ex
                 ErrorLogger.WriteLog(ex.Message.ToString(), GlobalState.ExportFolder, Nothing, True)
                 GlobalState.IsAutoSave = False
 

@@ -207,7 +207,7 @@ Partial Public Module Riser
             Catch ex As Exception
                 ' In silent mode the error is logged and autosave is turned off; if it happened
                 ' before SaveFile, no file is written.
-                If GlobalState.SilentErrorOn = False Then
+                If GlobalState.ShowErrors = False Then
                     Throw ex
                 Else
                     ErrorLogger.WriteLog(ex.Message.ToString, GlobalState.ExportFolder, Nothing, True)

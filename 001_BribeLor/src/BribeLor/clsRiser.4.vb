@@ -88,7 +88,7 @@ Partial Public Module Riser
             Catch ex As Exception
                 ' When errors are not suppressed the exception goes to the caller. Otherwise it is
                 ' logged and autosave is turned off.
-                If Not AppState.GlobalState.SuppressErrors Then Throw ex
+                If Not AppState.GlobalState.ShowErrors Then Throw ex
                 ErrorLogging.ErrorLogger.WriteLog(ex.Message.ToString, AppState.GlobalState.ExportFolder, Nothing, True)
                 AppState.GlobalState.IsAutoSave = False
             End Try
@@ -172,7 +172,7 @@ Partial Public Module Riser
 
 
             Catch ex As Exception
-                If Not AppState.GlobalState.SuppressErrors Then Throw ex
+                If Not AppState.GlobalState.ShowErrors Then Throw ex
                 ErrorLogging.ErrorLogger.WriteLog(ex.Message.ToString, AppState.GlobalState.ExportFolder, Nothing, True)
                 AppState.GlobalState.IsAutoSave = False
             End Try
@@ -223,7 +223,7 @@ Partial Public Module Riser
                     End With
                 Next
             Catch ex As Exception
-                If Not AppState.GlobalState.SuppressErrors Then Throw ex
+                If Not AppState.GlobalState.ShowErrors Then Throw ex
                 ErrorLogging.ErrorLogger.WriteLog(ex.Message.ToString, AppState.GlobalState.ExportFolder, Nothing, True)
                 AppState.GlobalState.IsAutoSave = False
             End Try
@@ -520,7 +520,7 @@ Partial Public Module Riser
                 ' was drawn before the error is shown.
                 viewport.Entities.Regen()
                 viewport.ZoomFit()
-                If Not AppState.GlobalState.SuppressErrors Then Throw ex
+                If Not AppState.GlobalState.ShowErrors Then Throw ex
                 ErrorLogging.ErrorLogger.WriteLog(ex.Message.ToString, AppState.GlobalState.ExportFolder, Nothing, True)
                 AppState.GlobalState.IsAutoSave = False
                 Cursor.Current = Cursors.Default

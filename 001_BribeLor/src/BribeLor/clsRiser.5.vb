@@ -161,7 +161,7 @@ Partial Public Module Riser
 
                 ' When errors are handled, the exception is only logged and autosave is turned
                 ' off.
-                If Not AppState.GlobalState.HandleErrors Then Throw ex
+                If Not AppState.GlobalState.ShowErrors Then Throw ex
                 ErrorLogging.ErrorLogger.WriteLog(ex.Message.ToString, AppState.GlobalState.ExportFolder, Nothing, True)
                 AppState.GlobalState.IsAutoSave = False
             End Try

@@ -372,7 +372,7 @@ Partial Module Riser
                 End With
             Catch ex As Exception
                 ' Entities added before the failure remain in the viewport.
-                If Not GlobalState.TrapErrors Then
+                If Not GlobalState.ShowErrors Then
                     Throw ex
                 Else
                     ErrorLogger.WriteLog(ex.Message.ToString, GlobalState.ExportFolder, Nothing, True)

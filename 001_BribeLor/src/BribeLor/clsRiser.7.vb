@@ -107,7 +107,7 @@ Partial Public Module Riser
                 ' With error handling off, the exception propagates. Otherwise it is logged,
                 ' auto-save is turned off and drawing stops, and entities already added stay in
                 ' the viewport.
-                If Not GlobalState.HandleErrors Then Throw ex
+                If Not GlobalState.ShowErrors Then Throw ex
                 ErrorLogger.WriteLog(ex.Message.ToString(), GlobalState.ExportFolder, Nothing, True)
                 GlobalState.IsAutoSave = False
             End Try
@@ -221,7 +221,7 @@ Partial Public Module Riser
                 End If
 
             Catch ex As Exception
-                If Not GlobalState.HandleErrors Then Throw ex
+                If Not GlobalState.ShowErrors Then Throw ex
                 ErrorLogger.WriteLog(ex.Message.ToString(), GlobalState.ExportFolder, Nothing, True)
                 GlobalState.IsAutoSave = False
             End Try
@@ -330,7 +330,7 @@ Partial Public Module Riser
                 End If
 
             Catch ex As Exception
-                If Not GlobalState.HandleErrors Then Throw ex
+                If Not GlobalState.ShowErrors Then Throw ex
                 ErrorLogger.WriteLog(ex.Message.ToString(), GlobalState.ExportFolder, Nothing, True)
                 GlobalState.IsAutoSave = False
             Finally

@@ -91,7 +91,7 @@ Partial Public Module Riser
                 End If
 
             Catch ex As Exception
-                If AppState.GlobalState.HandleErrors = True Then
+                If AppState.GlobalState.ShowErrors = True Then
                     ErrorLogging.ErrorLogger.WriteLog(ex.Message.ToString, AppState.GlobalState.ExportFolder, Nothing, True)
                     AppState.GlobalState.IsAutoSave = False
                 Else : Throw ex
@@ -240,7 +240,7 @@ Partial Public Module Riser
                     '
                 Shell_Composite_Elev = lpConditionExceeded
             Catch ex As Exception
-                If AppState.GlobalState.HandleErrors = True Then
+                If AppState.GlobalState.ShowErrors = True Then
                     ErrorLogging.ErrorLogger.WriteLog(ex.Message.ToString, AppState.GlobalState.ExportFolder, Nothing, True)
                     AppState.GlobalState.IsAutoSave = False
                     Exit Function
@@ -281,7 +281,7 @@ Partial Public Module Riser
                     End If
                 Next risElem
             Catch ex As Exception
-                If AppState.GlobalState.HandleErrors = True Then
+                If AppState.GlobalState.ShowErrors = True Then
                     ErrorLogging.ErrorLogger.WriteLog(ex.Message.ToString, AppState.GlobalState.ExportFolder, Nothing, True)
                     AppState.GlobalState.IsAutoSave = False
                     ' Elements after the failing one keep their previous composite settings.

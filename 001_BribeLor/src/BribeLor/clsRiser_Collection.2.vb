@@ -405,7 +405,7 @@ Partial Public Module Riser
                 ' When trapping is off, the exception propagates. When it is on, the error is
                 ' logged, autosave is turned off, and the box is returned holding only the rows
                 ' written before the failure.
-                If Not AppState.GlobalState.ErrorTrapEnabled Then
+                If Not AppState.GlobalState.ShowErrors Then
                     Throw ex
                 Else
                     ErrorLogging.ErrorLogger.WriteLog(ex.Message.ToString, AppState.GlobalState.ExportFolder, Nothing, True)
@@ -436,7 +436,7 @@ Partial Public Module Riser
                 End If
                 Return MyStr
             Catch ex As Exception
-                If Not AppState.GlobalState.ErrorTrapEnabled Then
+                If Not AppState.GlobalState.ShowErrors Then
                     Throw ex
                 Else
                     ErrorLogging.ErrorLogger.WriteLog(ex.Message.ToString, AppState.GlobalState.ExportFolder, Nothing, True)
@@ -460,7 +460,7 @@ Partial Public Module Riser
                 End If
                 Return MyStr
             Catch ex As Exception
-                If Not AppState.GlobalState.ErrorTrapEnabled Then
+                If Not AppState.GlobalState.ShowErrors Then
                     Throw ex
                 Else
                     ErrorLogging.ErrorLogger.WriteLog(ex.Message.ToString, AppState.GlobalState.ExportFolder, Nothing, True)

@@ -203,7 +203,7 @@ Partial Public Class clsRiser_Collection
         Catch ex As Exception
             ' With error handling off, the exception reaches the caller and no partial report is
             ' returned.
-            If AppState.GlobalState.HandleErrors = False Then Throw ex
+            If AppState.GlobalState.ShowErrors = False Then Throw ex
             ErrorLogging.ErrorLogger.WriteLog(ex.Message.ToString, AppState.GlobalState.ExportFolder, Nothing, True)
             ' After a logged error, auto-save stays off.
             AppState.GlobalState.IsAutoSave = False

@@ -12,9 +12,6 @@ Namespace BribeLor
 Partial Public Class frmDrawPart
     Inherits Form
 
-    Public Property Units_Form As String
-    Public Property RiserData As Riser.clsRiser
-    Public Property DrawIndex As Integer
 
     Public Sub Print()
         Try

@@ -62,7 +62,7 @@ Module FileImportHelpers
             mecalogappend(StringTable.GetString(3612))
             ' With error handling on, the exception is logged and not rethrown, so status stays 0,
             ' the same as a match.
-            If GlobalState.ErrorHandlingEnabled = False Then
+            If GlobalState.ShowErrors = False Then
                 Throw ex
             Else
                 ErrorLogger.WriteLog(ex.Message.ToString, GlobalState.ExportFolder, Nothing, True)

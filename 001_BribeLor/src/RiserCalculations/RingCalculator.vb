@@ -51,7 +51,7 @@ Module RingCalculator
                 Dim result As Double = targetThicknessFactor * reducedLoad
                 Return result
             Catch ex As Exception
-                If Not GlobalState.debug Then Throw ex
+                If Not GlobalState.ShowErrors Then Throw ex
                 ErrorLogger.WriteLog(ex.Message.ToString, GlobalState.ExportFolder, Nothing, True)
                 GlobalState.IsAutoSave = False
             End Try
@@ -113,7 +113,7 @@ Module RingCalculator
                 ' Reached only if no bracket holds the value.
                 Return 0
             Catch ex As Exception
-                If Not GlobalState.debug Then Throw ex
+                If Not GlobalState.ShowErrors Then Throw ex
                 ErrorLogger.WriteLog(ex.Message.ToString, GlobalState.ExportFolder, Nothing, True)
                 GlobalState.IsAutoSave = False
             End Try
@@ -126,7 +126,7 @@ Module RingCalculator
                 ' of throwing.
                 CalculateLogFactor = 0.36 + 0.1 * Math.Log(12 * value)
             Catch ex As Exception
-                If Not GlobalState.debug Then Throw ex
+                If Not GlobalState.ShowErrors Then Throw ex
                 ErrorLogger.WriteLog(ex.Message.ToString, GlobalState.ExportFolder, Nothing, True)
                 GlobalState.IsAutoSave = False
             End Try

@@ -282,7 +282,7 @@ Partial Module ViewSettings2
     End Sub
 
     ''' <summary>
-    ''' Stores the text from GlobalState.GetPendingMessage on one line of the rForme file.
+    ''' Stores the text from GlobalState.PendingMessage on one line of the rForme file.
     ''' </summary>
     Sub SaveSingleValue()
         Dim file As String
@@ -293,7 +293,7 @@ Partial Module ViewSettings2
             End If
             GlobalState.Priority = FreeFile()
             FileOpen(GlobalState.Priority, file, OpenMode.Output, OpenAccess.Write)
-            PrintLine(GlobalState.Priority, GlobalState.GetPendingMessage())
+            PrintLine(GlobalState.Priority, GlobalState.PendingMessage)
             FileClose(GlobalState.Priority)
         Catch ex As Exception
             FileClose(GlobalState.Priority)
@@ -318,12 +318,12 @@ Partial Module ViewSettings2
             ' and the file holds data.
             If PendingValue = "" Then
                 If Not EOF(GlobalState.Priority) Then
-                    Dim tmp_ As String = GlobalState.GetPendingMessage()
+                    Dim tmp_ As String = GlobalState.PendingMessage
                     Input(GlobalState.Priority, tmp_)
-                    GlobalState.SetPendingMessage(tmp_)
+                    GlobalState.PendingMessage = tmp_
                 End If
             Else
-                Call GlobalState.SetPendingMessage(PendingValue)
+                GlobalState.PendingMessage = PendingValue
             End If
 
             FileClose(GlobalState.Priority)
