@@ -10,20 +10,20 @@ Module AppDataFileSetup
         Dim userDataFile As String = GetAppDataPath() & Resources2.StringTable.GetString(61104)
         Dim settingsFile As String = GetAppDataPath() & Resources2.StringTable.GetString(61136)
         Try
-            If IO.File.Exists(MyApplicationHost.MyServiceHub.Application.Info.DirectoryPath & Resources2.StringTable.GetString(61104)) = False Then
+            If IO.File.Exists(My.Application.Info.DirectoryPath & Resources2.StringTable.GetString(61104)) = False Then
                 ' Create returns an open stream; disposing it at once frees the handle so the
                 ' empty file can be opened later.
                 IO.File.Create(userDataFile).Dispose()
             Else
                 ' Overwrites on every start, so edits to the user copy are lost.
-                IO.File.Copy(MyApplicationHost.MyServiceHub.Application.Info.DirectoryPath & Resources2.StringTable.GetString(61104), userDataFile, True)
+                IO.File.Copy(My.Application.Info.DirectoryPath & Resources2.StringTable.GetString(61104), userDataFile, True)
             End If
             ' An existing settings file is never replaced.
             If IO.File.Exists(settingsFile) = False Then
-                If IO.File.Exists(MyApplicationHost.MyServiceHub.Application.Info.DirectoryPath & Resources2.StringTable.GetString(61136)) = False Then
+                If IO.File.Exists(My.Application.Info.DirectoryPath & Resources2.StringTable.GetString(61136)) = False Then
                     IO.File.Create(settingsFile).Dispose()
                 Else
-                    IO.File.Copy(MyApplicationHost.MyServiceHub.Application.Info.DirectoryPath & Resources2.StringTable.GetString(61136), settingsFile, True)
+                    IO.File.Copy(My.Application.Info.DirectoryPath & Resources2.StringTable.GetString(61136), settingsFile, True)
                 End If
             End If
         Catch ex As Exception

@@ -283,7 +283,7 @@ Partial Public Class Mainmenu
 
     End Sub
 
-    Private Sub OnPrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs)
+    Private Sub OnPrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument.PrintPage
 
         Dim lrectPrintRectangle As RectangleF = e.MarginBounds
 

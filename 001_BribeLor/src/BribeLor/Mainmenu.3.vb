@@ -245,7 +245,7 @@ L0:
     Private Sub NoOpHandler(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
     End Sub
 
-    Public Sub Mainmenu_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Public Sub Mainmenu_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
 
         ' Project types 2 and 3 enable the guy wire menus. Other types leave them as they are.
         If AppState.GlobalState.ProjectType = 2 Or AppState.GlobalState.ProjectType = 3 Then
@@ -326,10 +326,10 @@ L0:
     End Sub
 
     Private Sub ExitApplication()
-        MyApplicationHost.MyServiceHub.Forms.ProgExit.Close()
+        My.Forms.ProgExit.Close()
     End Sub
 
-    Private Sub Mainmenu_FormClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub Mainmenu_FormClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Try
             ' True only when ExitProgram_Click has already handled the save prompt. Closing by any
             ' other route reaches the prompt below.
@@ -369,7 +369,7 @@ L0:
     ''' Stores window placement and view settings on every close, then calls
     ''' SecuritySoftware.ProgramExit.
     ''' </summary>
-    Public Sub Mainmenu_FormClosed(ByVal eventSender As Object, ByVal eventArgs As FormClosedEventArgs)
+    Public Sub Mainmenu_FormClosed(ByVal eventSender As Object, ByVal eventArgs As FormClosedEventArgs) Handles Me.FormClosed
         Try
             Dim codeBuilder As New RiserAnalysis.RiserReports.RiserCodeBuilder()
             ' Needs at least one riser in Risers. Mainmenu_Load adds one at startup.

@@ -493,7 +493,7 @@ Partial Public Class Mainmenu
             Throw ex
         End Try
     End Sub
-    Private Sub PrintTextPage(ByVal sender As Object, ByVal e As PrintPageEventArgs)
+    Private Sub PrintTextPage(ByVal sender As Object, ByVal e As PrintPageEventArgs) Handles PreviewPrintJob.PrintPage
         Dim linesPerPage As Single = 0
         Dim yPos As Single = 0
         Dim count As Integer = 0

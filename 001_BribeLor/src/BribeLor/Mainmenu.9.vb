@@ -257,7 +257,7 @@ Partial Public Class Mainmenu
 
     End Sub
 
-    Private Sub OnMainMenuLoad(e As Object, o As System.EventArgs)
+    Private Sub OnMainMenuLoad(e As Object, o As System.EventArgs) Handles MyBase.Shown
         ' IsLoading is cleared only at the end of the Try. The missing-file exit and any exception
         ' leave it True.
         IsLoading = True

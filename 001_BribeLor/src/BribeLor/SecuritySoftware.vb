@@ -742,7 +742,7 @@ Public Module SecuritySoftware
         Dim ResultCheck As Integer = 0
         Dim UpdateLocation As String
 
-        Dim svc As com.softwarekey.Client.WebService.XmlLicenseService.XmlLicenseService = GlobalState.ReportBuilder.Service()
+        Dim svc As Global.com.softwarekey.Client.WebService.XmlLicenseService.XmlLicenseService = GlobalState.ReportBuilder.Service()
 
         If svc Is Nothing Then
             ValidationFailureReason = GlobalState.ReportBuilder.WebServiceFailureReason().ToString

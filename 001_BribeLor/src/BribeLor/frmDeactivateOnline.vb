@@ -32,7 +32,7 @@ Public Class frmDeactivateOnline
                 SecuritySoftware.PostSingleData("License is deactivated")
                 AppState.GlobalState.LicenseManager.LoadFile()
                 ' This must follow LoadFile so the title reflects the reloaded licence.
-                MyApplicationHost.MyServiceHub.Forms.Mainmenu.UpdateMainMenuTitle()
+                My.Forms.Mainmenu.UpdateMainMenuTitle()
                 MessageBox.Show("License deactivated successfully. Restarting the program is required to reinstate limitations.", "Information", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Else
                 SecuritySoftware.PostSingleData("Response Deactivate online -->" + AppState.GlobalState.LicenseManager.LastError.ExtendedErrorNumber.ToString)
@@ -57,7 +57,7 @@ Public Class frmDeactivateOnline
 
     Private Sub btnManual_Click(sender As Object, e As EventArgs) Handles btnManual.Click
         Try
-            Dim frmdeactivemanual As UnmanagedLicenseSample.frmDeActivateManually = New UnmanagedLicenseSample.frmDeActivateManually(MyApplicationHost.MyServiceHub.Forms.frmStartup, AppState.GlobalState.LicenseManager)
+            Dim frmdeactivemanual As UnmanagedLicenseSample.frmDeActivateManually = New UnmanagedLicenseSample.frmDeActivateManually(My.Forms.frmStartup, AppState.GlobalState.LicenseManager)
             ' This form is disposed before the manual dialog opens, so nothing after this line may
             ' touch its controls.
             dispose()

@@ -51,7 +51,7 @@ Partial Public Class frmDrawPart
         End Try
     End Sub
 
-    Private Sub OnPrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs)
+    Private Sub OnPrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PD.PrintPage
         Dim pageRect As RectangleF = e.MarginBounds
         Try
             ' Coordinates share the page units of MarginBounds, hundredths of an inch for a

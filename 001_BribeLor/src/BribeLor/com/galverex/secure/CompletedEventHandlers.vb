@@ -1,7 +1,5 @@
 ' The delegates of the web service proxies' Completed events, and the constructors of their
 ' *CompletedEventArgs, in the form the proxy generator writes them.
-Imports System.ComponentModel
-
 Namespace BribeLor.com.galverex.secure
 
     '''<remarks/>
