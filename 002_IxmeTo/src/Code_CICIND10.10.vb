@@ -20,7 +20,7 @@ Partial Module Code_CICIND10
             If DynMode.ModeNum = 1 Then
                 ' For the first mode the governing zone is the upper third, so a height of 90
                 ' gives ZLim = 60.
-                ZLim = CSng(2 * WireHeight() / 3)
+                ZLim = CSng(2 * h() / 3)
                 For i = 0 To Zelevs.Count - 2
                     Dim element1 As Single = CSng(Zelevs.Item(i))
                     Dim element2 As Single = CSng(Zelevs.Item(i + 1))
@@ -46,7 +46,7 @@ Partial Module Code_CICIND10
                     End If
                     sumdAz += dval * (currZ - nextZ)
                 Next
-                d_avg = sumdAz / (WireHeight() - Zelevs.Item(iZLim))
+                d_avg = sumdAz / (h() - Zelevs.Item(iZLim))
             Else
                 Dim iZcr As Integer
                 Dim Z1 As Integer
@@ -57,10 +57,10 @@ Partial Module Code_CICIND10
 
                 ' With Zcr at the top, the band is the 6d below the top, using the top diameter.
                 ' Otherwise it spans 3d either side of Zcr, so d = 2 gives Zcr ± 6.
-                If ElevMatch(CSng(Zcr), CSng(WireHeight())) = True Then
+                If ElevMatch(CSng(Zcr), CSng(h())) = True Then
                     d = CDbl(d_list.Item(0))
-                    Z_upper = CSng(WireHeight())
-                    Z_lower = CSng(WireHeight() - 6 * d)
+                    Z_upper = CSng(h())
+                    Z_lower = CSng(h() - 6 * d)
                 Else
                     For i = 0 To Zelevs.Count - 1
                         Dim currZ1 As Double = CDbl(Zelevs.Item(i))

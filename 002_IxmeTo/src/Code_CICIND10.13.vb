@@ -8,6 +8,7 @@ Imports System.Drawing.Image
 
 Imports Bluebit
 Imports Bluebit.MatrixLibrary
+Imports Matrix = Bluebit.MatrixLibrary.Matrix
 Imports System.Drawing.Drawing2D.GraphicsPath
 
 Partial Public Module Code_CICIND10

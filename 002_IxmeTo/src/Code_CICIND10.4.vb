@@ -223,7 +223,7 @@ Partial Public Module Code_CICIND10
                 ' Steps of (Fyt - a_min)/100 run from the amplitude at the 10^8-cycle cut-off up
                 ' to Fyt, giving about 101 values. Floating-point steps can drop the last one;
                 ' Fat_Mn needs at least 100.
-                For a = a_min To Fyt Step step_size
+                For a As Double = a_min To Fyt Step step_size
                     temp.Add(a)
                 Next
 

@@ -761,6 +761,13 @@ Partial Public Module Code_Euro
             End Try
         End Function
 
+        ''' <summary>
+        ''' Calculates the total stack height in meters
+        ''' </summary>
+        Private Function h() As Double
+            Return _FEA.RisElems.StackHt * 0.304801
+        End Function
+
     End Class
 
     Partial Public Class clsCorrelationLength

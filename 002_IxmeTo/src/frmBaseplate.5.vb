@@ -92,7 +92,7 @@ Partial Public Class frmBaseplate
         Try
             Dim Dia As Double
             ' FindDia returns feet, so the result is multiplied by 12 to get inches.
-            Dia = FindDia(0.01, Nothing, False) * 12
+            Dia = Diameters.FindDia(0.01, Nothing, False) * 12
             If Dia <= 0 Then
                 Dim frmNewForm = New frmInput
                 frmNewForm.Launch_Form("OD", "Stack OD " & Unit_Len_Big.UnitParenthesisStr(Units_Form))
@@ -380,7 +380,7 @@ Partial Public Class frmBaseplate
                             ' 15.3 in gives 0.
                             Dim w = Int(System.Math.PI * Dbc / 12 * 0.25) * 4
                             comboN.Text = Str(w)
-                            Dim Thk = FindThk(0)
+                            Dim Thk = Thickness.FindThk(0)
                             ' The thickness is taken 1/8 in below FindThk's result. If that is
                             ' zero or less, 0.25 is used instead.
                             Dim t1 = Thk - 0.125

@@ -12,6 +12,7 @@ Public Class frmCompanyOldNewData
     Private Existing_CompanyInfo As New clsCompanyInfo
     Private Form_CompanyInfo As New clsCompanyInfo
     Private _SubFolder As String
+    Private FileName As String
 
     Public Property SubFolder As String
         Get

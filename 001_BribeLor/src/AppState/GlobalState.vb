@@ -14,6 +14,11 @@ Module GlobalState
 #Region "Global structures and variables declarations"
 
     Friend IsLicensed, IsTrialExpired As Boolean
+    ''' <summary>
+    ''' When True, UnmanagedLicense.RefreshLicense asks the licence server for a fresh licence file.
+    ''' Nothing sets it, so no refresh is asked for.
+    ''' </summary>
+    Friend CheckForExpiration As Boolean
     Friend LicenseKey As String
     Friend LicenseOwner As String
     Friend IsDemoMode As Boolean
@@ -315,6 +320,24 @@ Module GlobalState
     Friend Severity As Integer
     Friend ShowWarnings As Boolean
     Friend ShowErrors As Boolean
+
+    ''' <summary>
+    ''' The stack mode picked on the toolbar: 1 self-supported, 2 guy-wire supported.
+    ''' </summary>
+    Friend stackMode As Integer
+    ''' <summary>
+    ''' Set while a batch run writes the arrangement of a file that analysed without error.
+    ''' </summary>
+    Friend IsBatchSaving As Boolean
+    ''' <summary>
+    ''' The name a converted file is saved under; the conversion appends the version to it.
+    ''' </summary>
+    Friend FileNameNew As String
+    ''' <summary>
+    ''' When True, RiserReports sends the codes of an analysis to the feedback server. Nothing sets
+    ''' it, so nothing is sent.
+    ''' </summary>
+    Friend UseFeedbackServer As Boolean
 
     'option pour Window'"about" dialog box
     Friend IsUpdateChecked As Boolean = False

@@ -63,7 +63,7 @@ Partial Public Module Riser
 
                         If Too_Low Then
                             ' Batch runs cannot prompt, so the revision is always applied there.
-                            If Not AppState.GlobalState.Batch_Run Then
+                            If Not AppState.GlobalState.IsSimulating Then
                                 ' Answering No leaves the values as entered and the analysis
                                 ' continues with them.
                                 If MsgBox("BS less than 0.006. BS will be revised to 0.006 prior to analysis", vbYesNo, "Update BS") = vbYes Then
@@ -511,7 +511,7 @@ Partial Public Module Riser
                     ' In a batch run the error is logged to the export folder, autosave is turned
                     ' off, and execution falls through to the Return. The caller then gets
                     ' F_Downstream in whatever state it reached before the failure.
-                    If AppState.GlobalState.Batch_Run Then
+                    If AppState.GlobalState.IsSimulating Then
                         ErrorLogging.ErrorLogger.WriteLog(myEx.Message.ToString, AppState.GlobalState.ExportFolder, Nothing, True)
                         AppState.GlobalState.IsAutoSave = False
                     Else

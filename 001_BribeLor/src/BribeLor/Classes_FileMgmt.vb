@@ -54,7 +54,7 @@ Public Module Classes_FileMgmt
             R.RisSupports.FileIO_v5295(filename, VersionNumber)
             R.Breech.FileIO_v5295(filename, VersionNumber)
             R.Guys.FileIO_v5295(filename, VersionNumber)
-            R.Settings.FileIO_v5295(filename, VersionNumber)
+            R.Settings.LoadSettingsFile(filename, VersionNumber)
             R.DampPad.FileIO_v5295(filename, VersionNumber)
             Risers.LoadCombos.FileIO_v5295(filename, VersionNumber)
             Risers.Codes.Shape_Factors.FileIO_v5295(filename, VersionNumber, Risers.Stack_Ht)

@@ -1,8 +1,10 @@
 Option Strict Off
 Option Explicit On
 
+Imports MecaLibrary.MecaUnits
+
 Namespace BribeLor
-Module Classes_Settings
+Public Module Classes_Settings
 
     '''<summary>
     ''' This class stores all of the analysis settings for the Valretro analysis
@@ -212,7 +214,7 @@ Module Classes_Settings
                     ' A line counts as a header only if its first non-blank character is still a
                     ' quote after the end quotes are stripped. That quote is then dropped before
                     ' comparing.
-                    If strSFirst = vbQuote Then
+                    If strSFirst = ControlChars.Quote Then
                         strSWork = RTrim(LTrim(Right(strSWork, Len(strSWork) - 1)))
                         utrnLen = Len(strSWork)
                         str2Text = Right(strSWork, utrnLen)

@@ -84,14 +84,14 @@ Partial Public Class Mainmenu
                 ' objAnalOut tracks the single output window so that later handlers can close it
                 ' before opening another.
                 objAnalOut = readingsOut
-                readingsOut.LaunchForm(Risers.Codes, Last_Out, tableOfContents, "Valretro Analysis Output", Units, Nothing, GlobalState.RowCount, GlobalState.ColumnCount, GlobalState.MinimumValue, GlobalState.DispPanelWidth, GlobalState.ShowWarnings, False, ProjectName)
+                readingsOut.LaunchForm(Risers.Codes, Last_Out, tableOfContents, "Valretro Analysis Output", Units, Nothing, GlobalState.RowCount, GlobalState.ColumnCount, GlobalState.MinimumValue, GlobalState.MaximumValue, GlobalState.ShowWarnings, False, ProjectName)
 
             End If
         Else
             'No menu are currently open
             readingsOut = New frmAnalOutput
             objAnalOut = readingsOut
-            readingsOut.LaunchForm(Risers.Codes, Last_Out, tableOfContents, "Valretro Analysis Output", Units, Nothing, GlobalState.RowCount, GlobalState.ColumnCount, GlobalState.MinimumValue, GlobalState.DispPanelWidth, GlobalState.ShowWarnings, False, ProjectName)
+            readingsOut.LaunchForm(Risers.Codes, Last_Out, tableOfContents, "Valretro Analysis Output", Units, Nothing, GlobalState.RowCount, GlobalState.ColumnCount, GlobalState.MinimumValue, GlobalState.MaximumValue, GlobalState.ShowWarnings, False, ProjectName)
 
             ' The window size is read back only when no output window was open before. Replacing
             ' an existing window keeps the stored size.
@@ -142,14 +142,14 @@ not_object:
                         objAnalOut = readingsOut
                         ' Unlike the last-analysis output, warnings are always off for
                         ' lift/transportation output.
-                        readingsOut.LaunchForm(Risers.Codes, NewLast_Out, tableOfContents, "Valretro Lift/Transportation Weights", Units, Nothing, GlobalState.RowCount, GlobalState.ColumnCount, GlobalState.MinimumValue, GlobalState.DispPanelWidth, False, False, ProjectName)
+                        readingsOut.LaunchForm(Risers.Codes, NewLast_Out, tableOfContents, "Valretro Lift/Transportation Weights", Units, Nothing, GlobalState.RowCount, GlobalState.ColumnCount, GlobalState.MinimumValue, GlobalState.MaximumValue, False, False, ProjectName)
 
                     End If
                 Else
                     'No menu are currently open
                     readingsOut = New frmAnalOutput
                     objAnalOut = readingsOut
-                    readingsOut.LaunchForm(Risers.Codes, NewLast_Out, tableOfContents, "Valretro Lift/Transportation Weights", Units, Nothing, GlobalState.RowCount, GlobalState.ColumnCount, GlobalState.MinimumValue, GlobalState.DispPanelWidth, False, False, ProjectName)
+                    readingsOut.LaunchForm(Risers.Codes, NewLast_Out, tableOfContents, "Valretro Lift/Transportation Weights", Units, Nothing, GlobalState.RowCount, GlobalState.ColumnCount, GlobalState.MinimumValue, GlobalState.MaximumValue, False, False, ProjectName)
 
                     GlobalState.RowCount = readingsOut.FrmOutHeight
                     GlobalState.ColumnCount = readingsOut.FrmOutWidth
@@ -340,8 +340,8 @@ not_object:
     Public Sub mnuReportError_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuReportError.Click
         Try
 
-            Dim frmsettings As New ErrorMenu
-            frmsettings.LaunchForm(GlobalState.OutputPath)
+            Dim frmsettings As New frmReportBug(ValretroProjectName)
+            frmsettings.LaunchForm(GlobalState.LicenseManager.LicenseID, GlobalState.OutputPath, GlobalState.ProductTitle, GlobalState.ErrorTitle, GlobalState.WarningTitle, GlobalState.InfoTitle, GlobalState.LicenseManager.UserDefinedString2.ToString)
         Catch ex As Exception
             ShowCustomMessage(ex, ex.Message, ValretroProjectName, Me)
         End Try

@@ -526,7 +526,7 @@ Partial Public Class Mainmenu
         Dim Temp As Boolean
         Dim Thick As Boolean
         ' These flags are set before the file is loaded and checked.
-        GlobalState.RevCheck = True
+        GlobalState.IsSimulating = True
         GlobalState.IsAutoSave = True
         GlobalState.SampleIndex = 2
         Call MecaFunctions.setFileName(fname)

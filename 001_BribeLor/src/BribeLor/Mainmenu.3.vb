@@ -326,7 +326,7 @@ L0:
     End Sub
 
     Private Sub ExitApplication()
-        My.Forms.ProgExit.Close()
+        My.Forms.ExitConfirmDialog.Close()
     End Sub
 
     Private Sub Mainmenu_FormClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing

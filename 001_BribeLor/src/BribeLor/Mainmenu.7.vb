@@ -253,19 +253,19 @@ Partial Public Class Mainmenu
             Case 3
                 tbGuyWireSupported.Enabled = True
                 tbSelfSupported.Enabled = True
-                GlobalState.OldProgMode = GlobalState.ProjectType
+                GlobalState.CurrentRecord = GlobalState.ProjectType
             Case 2
                 tbGuyWireSupported.Checked = True
                 tbSelfGuy.Image = Global.BribeLor.Resources.Images.Bitmap10()
                 tbGuyWireSupported.Enabled = True
                 tbSelfSupported.Enabled = False
-                GlobalState.OldProgMode = GlobalState.ProjectType
+                GlobalState.CurrentRecord = GlobalState.ProjectType
             Case 1
                 tbGuyWireSupported.Enabled = False
                 tbSelfSupported.Enabled = True
                 tbSelfSupported.Checked = True
                 tbSelfGuy.Image = Global.BribeLor.Resources.Images.Bitmap16()
-                GlobalState.OldProgMode = GlobalState.ProjectType
+                GlobalState.CurrentRecord = GlobalState.ProjectType
         End Select
     End Sub
     Public Sub ProgSelectionChanged()

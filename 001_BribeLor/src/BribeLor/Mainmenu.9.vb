@@ -329,7 +329,7 @@ Partial Public Class Mainmenu
                     End If
                 End If
             Else
-                ViewSettings2.CheckFileName()
+                ViewSettings2.LoadSingleValue()
                 ' A pending message holds the path of the file to open on start.
                 If Not String.IsNullOrEmpty(GlobalState.PendingMessage) Then
                     GlobalState.OutputPath = GlobalState.PendingMessage
@@ -394,10 +394,10 @@ Partial Public Class Mainmenu
         Try
             Dim cm As New System.Windows.Forms.ContextMenu()
             Dim mnuItem0 As New System.Windows.Forms.MenuItem("Move Text")
-            ' The menu item texts are wired to RunSecondaryAction and RunTertiaryAction as named.
-            AddHandler mnuItem0.Click, AddressOf RunSecondaryAction
+            ' The menu items run the change-text and delete actions on the label under the cursor.
+            AddHandler mnuItem0.Click, AddressOf OnChangeTextClick
             Dim mnuItem2 As New System.Windows.Forms.MenuItem("Delete")
-            AddHandler mnuItem2.Click, AddressOf RunTertiaryAction
+            AddHandler mnuItem2.Click, AddressOf OnDeleteClick
             cm.MenuItems.Add(mnuItem0)
             cm.MenuItems.Add(mnuItem2)
             Me.MainViewport.ContextMenu = cm

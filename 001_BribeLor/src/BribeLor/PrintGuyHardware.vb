@@ -1050,6 +1050,20 @@ Partial Module PrintGuyHardware
             End Try
         End Sub
         ''' <summary>
+        ''' Fills column Col of the table: its title, its metric title, the digits and decimals
+        ''' GWTable sizes it by, and rows 1 to NumRows from Data times Factor, with Decimals places.
+        ''' </summary>
+        Sub GWTableData(ByVal Col As Integer, ByVal NumRows As Integer, ByVal Title As String, ByVal MetricTitle As String,
+                        ByVal Digits As Single, ByVal Decimals As Single, ByVal Data() As Single, ByVal Factor As Double)
+            Column_Titles(Col) = Title
+            Column_Titles_Metric(Col) = MetricTitle
+            Column_Digits(Col) = Digits
+            Column_Decimals(Col) = Decimals
+            For Row As Integer = 1 To NumRows
+                Table_Data(Col, Row) = (Data(Row) * Factor).ToString("F" & CInt(Decimals))
+            Next
+        End Sub
+        ''' <summary>
         ''' Empties the shared title, digit and table arrays. The arrays must already exist, as set
         ''' up in New.
         ''' </summary>

@@ -73,7 +73,7 @@ Namespace BribeLor
 
                                 Dim fn As String = ""
 
-                                If GlobalState.BatchMode = False Then
+                                If GlobalState.IsSimulating = False Then
                                     'just open the specified file
                                     '--------------------------------------------------------------------
                                     Dim DialogChoice As New DialogResult
@@ -114,9 +114,9 @@ Namespace BribeLor
                                 Else
                                     'create new file name for batch process
                                     '--------------------------------------------------------------------
-                                    fn = FileName.Clone
+                                    fn = GlobalState.OutputPath.Clone
                                     ' For example "job.mfd" becomes "job_<VerNum>_conv.mfd".
-                                    fn = Mid(FileName, 1, Len(FileName) - 4) & "_" & Ver.VerNum().ToString & "_conv.mfd"
+                                    fn = Mid(GlobalState.OutputPath, 1, Len(GlobalState.OutputPath) - 4) & "_" & Ver.VerNum().ToString & "_conv.mfd"
 
                                     ' Mid over the full length returns the whole string, so this
                                     ' only appends the version.
@@ -126,7 +126,7 @@ Namespace BribeLor
                                     ' An existing converted copy is never overwritten. FileName
                                     ' changes only when a new copy is written.
                                     If File.Exists(fn) = False Then
-                                        FileName = fn
+                                        GlobalState.OutputPath = fn
                                         FileIO("WRITE")
                                     End If
                                     FileIO("READ")
@@ -157,7 +157,7 @@ Namespace BribeLor
                 Catch ex As System.Exception
                     ' In batch mode the error is logged, autosave is turned off and execution
                     ' carries on into the stream section. Interactively the error is rethrown.
-                    If GlobalState.BatchMode Then
+                    If GlobalState.IsSimulating Then
                         ErrorLogger.WriteLog(ex.Message.ToString, GlobalState.ExportFolder, Nothing, True)
                         GlobalState.IsAutoSave = False
                     Else
@@ -282,7 +282,7 @@ Namespace BribeLor
 
                 Catch ex As System.Exception
                     FileClose(filenum)
-                    If GlobalState.BatchMode Then
+                    If GlobalState.IsSimulating Then
                         ErrorLogger.WriteLog(ex.Message.ToString, GlobalState.ExportFolder, Nothing, True)
                         GlobalState.IsAutoSave = False
                     Else
@@ -302,7 +302,7 @@ Namespace BribeLor
                     LineIO(objSR, objSW, ReadOrWrite, "Unit_Label", Units, "US")
 
                 Catch ex As System.Exception
-                    If GlobalState.BatchMode Then
+                    If GlobalState.IsSimulating Then
                         ErrorLogger.WriteLog(ex.Message.ToString, GlobalState.ExportFolder, Nothing, True)
                         GlobalState.IsAutoSave = False
                     Else
@@ -324,7 +324,7 @@ Namespace BribeLor
                     End If
 
                 Catch ex As System.Exception
-                    If GlobalState.BatchMode Then
+                    If GlobalState.IsSimulating Then
                         ErrorLogger.WriteLog(ex.Message.ToString, GlobalState.ExportFolder, Nothing, True)
                         GlobalState.IsAutoSave = False
                     Else
@@ -394,7 +394,7 @@ Namespace BribeLor
                     End If
 
                 Catch ex As System.Exception
-                    If GlobalState.BatchMode Then
+                    If GlobalState.IsSimulating Then
                         ErrorLogger.WriteLog(ex.Message.ToString, GlobalState.ExportFolder, Nothing, True)
                         GlobalState.IsAutoSave = False
                     Else
@@ -417,7 +417,7 @@ Namespace BribeLor
                     Dim TextLength2 As Integer = box.TextLength
 
                 Catch ex As System.Exception
-                    If GlobalState.BatchMode Then
+                    If GlobalState.IsSimulating Then
                         ErrorLogger.WriteLog(ex.Message.ToString, GlobalState.ExportFolder, Nothing, True)
                         GlobalState.IsAutoSave = False
                     Else

@@ -353,7 +353,7 @@ Partial Public Module Riser
 
 			' Do the deflection stuff
 			GlobalState.ProgressForm.AddItem(strStr & " Beginning Displacement")
-			Dim Lst As ArrayList = DeflLimit_List(objRisFEA.RisElems, NumGuys, False)
+			Dim Lst As ArrayList = Defl_Criteria.DeflLimit_List(objRisFEA.RisElems, NumGuys, False)
 			Dim NilArray As New ArrayList
 			Output_FEA.Add(objRisFEA.JointDefl.Defl_Report(objRisFEA, LoadCombo, Lst, Units, TOC_FEA, CheckOut, -1))
 

@@ -327,7 +327,7 @@ Partial Public Module Riser
                 ' When error reporting is off the exception propagates. Otherwise it is logged,
                 ' autosave is turned off and the sub returns normally with whatever results were
                 ' stored before the failure.
-                If Not GlobalState.ER_ERROR_REPORTING Then Throw ex
+                If Not GlobalState.ShowErrors Then Throw ex
                 Call ErrorLogger.WriteLog(ex.Message.ToString, GlobalState.ExportFolder, Nothing, True)
                 GlobalState.IsAutoSave = False
             End Try
@@ -598,7 +598,7 @@ Partial Public Module Riser
                 ' When error reporting is off the exception propagates. Otherwise it is logged,
                 ' autosave is turned off and the sub returns normally with whatever results were
                 ' stored before the failure.
-                If Not GlobalState.ER_ERROR_REPORTING Then Throw ex
+                If Not GlobalState.ShowErrors Then Throw ex
                 Call ErrorLogger.WriteLog(ex.Message.ToString, GlobalState.ExportFolder, Nothing, True)
                 GlobalState.IsAutoSave = False
             End Try
@@ -684,7 +684,7 @@ Partial Public Module Riser
             Catch ex As Exception
                 ' When error reporting is off the exception propagates. Otherwise it is logged,
                 ' autosave is turned off and the sub returns normally.
-                If Not GlobalState.ER_ERROR_REPORTING Then Throw ex
+                If Not GlobalState.ShowErrors Then Throw ex
                 Call ErrorLogger.WriteLog(ex.Message.ToString, GlobalState.ExportFolder, Nothing, True)
                 GlobalState.IsAutoSave = False
             End Try

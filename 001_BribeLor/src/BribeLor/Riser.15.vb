@@ -2,7 +2,6 @@ Imports Bluebit.MatrixLibrary
 Imports devDept.Eyeshot
 Imports devDept.Eyeshot.Entities
 Imports devDept.Eyeshot.Labels
-Imports devDept.Geometry
 Imports devDept.Graphics
 
 Imports MecaLibrary

@@ -432,7 +432,7 @@ Namespace BribeLor
                 Catch ex As Exception
                     ' Outside an export, the error goes to the caller. During an export it is
                     ' logged to the export folder and building stops.
-                    If Not GlobalState.IsExporting Then
+                    If Not GlobalState.IsSimulating Then
                         'Throw an exception.
                         Throw ex
                     Else

@@ -162,7 +162,7 @@ Partial Public Module Riser
                 Dim Jacket_Sol As IxmeTo.Jacket.clsJacket
                 Dim JR_Gap As Double
                 Dim Refrac As IxmeTo.Refractory_Module.clsRefractory
-                Dim tmd As IxmeTo.Module_Damping.TunedMassDamper
+                Dim tmd As IxmeTo.Module_Damping.clsTMD
                 Dim tmdsd As ArrayList
                 Dim ThisGuy As Module_Guys.clsGuySet
                 Dim ThisGuyLug As MecaLibrary.Meca_GuyLug.clsGuyLugDetail
@@ -410,8 +410,8 @@ Partial Public Module Riser
                             ' lower one. A point is inserted Element_Size below the upper point
                             ' and becomes the next upper point. Example: 100 and 75 with
                             ' Element_Size 10 give 100, 90, 80, 75.
-                            If ElevDiff > Element_Size Then
-                                LastElev = NextElev - Element_Size
+                            If ElevDiff > Settings.Element_Size Then
+                                LastElev = NextElev - Settings.Element_Size
                                 Seq_List.Insert(n + 1, LastElev)
                                 n = n + 1
                             Else
@@ -533,7 +533,7 @@ Partial Public Module Riser
                         ' Arguments are positional and must keep the order of Add. Each element
                         ' gets its own new wind area object.
                         TempRisElems.Add(ThisElev, dia1, thk1, cor1, .Density, .Hot_Fy, .Cold_Fy, .Hot_E, .Cold_E, .Hot_Alpha, _
-                                        .Cold_Alpha, .Hot_Allow, .Cold_Allow, .Hot_Temp, .Cold_Temp, Install_Temp, Press.Pressure, Press.Circ_Joint_Eff, Press.Long_Joint_Eff, _
+                                        .Cold_Alpha, .Hot_Allow, .Cold_Allow, .Hot_Temp, .Cold_Temp, Settings.Install_Temp, Press.Pressure, Press.Circ_Joint_Eff, Press.Long_Joint_Eff, _
                                             JR_Gap, New Module_WindAreas.clsWindArea, .Spec, Diameters.Dia_Type)
                     End With
                 Next

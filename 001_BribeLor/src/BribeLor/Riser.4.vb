@@ -329,7 +329,7 @@ Namespace BribeLor
                             'Tuned mass damper
                             If Damp_Criteria.Vortex_Device = str_TMD Then
                                 Dim Output_TMD As New clsOutput_Collection
-                                For Each TMD As TunedMassDamper In TMDCol
+                                For Each TMD As clsTMD In TMDCol
                                     ' Dampers whose ModeType equals str_Platform_Sing, compared
                                     ' without regard to case, are skipped here.
                                     If LCase(TMD.ModeType) <> LCase(str_Platform_Sing) Then

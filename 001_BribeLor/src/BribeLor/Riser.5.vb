@@ -290,7 +290,7 @@ Partial Public Module Riser
                 Dim elevStr = site & MecaLibrary.MecaUnits.Unit_Elev2.SendStrToForm(Elev, Units, True, True)
                 ' The diameter at this elevation sets where the leader starts, 0.25 clear of the
                 ' shell.
-                Dim elevDia As Single = CSng(FindDia(Elev - Elev_Adj, False))
+                Dim elevDia As Single = CSng(Diameters.FindDia(Elev - Elev_Adj, Thickness, False))
 
                 Dim Line As New Line(elevDia / 2 + 0.25, Elev + Elev_Adj, 0, AppState.GlobalState.LeftPosition, Elev + Elev_Adj, 0)
                 viewport.Entities.Add(Line, tempLayer)
@@ -413,7 +413,7 @@ Partial Public Module Riser
                         If .Elev > 0 Then
                             ' The base diameter is used for every material, so all material
                             ' dimensions line up on the same left edge.
-                            Dim Dia As Double = FindDia(0, False)
+                            Dim Dia As Double = Diameters.FindDia(0, Thickness, False)
                             Dim pt1 As New Point3D(-Dia / 2, CurrElev + Elev_Adj, 0)   ' begin with first point
                             Dim pt2 As New Point3D(-Dia / 2, .Elev + Elev_Adj, 0)   ' end with second point
                             Dim pt3 As New Point3D(-AppState.GlobalState.Zoom, (.Elev + CurrElev) / 2 + Elev_Adj, 0)
@@ -456,7 +456,7 @@ Partial Public Module Riser
                         .Find_Cur_Next(i, ElevStart, ThicknessVal, ElevEnd, currentDia)
 
                         If ElevStart > 0 Then
-                            Dim Dia As Double = FindDia(0, False)
+                            Dim Dia As Double = Diameters.FindDia(0, Thickness, False)
                             ' A quarter diameter keeps thickness dimensions inside the material
                             ' dimensions, which sit at half diameter.
                             Dim pt1 As New Point3D(-Dia / 4, ElevEnd + Elev_Adj, 0)   ' begin with first point

@@ -44,7 +44,7 @@ Partial Public Module Riser
 
             Dim bcurves As New List(Of ICurve)
 
-            elevation = FindDia(bx.Elev, False)
+            elevation = Diameters.FindDia(bx.Elev, Thickness, False)
             ' Keeps the square root below real, since a width over the diameter would give NaN.
             If bx.Wid > elevation Then bx.Wid = elevation * 0.99
 
@@ -202,7 +202,7 @@ Partial Public Module Riser
         c_max = NozRound.Count - 1
 
         For i = 0 To c_max
-          Dim cx As NozzleSpec = NozRound.Item(i)
+          Dim cx As clsNozzle = NozRound.Item(i)
 
 
           If cx.Elev > 0 And _
@@ -213,7 +213,7 @@ Partial Public Module Riser
             Dim c_plane As New Plane
             Dim bcurves1, bcurves2 As New List(Of ICurve)
 
-            elevation = FindDia(cx.Elev, False)
+            elevation = Diameters.FindDia(cx.Elev, Thickness, False)
 
             c_plane = Plane.ZY
             c_plane.Rotate(MecaFunctions.DegToRad(-cx.Tilt), Vector3D.AxisZ, New Point3D(0, 0, 0))
@@ -289,7 +289,7 @@ Partial Public Module Riser
 
         With Damper
 
-          elevation = FindDia(.Top, False)
+          elevation = Diameters.FindDia(.Top, Thickness, False)
           pradius = elevation / 2
 
           ' Width is added on both sides of the shell diameter at Top, and that one diameter is

@@ -34,7 +34,7 @@ Partial Module Riser
             Try
 
 
-                Dim Dia As Double = FindDia(Elev, False)
+                Dim Dia As Double = Diameters.FindDia(Elev, Thickness, False)
                 Dim Rayon As Double = Dia / 2
 
                 Dim PlatPace As Single = 0.75
@@ -136,7 +136,7 @@ Partial Module Riser
                 Dim StrThk As Double = Strk.Thick
                 Dim StrIns As Double = Strk.Insul
 
-                Dim Dia As Double = FindDia(Top, False)
+                Dim Dia As Double = Diameters.FindDia(Top, Thickness, False)
                 Dim Rayon As Double = Dia / 2
                 Dim LinePath As New LinearPath(StrWidth / 12, StrThk / 12)
 
@@ -229,7 +229,7 @@ Partial Module Riser
 
                 ' PlatElev already includes Elev_Adj, so it is removed before the diameter lookup;
                 ' DrawGuide instead adds Elev_Adj after the lookup.
-                Dim PlatDia As Single = FindDia(PlatElev - Elev_Adj, False)
+                Dim PlatDia As Single = Diameters.FindDia(PlatElev - Elev_Adj, Thickness, False)
                 Dim PlatRad As Single = PlatDia / 2
 
                 ' Walkway section in the X–Z plane: a floor from 0 to 1/12 ft thick, with 2/64 ft

@@ -57,8 +57,8 @@ Partial Public Module Riser
                 Dim pZ(20) As Double
 
 
-                Dim D_Bot As Single = FindDia(LadBot, False)   ' Must be inside diameter
-                Dim D_Top As Single = FindDia(LadTop, False)
+                Dim D_Bot As Single = Diameters.FindDia(LadBot, Thickness, False)   ' Must be inside diameter
+                Dim D_Top As Single = Diameters.FindDia(LadTop, Thickness, False)
                 Dim D_min As Single
                 Dim R_Major As Single
                 ' This takes the larger of the two diameters, so the ladder sits clear of the
@@ -334,8 +334,8 @@ Draw_Side_Poles:
             Dim pZ(20) As Double
 
             Try
-                Dim D_Bot As Single = FindDia(Bot, False)   ' Must be inside diameter
-                Dim D_Top As Single = FindDia(Top, False)
+                Dim D_Bot As Single = Diameters.FindDia(Bot, Thickness, False)   ' Must be inside diameter
+                Dim D_Top As Single = Diameters.FindDia(Top, Thickness, False)
                 Dim R_Major As Single
 
                 ' Stiffeners are placed at the bottom radius. The taper is handled by tilting the

@@ -607,13 +607,13 @@ Partial Public Module Riser
                 Damp_Criteria.TMDCol = Value
             End Set
         End Property
-        Public Property Damper() As IxmeTo.Module_Damping.DamperSpec
+        Public Property Damper() As IxmeTo.Module_Damping.clsTLD
             Get
                 ' Damper is stored in the TLD member of Damp_Criteria, not in a member of the same
                 ' name.
                 Damper = Damp_Criteria.TLD
             End Get
-            Set(ByVal Value As IxmeTo.Module_Damping.DamperSpec)
+            Set(ByVal Value As IxmeTo.Module_Damping.clsTLD)
                 Damp_Criteria.TLD = Value
             End Set
         End Property

@@ -14,7 +14,6 @@ Imports IxmeTo.Damp_Criteria_Module
 Imports devDept
 Imports devDept.Eyeshot
 Imports devDept.Graphics
-Imports devDept.Geometry
 
 Namespace BribeLor
 Partial Public Module Riser

@@ -79,10 +79,10 @@ Public Module SecuritySoftware
                 mecalogappend(StringTable.GetString(14562))
                 mecalogappend(StringTable.GetString(14638) & Meca_Version.Ver.VerNum.ToString)
 
-                GlobalState.InternetNotAvailable = InternetConnection()
-                mecalogappend(StringTable.GetString(14690) & Convert.ToString(GlobalState.InternetNotAvailable))
-                If GlobalState.InternetNotAvailable = False Then
-                    GlobalState.InternetNotAvailable = True
+                GlobalState.IsConnected = InternetConnection()
+                mecalogappend(StringTable.GetString(14690) & Convert.ToString(GlobalState.IsConnected))
+                If GlobalState.IsConnected = False Then
+                    GlobalState.IsConnected = True
                     mecalogappend(StringTable.GetString(14764))
 
                 End If
@@ -188,7 +188,7 @@ Public Module SecuritySoftware
                             If LicenseWrite() Then
                                 mecalogappend(StringTable.GetString(17222))
                                 'License successfully checked out from the server.
-                                If GlobalState.ConfigFilePath <> Nothing And GlobalState.InternetNotAvailable = True Then
+                                If GlobalState.ConfigFilePath <> Nothing And GlobalState.IsConnected = True Then
                                     With GlobalState.LicenseManager
                                         PostSingleData(StringTable.GetString(17264))
                                         mecalogappend(StringTable.GetString(17276))
@@ -211,7 +211,7 @@ Public Module SecuritySoftware
                         frmStartup.ShowDialog()
                     Else
 
-                        If GlobalState.InternetNotAvailable = True And GlobalState.ConfigFilePath <> Nothing Then
+                        If GlobalState.IsConnected = True And GlobalState.ConfigFilePath <> Nothing Then
                             If CheckForUpdates() = False Then
                                 mecalogappend(StringTable.GetString(17806) & ValidationFailureReason)
                                 MsgBox(StringTable.GetString(17860) & Environment.NewLine & ValidationFailureReason)
@@ -423,7 +423,7 @@ Public Module SecuritySoftware
 
         Dim LicenseServer As New InfoCheck
 
-        If GlobalState.InternetNotAvailable = False Or GlobalState.ConfigFilePath = Nothing Then
+        If GlobalState.IsConnected = False Or GlobalState.ConfigFilePath = Nothing Then
 
             If GlobalState.EndTime = StringTable.GetString(19464) And Now < StringTable.GetString(17124) Then
                 GlobalState.EndTime = StringTable.GetString(17124)
@@ -453,9 +453,9 @@ Public Module SecuritySoftware
         Dim LookupResult As InfoCheckOutput
         Dim LicenseServer As New InfoCheck
 
-        If GlobalState.InternetNotAvailable = False Or GlobalState.ConfigFilePath = Nothing Then
+        If GlobalState.IsConnected = False Or GlobalState.ConfigFilePath = Nothing Then
 
-            mecalogappend(StringTable.GetString(19494) & Convert.ToString(GlobalState.InternetNotAvailable) & StringTable.GetString(19554))
+            mecalogappend(StringTable.GetString(19494) & Convert.ToString(GlobalState.IsConnected) & StringTable.GetString(19554))
 
         Else
 
@@ -489,8 +489,8 @@ Public Module SecuritySoftware
         Dim LookupResult As InfoCheckOutput
         Dim LicenseServer As New InfoCheck
 
-        If GlobalState.InternetNotAvailable = False Then
-            mecalogappend(StringTable.GetString(19738) & Convert.ToString(GlobalState.InternetNotAvailable) & StringTable.GetString(19554))
+        If GlobalState.IsConnected = False Then
+            mecalogappend(StringTable.GetString(19738) & Convert.ToString(GlobalState.IsConnected) & StringTable.GetString(19554))
             Return Nothing
         End If
 
@@ -522,7 +522,7 @@ Public Module SecuritySoftware
         Dim LookupResult As InfoCheckOutput
         Dim LicenseServer As New InfoCheck
 
-        If GlobalState.InternetNotAvailable = False Then
+        If GlobalState.IsConnected = False Then
             Return Nothing
         End If
 
@@ -592,7 +592,7 @@ Public Module SecuritySoftware
 
     Public Sub PostSingleData(ByVal Status As String)
 
-        If GlobalState.InternetNotAvailable = False Then Exit Sub
+        If GlobalState.IsConnected = False Then Exit Sub
 
         Dim HTTPReq As HttpWebRequest = Nothing
         Dim HTTPResp As HttpWebResponse = Nothing
@@ -623,7 +623,7 @@ Public Module SecuritySoftware
 
             HTTPReq.Method = StringTable.GetString(21040)
 
-            HTTPReq.Proxy = GlobalState.ReportBuilder.GetProxy().Proxy
+            HTTPReq.Proxy = GlobalState.ReportBuilder.GetConnection().Proxy
 
             HTTPResp = DirectCast(HTTPReq.GetResponse(), HttpWebResponse)
 
@@ -645,6 +645,8 @@ Public Module SecuritySoftware
     Public Function InternetConnection() As Boolean
 
 
+        Dim starttime = DateTime.Now
+        Try
         'Creating the HTTPWebrequest
         Dim myUri As New Uri(StringTable.GetString(21050))
 
@@ -657,8 +659,6 @@ Public Module SecuritySoftware
         HTTPReq.Method = StringTable.GetString(21040)
 
         Dim HTTPResp As HttpWebResponse
-        Dim starttime = DateTime.Now
-        Try
             HTTPResp = DirectCast(HTTPReq.GetResponse(), HttpWebResponse)
             mecalogappend(StringTable.GetString(21096) & Convert.ToString(starttime))
             mecalogappend(StringTable.GetString(21178) & Convert.ToString(CInt(HTTPResp.StatusCode)) & StringTable.GetString(2250) & HTTPResp.StatusDescription)
@@ -742,10 +742,10 @@ Public Module SecuritySoftware
         Dim ResultCheck As Integer = 0
         Dim UpdateLocation As String
 
-        Dim svc As Global.com.softwarekey.Client.WebService.XmlLicenseService.XmlLicenseService = GlobalState.ReportBuilder.Service()
+        Dim svc As Global.com.softwarekey.Client.WebService.XmlLicenseService.XmlLicenseService = GlobalState.ReportBuilder.CreateLicenseService()
 
         If svc Is Nothing Then
-            ValidationFailureReason = GlobalState.ReportBuilder.WebServiceFailureReason().ToString
+            ValidationFailureReason = GlobalState.ReportBuilder.LastError.ToString
             ' The connection cannot be made to the activation server.  Could be an offline activation
             Return False
         End If
@@ -815,7 +815,7 @@ Public Module SecuritySoftware
             End If
 
             IxmeTo.Module_Main.ValretroProjectName = StringTable.GetString(152)
-            Dim F As New IxmeTo.frmUpdateVersion
+            Dim F As New frmUpdate
             F.LaunchForm(x, updateCheck1.CurrentVersion.ToString, updateCheck1.LatestVersion.ToString, False)
             If F.IsYes Then
 

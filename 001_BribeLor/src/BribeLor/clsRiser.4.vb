@@ -195,8 +195,8 @@ Partial Public Module Riser
                         ' listed after it are not drawn either.
                         If .Top_Elev = 0 And .Bot_Elev = 0 Then Exit Sub
 
-                        Top_Dia = FindDia(.Top_Elev, False)
-                        Bot_Dia = FindDia(.Bot_Elev, False)
+                        Top_Dia = Diameters.FindDia(.Top_Elev, Thickness, False)
+                        Bot_Dia = Diameters.FindDia(.Bot_Elev, Thickness, False)
                         For i = 0 To Elems_Drawing.Count - 1
                             El = Elems_Drawing(i)
                             Dim Elev As Double = Elems_Drawing.El(i)

@@ -28,7 +28,7 @@ Partial Public Module Riser
 
 
         'MOD 8 REV 1
-        Public Sub DrawStrucFlg(ByVal viewport As devDept.Eyeshot.ViewportLayout, ByVal BaseDist As Double, ByVal DisplayDimension As Boolean, ByVal DisplayStack As Boolean, ByVal Index As Integer, ByVal Mate As Boolean)
+        Public Sub DrawStrucFlg(ByVal viewport As devDept.Eyeshot.ViewportLayout, ByVal BaseDist As Double, Optional ByVal DisplayDimension As Boolean = False, Optional ByVal DisplayStack As Boolean = False, Optional ByVal Index As Integer = 0, Optional ByVal Mate As Boolean = False)
             Try
 
                 Dim ColorBeam As System.Drawing.Color = System.Drawing.Color.PowderBlue
@@ -38,11 +38,11 @@ Partial Public Module Riser
                     If .Dod <= 0 Or .Dbc <= 0 Then Exit Sub
                     'CHG 9.24.2020
                     Dim dia As Single 'REV 9.23.2020
-                    dia = FindDia(.Elev, False)
+                    dia = Diameters.FindDia(.Elev, Thickness, False)
 
                     Dim radBC As Single = dia / 2
                     Dim FlangeThickStruc As Single 'REV 9.23.2020
-                    FlangeThickStruc = FindThk(.Elev) / 12
+                    FlangeThickStruc = Thickness.FindThk(.Elev) / 12
                     ' A zero thickness falls back to 0.25 in, stored as 0.25 / 12 = 0.020833334
                     ' ft.
                     If FlangeThickStruc = 0 Then FlangeThickStruc = 0.020833334F
@@ -72,7 +72,7 @@ Partial Public Module Riser
                     ' This check comes after the stack cones are added, so those cones stay in the
                     ' viewport when it exits.
                     If .Elev > Stack_Ht Then
-                        MsgBox(GetLangText("NOTWITHINLMT"))
+                        MsgBox("The structural flange is not within the limits of the stack height.")
                         Exit Sub
                     End If
                     'REV 9.23.2020
@@ -123,7 +123,7 @@ Partial Public Module Riser
                         ' Shifting by Tg/24 and extruding by -Tg/12 centres the plate thickness Tg
                         ' on z = 0.
                         lwp.Translate(0, .Tf / 12, .Tg / 24)
-                        Dim reg As New Region(lwp)
+                        Dim reg As New devDept.Eyeshot.Entities.Region(lwp)
                         Dim sldBead As Solid = reg.ExtrudeAsSolid(New Vector3D(0, 0, -.Tg / 12), 0.01)
                         Dim sldBeadPositive As Solid
                         sldBeadPositive = sldBead.Clone

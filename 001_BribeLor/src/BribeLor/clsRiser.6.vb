@@ -34,7 +34,7 @@ Partial Module Riser
         ''' and DampPad dimensions are in inches and are divided by 12, so the model is in feet.
         ''' Each per-bolt part is drawn once and then copied around the bolt circle.
         ''' </summary>
-        Public Sub DrawBaseplate(viewport As ViewportLayout, BaseDist As Double, LayerDimension As Integer, DisplayStack As Boolean)
+        Public Sub DrawBaseplate(viewport As ViewportLayout, BaseDist As Double, LayerDimension As Integer, Optional DisplayStack As Boolean = False)
             'Draw Baseplate and Stiffener Plate in Viewport
             Try
                 If Baseplate.IsError Then Exit Sub
@@ -55,9 +55,9 @@ Partial Module Riser
                     End If
                     ' Diameter is used without dividing by 12, unlike the Baseplate fields. The
                     ' bracket plate code multiplies Radius by 12 to compare it with inches.
-                    Diameter = FindDia(0, False)
+                    Diameter = Diameters.FindDia(0, Me.Thickness, False)
                     Radius = Diameter / 2
-                    Thickness = FindThk(0) / 12
+                    Thickness = Me.Thickness.FindThk(0) / 12
                     ' A zero wall thickness falls back to 1/48 ft, which is 0.25 in.
                     If Thickness = 0 Then Thickness = 1 / 48
                     ' The tube stub is twice the gusset height, for example Hg = 9 in gives 1.5

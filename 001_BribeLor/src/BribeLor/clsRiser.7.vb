@@ -36,7 +36,7 @@ Partial Public Module Riser
                         'Draw Mass
                         With d0
                             Elev_bot = .Elev 'damper elevation (bottom)
-                            Elev = FindDia(Elev_bot, False)
+                            Elev = Diameters.FindDia(Elev_bot, Thickness, False)
                             ' FindDia returns a diameter into Elev, so Dia is the stack radius
                             ' where the arms start.
                             Dia = Elev / 2
@@ -116,9 +116,9 @@ Partial Public Module Riser
             Try
                 Dim c0 = Guys.GuySets(J), d0 = Guys.DMSets(c0.DM_Num)
                 Dim d1 As clsGuyLugDetail = c0.GuyLug
-                Dim Dia As Double = FindDia(c0.Elev, False)
+                Dim Dia As Double = Diameters.FindDia(c0.Elev, Thickness, False)
                 Dim DiaYGuy As Double = Dia / 2
-                Dim Thk As Double = FindThk(c0.Elev) / 12
+                Dim Thk As Double = Thickness.FindThk(c0.Elev) / 12
                 ' When D is 0, nothing is drawn, not even the stack.
                 If d1.D = 0 Then Exit Sub
                 ' The stack section is three times the lug height and centred on GuyElev. For
@@ -229,9 +229,9 @@ Partial Public Module Riser
         Public Sub DrawGuyLugDouble(viewport As ViewportLayout, BaseDist As Double, DisplayDimension As Boolean, DisplayStack As Boolean, J As Integer)
             Dim c0 As clsGuySet = Guys.GuySets(J), d0 As clsDMSet = Guys.DMSets(c0.DM_Num), d1 As clsGuyLugDetail = c0.GuyLug
             Try
-                Dim Dia As Single = FindDia(c0.Elev, False)
+                Dim Dia As Single = Diameters.FindDia(c0.Elev, Thickness, False)
                 Dim DiaYGuy As Single = Dia / 2
-                Dim Thk As Single = FindThk(c0.Elev) / 12
+                Dim Thk As Single = Thickness.FindThk(c0.Elev) / 12
                 If d1.H = 0 Then Exit Sub
 
                 'Draw Stack

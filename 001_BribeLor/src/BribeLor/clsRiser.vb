@@ -160,7 +160,7 @@ Partial Public Module Riser
                     'Width is corroded cl-to-cl AND includes the ring.
                     '
                 If Not NozRound Is Nothing Then
-                    For Each nozzle As IxmeTo.Module_Nozzle.NozzleSpec In NozRound
+                    For Each nozzle As IxmeTo.Module_Nozzle.clsNozzle In NozRound
                         If nozzle.Elev_In_Noz(Elev) Then            'line 1159
                             lpConditionExceeded = True             'line 1165  Flag showing metal is already removed
                                 'line 1185
@@ -191,15 +191,15 @@ Partial Public Module Riser
                 End If
 
                     ' Fourth check baseplate stiff 'line 1270 depth,thk,qty
-                If Not BP Is Nothing Then
+                If Not Baseplate Is Nothing Then
                     Dim BPEl As Double = RisSupports.FindBaseplateEl  'Define ZeroEl of templates in Riser Template Edit  where this is the last template
                     ' BP.Hg is divided by 12 to compare with Elev. The base elevation itself is
                     ' included only when both are zero.
-                    If (Elev > BPEl And Elev <= BPEl + (BP.Hg / 12)) Or (Elev = BPEl And Elev = 0) Then      'must also check against top of highest nozzle in or below
+                    If (Elev > BPEl And Elev <= BPEl + (Baseplate.Hg / 12)) Or (Elev = BPEl And Elev = 0) Then      'must also check against top of highest nozzle in or below
                         lpConditionExceeded = True
                         ' Type strings must match exactly. Any other type adds nothing but still
                         ' sets the flag, so a plain cylinder is built.
-                        Select Case BP.Type
+                        Select Case Baseplate.Type
                             Case "Pedestal"
                                 ' One gusset per bolt is modelled as a vertical stiffener, and any
                                 ' other count uses the two-gusset shape.

@@ -245,7 +245,7 @@ Public Class frmActivateOnline
         Try
             ' This is the shared default instance shown without blocking, so repeated clicks reuse
             ' one proxy form. The designer sets the Proxy button hidden.
-            My.Forms.frmProxy.Show()
+            My.Forms.ProxyCredentialsForm.Show()
         Catch ex As Exception
             frmCustomMessage.ShowCustomMessage(ex, ex.Message, Module_Main.ValretroProjectName, Me)
         End Try

@@ -22,7 +22,7 @@ Public Class frmDeactivateOnline
                 ' "_Activation" or "_Update" suffix and name argument.
                 Dim LicenseWindowsRegistryAlias1 As LicenseWindowsRegistryAlias = New LicenseWindowsRegistryAlias(AppState.GlobalState.LogFolderPath, New AuthorEncryptionKey("YOUR_ENCRYPTION_KEY_ID", "YOUR_ENCRYPTION_KEY"), AppState.GlobalState.IsUpdateAvailable, Microsoft.Win32.RegistryHive.CurrentUser, "_Activation")
                 LicenseWindowsRegistryAlias1.DeleteAlias()
-                Dim LicenseWindowsRegistryAlias2 As LicenseWindowsRegistryAlias = New LicenseWindowsRegistryAlias(AppState.GlobalState.UpdateAliasName, New AuthorEncryptionKey("YOUR_ENCRYPTION_KEY_ID", "YOUR_ENCRYPTION_KEY"), AppState.GlobalState.IsUpdateAvailable, Microsoft.Win32.RegistryHive.CurrentUser, "_Update")
+                Dim LicenseWindowsRegistryAlias2 As LicenseWindowsRegistryAlias = New LicenseWindowsRegistryAlias(AppState.GlobalState.RemanenceFilePath, New AuthorEncryptionKey("YOUR_ENCRYPTION_KEY_ID", "YOUR_ENCRYPTION_KEY"), AppState.GlobalState.IsUpdateAvailable, Microsoft.Win32.RegistryHive.CurrentUser, "_Update")
                 LicenseWindowsRegistryAlias2.DeleteAlias()
                 AppState.GlobalState.LicenseManager.EffectiveEndDate = Today
                 AppState.GlobalState.LicenseManager.LicenseID = 0

@@ -17,6 +17,13 @@ Public Class frmDemo
 
     Private _IsPasswordCorrect As Boolean
 
+    ' The messages of the registration checks.
+    Private Const LNG_MustEnterFirstName As String = "Please enter your first name."
+    Private Const LNG_MustEnterLastName As String = "Please enter your last name."
+    Private Const LNG_MustEnterEmail As String = "Please enter a valid e-mail address."
+    Private Const LNG_MustEnterPhone As String = "Please enter your phone number."
+    Private Const LNG_ProblemEmail As String = "The registration could not be checked for this e-mail address."
+
     Public Property Abort() As Boolean
         Get
             Return _Abort
@@ -217,7 +224,7 @@ Public Class frmDemo
                 Dim AbortIt As Boolean = False
                 Dim IsPasswordCorrect As Boolean = False
                 Dim PWDform As New IxmeTo.frmInputPassword
-                PWDform.LaunchForm(AbortIt, IsPasswordCorrect, txtEmail.Text, ValretroTitle)
+                PWDform.LaunchForm(AbortIt, IsPasswordCorrect, txtEmail.Text, ValretroProjectName)
                 If AbortIt = True Then
                     MessageBox.Show("Installation/Demo aborted")
                     End

@@ -264,7 +264,7 @@ SkipLine:
                 ' An empty guy set draws nothing but leaves the rest of the view in place.
                 If Not RiserData.Guys.GuySets(GuySetCount) Is Nothing Then
 
-                    If RiserData.Guys.GuySets(GuySetCount).GuyLug.GuyLugType = cGuyType(3) Then
+                    If RiserData.Guys.GuySets(GuySetCount).GuyLug.GuyLugType = "Double" Then
                         RiserData.DrawGuyLugDouble(PartViewport, 0, True, True, GuySetCount)
                     Else
                         RiserData.DrawGuyLugSingle(PartViewport, 0, True, True, GuySetCount)

@@ -74,7 +74,7 @@ Partial Public Class frmDrawPart
 
             If DrawIndex = 1 Then
                 Dim BP As Baseplate_Module.clsBaseplate
-                BP = RiserData.BP
+                BP = RiserData.Baseplate
                 ' Plan dimensions of the plate: OD, ID, bolt circle and hole size, all divided by
                 ' 12, plus the combined leveling and pad thickness.
                 DimFlange(BP.OD / 12.0, BP.ID / 12.0, BP.BCD / 12, BP.NBolt, BP.Dbh / 12, (RiserData.DampPad.Level_Thk + RiserData.DampPad.Pad_Thk) / 12, Module_Eyeshot.LayerDimension)
@@ -340,7 +340,7 @@ Partial Public Class frmDrawPart
 
                 ' Str puts a leading space before positive numbers, so the note reads "Base Plate=
                 ' 8 Flg Bolts".
-                strTemp = "Base Plate= " & Str(BP.NBolt) & " Flg Bolts  Dbolt= " & Unit_Len.SendStrToForm(RiserData.BP.Dbolt, Units_Form, True, False) & " (" & RiserData.BP.Bolt_Matl & ")"
+                strTemp = "Base Plate= " & Str(BP.NBolt) & " Flg Bolts  Dbolt= " & Unit_Len.SendStrToForm(RiserData.Baseplate.Dbolt, Units_Form, True, False) & " (" & RiserData.Baseplate.Bolt_Matl & ")"
 
 
                 txt_ent = New devDept.Eyeshot.Entities.Text(devDept.Geometry.Plane.XY, strTemp, _dimensionScale, devDept.Eyeshot.Entities.Text.alignmentType.MiddleCenter)

@@ -49,10 +49,10 @@ Partial Public Class frmDrawPart
 				DrawPart()
 				' Str keeps a leading space for non-negative numbers, so a slider value of 5 shows
 				' as the message followed by " 5".
-				Label1.Text = g_sMEM_Msg0012 & Str(i)
+				Label1.Text = "Flange #:" & Str(i)
 			ElseIf DrawIndex = 3 Then
 				DrawPart()
-				Label1.Text = g_sMEM_Msg0016 & Str(i)
+				Label1.Text = "Guy set #:" & Str(i)
 			End If
 		Catch ex As Exception
 			' Every handler sends its exceptions to the shared message dialog, so a drawing or
@@ -234,7 +234,7 @@ Partial Public Class frmDrawPart
 		Try
 			Dim sd As New SaveFileDialog
 			sd.InitialDirectory = My.Application.Info.DirectoryPath
-			sd.Filter = g_sMEM_Msg0017
+			sd.Filter = Resources2.StringTable.GetString(73490)
 			' Preselects the second filter entry, which maps to PNG below.
 			sd.FilterIndex = 2
 			' Puts the process current directory back after the dialog closes, so later relative
@@ -283,7 +283,7 @@ Partial Public Class frmDrawPart
 		Try
 			Dim sd As New SaveFileDialog
 			sd.InitialDirectory = My.Application.Info.DirectoryPath
-			sd.Filter = g_sMEM_Msg0018
+			sd.Filter = "STL Files( *.stl)| *.stl|Binary STL Files( *.stla)| *.stla|IGES Files( *.igs)| *.igs|IGES Files( *.iges)| *.iges"
 			sd.FilterIndex = 2
 			sd.RestoreDirectory = True
 			If sd.ShowDialog = DialogResult.OK Then

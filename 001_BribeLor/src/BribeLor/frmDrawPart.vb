@@ -97,8 +97,8 @@ Partial Public Class frmDrawPart
             hsElevDim.LargeChange = _partScale * 2
             hsElevDim.Value = _partScale * 12 / 2
 
-            Dim LH_PlanText As Single = InterpolateFunc(0.03, 0.04, 15, _partScale, 2.7)
-            Dim LH_ElevText As Single = InterpolateFunc(0.02, 0.03, 15, _partScale, 2.7)
+            Dim LH_PlanText As Single = MecaLibrary.MecaFunctions.InterpolateFunc(0.03, 0.04, 15, _partScale, 2.7)
+            Dim LH_ElevText As Single = MecaLibrary.MecaFunctions.InterpolateFunc(0.02, 0.03, 15, _partScale, 2.7)
             _dimensionScale = LH_PlanText * _partScale
             _dimensionDivisor = 100
             hsPlanText.Minimum = _dimensionDivisor * _dimensionScale / 10
@@ -186,7 +186,7 @@ Partial Public Class frmDrawPart
             SetBackgroundColor(PartViewport)
             DrawPart()
             If DrawIndex = 1 Then
-                _baseplateLayer = LayerBaseplate
+                _savedBaseplateLayer = LayerBaseplate
             ElseIf DrawIndex = 2 Then
                 _partCount = LayerStrucFlg
             ElseIf DrawIndex = 3 Then

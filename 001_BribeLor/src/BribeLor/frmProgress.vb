@@ -86,7 +86,7 @@ Public Class frmProgress
                 frm = New IxmeTo.frmAnalOutput
                 IxmeTo.objAnalOut = frm
             End If
-            frm.LaunchForm(Risers.Codes, Output, TOC, frmVersionDetails.ProductVersion, mainmenu.Units, mainmenu.Last_Selected_TOC, AppState.GlobalState.RowCount, AppState.GlobalState.ColumnCount, AppState.GlobalState.MinimumValue, AppState.GlobalState.Alert_Nohlw, AppState.GlobalState.ShowWarnings, False, mainmenu.ProjectName)
+            frm.LaunchForm(Risers.Codes, Output, TOC, Me.ProductVersion, mainmenu.Units, mainmenu.Last_Selected_TOC, AppState.GlobalState.RowCount, AppState.GlobalState.ColumnCount, AppState.GlobalState.MinimumValue, AppState.GlobalState.MaximumValue, AppState.GlobalState.ShowWarnings, False, mainmenu.ProjectName)
 
             ' The window's height and width are stored in RowCount and ColumnCount, which the next
             ' LaunchForm call receives back.

@@ -90,7 +90,7 @@ Public Class frmStartup
                     lic.DeleteAlias()
 
                     '   Instantiate floating License object
-                    Dim licNet As New LicenseWindowsRegistryAlias(GlobalState.EvaluationKeyNamedFloating,
+                    Dim licNet As New LicenseWindowsRegistryAlias(GlobalState.RemanenceFilePath,
                                                                     New AuthorEncryptionKey("AUTHOR_KEY_PLACEHOLDER_1", "AUTHOR_KEY_PLACEHOLDER_2"),
                                                                     GlobalState.IsUpdateAvailable,
                                                                     Microsoft.Win32.RegistryHive.CurrentUser,
@@ -121,7 +121,7 @@ Public Class frmStartup
                 lic.DeleteAlias()
 
                 '   Instantiate floating License object
-                Dim licNet As New LicenseWindowsRegistryAlias(GlobalState.EvaluationKeyNamedFloating,
+                Dim licNet As New LicenseWindowsRegistryAlias(GlobalState.RemanenceFilePath,
                                                                 New AuthorEncryptionKey("AUTHOR_KEY_PLACEHOLDER_1", "AUTHOR_KEY_PLACEHOLDER_2"),
                                                                 GlobalState.IsUpdateAvailable,
                                                                 Microsoft.Win32.RegistryHive.CurrentUser,
@@ -150,7 +150,7 @@ Public Class frmStartup
                 lic.DeleteAlias()
 
                 '   Instantiate floating License object
-                Dim licNet As New LicenseWindowsRegistryAlias(GlobalState.EvaluationKeyNamedFloating,
+                Dim licNet As New LicenseWindowsRegistryAlias(GlobalState.RemanenceFilePath,
                                                                 New AuthorEncryptionKey("AUTHOR_KEY_PLACEHOLDER_1", "AUTHOR_KEY_PLACEHOLDER_2"),
                                                                 GlobalState.IsUpdateAvailable,
                                                                 Microsoft.Win32.RegistryHive.CurrentUser,

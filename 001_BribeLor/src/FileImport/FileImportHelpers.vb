@@ -25,7 +25,7 @@ Module FileImportHelpers
                 If fileName.EndsWith(StringTable.GetString(3416)) Then risers.FileIO(StringTable.GetString(3426), False, 0.0#, 0.0#)
             Next fileName
         Catch ex As Exception
-            mecalogappend(StringTable.GetString(3438))
+            Classes_FileMgmt.mecalogappend(StringTable.GetString(3438))
             Throw ex
         End Try
     End Sub
@@ -59,7 +59,7 @@ Module FileImportHelpers
             ' with the file positioned just after the marked line.
             If EOF(fileNumber) Then status = 99
         Catch ex As Exception
-            mecalogappend(StringTable.GetString(3612))
+            Classes_FileMgmt.mecalogappend(StringTable.GetString(3612))
             ' With error handling on, the exception is logged and not rethrown, so status stays 0,
             ' the same as a match.
             If GlobalState.ShowErrors = False Then

@@ -119,7 +119,7 @@ Friend Class ServiceEndpointProvider
 
 #Region "Properties"
 
-    Public Function GetConnectionInformation() As InternetConnectionInformation
+    Public Function GetConnection() As InternetConnectionInformation
         Return mConnectionInformation
     End Function
     Public ReadOnly Property LastError As LicenseError
@@ -157,7 +157,7 @@ Friend Class ServiceEndpointProvider
     Public Function CreateActivationService() As XmlActivationService
 
         ' Nothing is returned when the proxy prompt was cancelled, and callers must check for it.
-        Dim xasClient As SoapHttpClientProtocol = New XmlActivationService
+        Dim xasClient As XmlActivationService = New XmlActivationService
         xasClient.Url = mActivationServiceUrl
         If Not SetWebServiceProxy(xasClient) Then Return Nothing
         Return xasClient
@@ -170,7 +170,7 @@ Friend Class ServiceEndpointProvider
     ' other platforms.
     '
     Public Function CreateLicenseService() As XmlLicenseService
-        Dim clientProxy As SoapHttpClientProtocol = New XmlLicenseService
+        Dim clientProxy As XmlLicenseService = New XmlLicenseService
         clientProxy.Url = mLicenseServiceUrl
         If Not SetWebServiceProxy(clientProxy) Then Return Nothing
         Return clientProxy
@@ -183,7 +183,7 @@ Friend Class ServiceEndpointProvider
     ' other platforms.
     '
     Public Function CreateLicenseFileService() As XmlLicenseFileService
-        Dim clientProxy As SoapHttpClientProtocol = New XmlLicenseFileService
+        Dim clientProxy As XmlLicenseFileService = New XmlLicenseFileService
         clientProxy.Url = mLicenseFileServiceUrl
         If Not SetWebServiceProxy(clientProxy) Then Return Nothing
         Return clientProxy
@@ -196,7 +196,7 @@ Friend Class ServiceEndpointProvider
     ' other platforms.
     '
     Public Function CreateNetworkFloatingService() As XmlNetworkFloatingService
-        Dim clientProxy As SoapHttpClientProtocol = New XmlNetworkFloatingService
+        Dim clientProxy As XmlNetworkFloatingService = New XmlNetworkFloatingService
         clientProxy.Url = mNetworkFloatingServiceUrl
         If Not SetWebServiceProxy(clientProxy) Then Return Nothing
         Return clientProxy

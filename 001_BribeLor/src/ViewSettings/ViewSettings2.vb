@@ -46,7 +46,7 @@ Partial Module ViewSettings2
                 k = 1
                 ' Finds the first slot holding the same path. j stays 0 when the path is new.
                 For k = 1 To 10
-                    If GlobalState.LabelGrid(k, 0).Equals(GlobalState.OutputPath) Then
+                    If GlobalState.LabelGrid(k, 0) = GlobalState.OutputPath Then
                         j = k
                         Exit For
                     End If
@@ -139,7 +139,7 @@ Partial Module ViewSettings2
                 GlobalState.LabelGrid(m, 1) = CStr(tmp.Item(h.Item(tmpString)))
             Next
             Dim nbtmp As Integer = tmp.Count
-            For m = nbtmp To 10
+            For m = nbtmp + 1 To 10
                 GlobalState.LabelGrid(m, 0) = imprim(0, 0)
                 GlobalState.LabelGrid(m, 1) = imprim(0, 0)
             Next
@@ -255,7 +255,7 @@ Partial Module ViewSettings2
     ''' <summary>
     ''' Writes two lines to the rFraise file. The first is
     ''' "MinIndex*MaxIndex|MeanValue*StdDeviation" for the main window, and the second is
-    ''' "RowCount*ColumnCount|MinimumValue*OutLeft" for the output window. With defaults the first
+    ''' "RowCount*ColumnCount|MinimumValue*MaximumValue" for the output window. With defaults the first
     ''' line starts "606*806|".
     ''' </summary>
     Sub SaveWindowSize()
@@ -272,7 +272,7 @@ Partial Module ViewSettings2
             GlobalState.Priority = FreeFile()
             FileOpen(GlobalState.Priority, file, OpenMode.Output, OpenAccess.Write)
             PrintLine(GlobalState.Priority, GlobalState.MinIndex.ToString & "*" & GlobalState.MaxIndex.ToString & "|" & GlobalState.MeanValue.ToString & "*" & GlobalState.StdDeviation.ToString)
-            PrintLine(GlobalState.Priority, GlobalState.RowCount.ToString & "*" & GlobalState.ColumnCount.ToString & "|" & GlobalState.MinimumValue.ToString & "*" & GlobalState.OutLeft.ToString)
+            PrintLine(GlobalState.Priority, GlobalState.RowCount.ToString & "*" & GlobalState.ColumnCount.ToString & "|" & GlobalState.MinimumValue.ToString & "*" & GlobalState.MaximumValue.ToString)
             FileClose(GlobalState.Priority)
         Catch ex As Exception
             FileClose(GlobalState.Priority)
@@ -350,7 +350,7 @@ Partial Module ViewSettings2
             ' The fields are joined with "|" in a fixed order that LoadLicenseData splits back by
             ' position. No field may contain "|", and the order must change in both places
             ' together.
-            Dim text As String = IntegrationEncryption.Encrypt(GlobalState.Comment & "|" & GlobalState.Notes & "|" & GlobalState.Remarks & "|" & GlobalState.Label & "|" & GlobalState.Caption & "|" & GlobalState.Description & "|" & GlobalState.Summary & "|" & GlobalState.Prefix & "|" & GlobalState.Suffix & "|" & GlobalState.Details & "|" & GlobalState.CreatedTicks.ToString())
+            Dim text As String = IntegrationEncryption.Encrypt(GlobalState.Comment & "|" & GlobalState.Notes & "|" & GlobalState.Remarks & "|" & GlobalState.Label & "|" & GlobalState.Caption & "|" & GlobalState.Description & "|" & GlobalState.Title & "|" & GlobalState.Prefix & "|" & GlobalState.Suffix & "|" & GlobalState.Subtitle & "|" & GlobalState.CreatedTicks.ToString())
             PrintLine(GlobalState.Priority, text)
             FileClose(GlobalState.Priority)
         Catch ex As Exception
@@ -483,9 +483,9 @@ endinput:
 
                 If numbers.Length < 7 Then GoTo endinput
                 If String.IsNullOrEmpty(numbers(6)) Then
-                    GlobalState.Summary = ""
+                    GlobalState.Title = ""
                 Else
-                    GlobalState.Summary = numbers(6).Trim()
+                    GlobalState.Title = numbers(6).Trim()
                 End If
 
                 If numbers.Length < 8 Then GoTo endinput
@@ -504,9 +504,9 @@ endinput:
 
                 If numbers.Length < 10 Then GoTo endinput
                 If String.IsNullOrEmpty(numbers(9)) Then
-                    GlobalState.Details = ""
+                    GlobalState.Subtitle = ""
                 Else
-                    GlobalState.Details = numbers(9).Trim()
+                    GlobalState.Subtitle = numbers(9).Trim()
                 End If
 
                 ' The eleventh part is CreatedTicks, which SaveLicenseData writes with
@@ -538,21 +538,21 @@ endinput:
         GlobalState.Label = label
         GlobalState.Caption = caption
         GlobalState.Description = description
-        GlobalState.Summary = summary
+        GlobalState.Title = summary
         GlobalState.Prefix = prefix
         GlobalState.Suffix = suffix
-        GlobalState.Details = details
+        GlobalState.Subtitle = details
         GlobalState.CreatedTicks = createdTicks
     End Sub
 
     ''' <summary>
     ''' Fills in default sizes only for a window whose values are all zero. The main window gets 606
-    ''' high by 806 wide, and only when MinIndex, MaxIndex, MinimumValue and OutLeft are all zero.
+    ''' high by 806 wide, and only when MinIndex, MaxIndex, MinimumValue and MaximumValue are all zero.
     ''' The output window gets RowCount 530 and ColumnCount 1011 when both are zero.
     ''' </summary>
     Sub ApplyDefaultSizes()
         Try
-            If GlobalState.MinIndex = 0 AndAlso GlobalState.MaxIndex = 0 AndAlso GlobalState.MinimumValue = 0.0R AndAlso GlobalState.OutLeft = 0.0R Then
+            If GlobalState.MinIndex = 0 AndAlso GlobalState.MaxIndex = 0 AndAlso GlobalState.MinimumValue = 0.0R AndAlso GlobalState.MaximumValue = 0.0R Then
                 If GlobalState.MinIndex = 0 Then
                     GlobalState.MinIndex = 606
                 End If
@@ -666,7 +666,7 @@ endinput:
             '
             tmp = text2.Split("|"c)
             ' The second line has the same layout for the output window:
-            ' RowCount*ColumnCount|MinimumValue*OutLeft.
+            ' RowCount*ColumnCount|MinimumValue*MaximumValue.
             If tmp.Length > 0 Then
                 If String.IsNullOrEmpty(tmp(0)) Then
                     GlobalState.RowCount = 0
@@ -692,7 +692,7 @@ endinput:
             If tmp.Length > 1 Then
                 If String.IsNullOrEmpty(tmp(1)) Then
                     GlobalState.MinimumValue = 0
-                    GlobalState.OutLeft = 0
+                    GlobalState.MaximumValue = 0
                 Else
                     coow = tmp(1).Split("*"c)
                     If coos1.Length > 0 Then
@@ -707,11 +707,11 @@ endinput:
                     End If
                     If coo1.Length > 1 Then
                         If String.IsNullOrEmpty(coow(1)) Then
-                            GlobalState.OutLeft = 0
+                            GlobalState.MaximumValue = 0
                         Else
-                            GlobalState.OutLeft = CInt(Int32.Parse(coow(1).Trim()))
-                            If GlobalState.OutLeft < 0 Then
-                                GlobalState.OutLeft = 0
+                            GlobalState.MaximumValue = CInt(Int32.Parse(coow(1).Trim()))
+                            If GlobalState.MaximumValue < 0 Then
+                                GlobalState.MaximumValue = 0
                             End If
                         End If
                     End If

@@ -160,7 +160,7 @@ Friend Class frmFEM_Lift
 
             lblMinElem.Text = "Element Size" & Unit_Len.UnitParenthesisStr(Me.Units)
 
-            If Me.Units = UNIT_ENG Then
+            If Me.Units = MecaUS Then
                 Me.lblMinElemRec.Text = "Recommend size equal to 10 to 20 in"
             Else
                 Me.lblMinElemRec.Text = "Recommend size equal to 250 to 500 mm"

@@ -28,7 +28,7 @@ Public Class frmFloatingNetwork
     Private ProductID As Integer
     Private OptionID As Integer
     Private UnmanagedLicense As New BribeLor.UnmanagedLicense.UnmanagedLicense ''' License Keeper independent object
-    Private Net_Check As NETWORKCHECK.XmlNetworkFloatingService = GlobalState.ReportBuilder.GetFloatingService() ''' Server network class check
+    Private Net_Check As NETWORKCHECK.XmlNetworkFloatingService = GlobalState.ReportBuilder.CreateNetworkFloatingService() ''' Server network class check
     Private AlreadyUpdated As Boolean = False ''' Main menu Title must be updated so that the session can be checked
     Private ControlToolTip As ToolTip
 
@@ -193,7 +193,7 @@ Public Class frmFloatingNetwork
 
                 Dim oRegEntry As New LicenseWindowsRegistryAlias(GlobalState.LogFolderPath, New AuthorEncryptionKey(Resources2.StringTable.GetString(5852), Resources2.StringTable.GetString(5984)), GlobalState.IsUpdateAvailable, Microsoft.Win32.RegistryHive.CurrentUser, "17000")
                 oRegEntry.DeleteAlias()
-                Dim oRegEntry2 As New LicenseWindowsRegistryAlias(GlobalState.SettingsRegistryPath, New AuthorEncryptionKey(Resources2.StringTable.GetString(5852), Resources2.StringTable.GetString(5984)), GlobalState.IsUpdateAvailable, Microsoft.Win32.RegistryHive.CurrentUser, "20190")
+                Dim oRegEntry2 As New LicenseWindowsRegistryAlias(GlobalState.RemanenceFilePath, New AuthorEncryptionKey(Resources2.StringTable.GetString(5852), Resources2.StringTable.GetString(5984)), GlobalState.IsUpdateAvailable, Microsoft.Win32.RegistryHive.CurrentUser, "20190")
                 oRegEntry2.DeleteAlias()
 
 
@@ -490,7 +490,7 @@ Public Class frmFloatingNetwork
 
                     Dim oRegEntry As New LicenseWindowsRegistryAlias(GlobalState.LogFolderPath, New AuthorEncryptionKey(Resources2.StringTable.GetString(5852), Resources2.StringTable.GetString(5984)), GlobalState.IsUpdateAvailable, Microsoft.Win32.RegistryHive.CurrentUser, "17000")
                     oRegEntry.DeleteAlias()
-                    Dim oRegEntry2 As New LicenseWindowsRegistryAlias(GlobalState.SettingsRegistryPath, New AuthorEncryptionKey(Resources2.StringTable.GetString(5852), Resources2.StringTable.GetString(5984)), GlobalState.IsUpdateAvailable, Microsoft.Win32.RegistryHive.CurrentUser, "20190")
+                    Dim oRegEntry2 As New LicenseWindowsRegistryAlias(GlobalState.RemanenceFilePath, New AuthorEncryptionKey(Resources2.StringTable.GetString(5852), Resources2.StringTable.GetString(5984)), GlobalState.IsUpdateAvailable, Microsoft.Win32.RegistryHive.CurrentUser, "20190")
                     oRegEntry2.DeleteAlias()
 
                     PostSessionData(0, 0, "")

@@ -503,7 +503,7 @@ Public Class UnmanagedLicense
         Dim ActivationService As XmlLicenseFileService = AppState.GlobalState.ReportBuilder.CreateLicenseFileService()
         If ActivationService Is Nothing Then
             LastError = AppState.GlobalState.ReportBuilder.LastError
-            Classes_FileMgmt.mecalogappend(Resources2.StringTable.GetString(11010) & Str(LastError) & Resources2.StringTable.GetString(11058))
+            Classes_FileMgmt.mecalogappend(Resources2.StringTable.GetString(11010) & Convert.ToString(LastError) & Resources2.StringTable.GetString(11058))
             Return False
         End If
         Dim sNewLicenseFile As String = ""
