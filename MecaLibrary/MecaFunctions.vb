@@ -202,6 +202,16 @@ Partial Public Module MecaFunctions
         Return Result
     End Function
 
+    ''' <summary>The text cut into pieces of at most Length characters, e.g. for a long path.</summary>
+    Public Function Split_Into_Arraylist(ByVal Text As String, ByVal Length As Integer) As ArrayList
+        Dim Result As New ArrayList
+        Dim S As String = Text & ""
+        For i As Integer = 0 To S.Length - 1 Step Length
+            Result.Add(S.Substring(i, Math.Min(Length, S.Length - i)))
+        Next
+        Return Result
+    End Function
+
     ''' <summary>The items of the list as text, a line each.</summary>
     Public Function Arraylist_to_String(ByVal List As ArrayList) As String
         Dim Lines As New List(Of String)

@@ -17,21 +17,6 @@ Namespace MecaLibrary
     ''' </summary>
     Public Module Meca_Loading
 
-        Public Enum enuLoadDefType
-            Dead
-            Fluid
-            Live
-            Wind
-            Seismic
-        End Enum
-
-        Public Enum enuConfigType
-            Operating
-            Startup
-            Shutdown
-            Test
-        End Enum
-
         ''' <summary>The family name of a primary load type, "" when it has none.</summary>
         Friend Function LoadType_Family(ByVal LoadType As String) As String
             Dim T As String = UCase(Trim(LoadType))

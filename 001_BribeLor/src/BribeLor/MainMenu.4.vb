@@ -19,7 +19,7 @@ Partial Public Class Mainmenu
             setFileName(GlobalState.OutputPath)
             'Only one project at a time can be open.  If a project is already open then this project is closed before opening a
             'new project.  Therefor the file name before saving would still be open and code will not be able to write to project file.
-            setOutputFileName(OutPutFileName)
+            setOutputFileName(getOutputFileName())
 
             'Error check before going any further
 

@@ -359,7 +359,7 @@ Partial Public Class Mainmenu
     Public Sub SavFile_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles SavFile.Click
         Try
             'If there is a file at all then Save
-            If Len(GlobalState.OutputPath) <> 0 Or GlobalState.OutputPath <> ScratchPad Then
+            If Len(GlobalState.OutputPath) <> 0 Or GlobalState.OutputPath <> "NewFile.mfm" Then
                 ' In Visual Basic a Nothing string compares equal to "", so a path cleared after a
                 ' cancelled Save As also lands in this branch.
                 If GlobalState.OutputPath = "" Then

@@ -165,7 +165,7 @@ Partial Public Class Mainmenu
                 ' Drops the last three characters of the project path and appends the archive
                 ' suffix. For example, "C:\p\job.abc" (12 characters) keeps "C:\p\job." before the
                 ' suffix.
-                GlobalState.ArchivePath = Left(GlobalState.OutputPath, Len(GlobalState.OutputPath) - 3) + Resources2.StringTable.GetString(69058)
+                GlobalState.ArchivePath = Strings.Left(GlobalState.OutputPath, Len(GlobalState.OutputPath) - 3) + Resources2.StringTable.GetString(69058)
                 If GlobalState.TimeoutSeconds + GlobalState.MaxAttempts > 0 Then
                 End If
 

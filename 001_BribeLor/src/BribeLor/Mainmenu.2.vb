@@ -72,7 +72,7 @@ Partial Public Class Mainmenu
     ''' <summary>
     ''' The default project name is read from the string table when the form is constructed.
     ''' </summary>
-    Dim ProjectName As String = Resources2.StringTable.GetString(152)
+    Friend ProjectName As String = Resources2.StringTable.GetString(152)
 
     Dim IsInitialized As Boolean = False
 

@@ -86,10 +86,10 @@ Partial Public Class Mainmenu
             ' Path.Combine gets a single string that is already joined. The separator must
             ' therefore come from GetAppDataPath or from the table entry.
             strFilePath = Path.Combine(AppDataFileSetup.GetAppDataPath() + StringTable.GetString(72942))
-            If File.Exists(strFilePath) = False Then
+            If IO.File.Exists(strFilePath) = False Then
                 ' The file is created empty so that the StreamReader below cannot fail for a
                 ' missing file. Dispose releases the handle before the file is opened again.
-                File.Create(strFilePath).Dispose()
+                IO.File.Create(strFilePath).Dispose()
             End If
             ' A match opens the file for writing, and StreamWriter replaces any existing contents.
             ' Any other mode reads the file.

@@ -56,17 +56,17 @@ Partial Public Class Mainmenu
         Try
             Dim BackFrm As New IxmeTo.frmBackground
             ' Loads the current colours into R before the dialog so it opens with them.
-            R.BackGroundColor.ColorBackgroundTop = ColorBackgroundTop
-            R.BackGroundColor.ColorBackgroundBot = ColorBackgroundBot
-            R.BackGroundColor.ColorBackgroundInt = ColorBackgroundInt
-            R.BackGroundColor.ColorBackgroundIntPos = ColorBackgroundIntPos
-            BackFrm.LaunchForm(R.BackGroundColor)
+            CurrentRiser.BackGroundColor.ColorBackgroundTop = ColorBackgroundTop
+            CurrentRiser.BackGroundColor.ColorBackgroundBot = ColorBackgroundBot
+            CurrentRiser.BackGroundColor.ColorBackgroundInt = ColorBackgroundInt
+            CurrentRiser.BackGroundColor.ColorBackgroundIntPos = ColorBackgroundIntPos
+            BackFrm.LaunchForm(CurrentRiser.BackGroundColor)
             If BackFrm.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
                 ' The colours are read back only when the dialog returns OK; Cancel keeps the old
                 ' ones.
-                ColorBackgroundTop = R.BackGroundColor.ColorBackgroundTop
-                ColorBackgroundBot = R.BackGroundColor.ColorBackgroundBot
-                ColorBackgroundInt = R.BackGroundColor.ColorBackgroundInt
+                ColorBackgroundTop = CurrentRiser.BackGroundColor.ColorBackgroundTop
+                ColorBackgroundBot = CurrentRiser.BackGroundColor.ColorBackgroundBot
+                ColorBackgroundInt = CurrentRiser.BackGroundColor.ColorBackgroundInt
                 Routines.SetBackgroundColor(MainViewport)
                 DwgFlags.AllTrue()
                 ' Stores the form width and height before the view settings are saved.
@@ -312,7 +312,7 @@ Partial Public Class Mainmenu
                         Risers.FileIO("open", False, 0, 0)
                         ' This assumes FileIO filled the collection with at least one riser; an
                         ' empty collection throws here.
-                        R = Risers(0)
+                        CurrentRiser = Risers(0)
                         Units = Risers.Units
                         UpdateMainMenu()
                         UpdateMainMenuTitle()
@@ -352,9 +352,9 @@ Partial Public Class Mainmenu
                         Rtemp.FileIO("open", False, 0, 0)
                         Risers.Clear()
                         Risers = Rtemp
-                        R = Risers.Item(0)
+                        CurrentRiser = Risers.Item(0)
                         ' Copies the code settings from the collection onto the first riser.
-                        R.Codes = Risers.Codes
+                        CurrentRiser.Codes = Risers.Codes
                         Units = Risers.Units
                     End If
                     UpdateMainMenuTitle()

@@ -58,7 +58,7 @@ Partial Module Riser
                     Load_Dead_External.Resize(FEA.Joints.Count * 6)
                     For Each Riser As clsRiser In List
                         With Riser
-                            If .ExtLoads.Count > 0 Then Load_Dead_External = .ExtLoads.LoadVector(FEA, "Dead")
+                            If .ExtLoads.Count > 0 Then Load_Dead_External = .ExtLoads.LoadVector(FEA, "Dead", False)
                         End With
                     Next
                 Load_Dead += Load_Dead_External

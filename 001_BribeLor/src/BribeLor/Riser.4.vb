@@ -316,7 +316,7 @@ Namespace BribeLor
                             ' Strakes count only when strakes are the selected vortex device. When
                             ' they are selected, they are added even if their weight comes out as
                             ' zero.
-                            If Strakes.Count > 0 And Damp_Criteria.Vortex_Device = str_Strake Then
+                            If Strakes.Count > 0 And Damp_Criteria.Vortex_Device = VorDev_Strakes Then
                                 Dim Output_Strake As New clsOutput_Collection
                                 Dim Wt_Strake, Elev_Strake As Double
                                 Strakes.Wt_COG(Output_Strake, Wt_Strake, Elev_Strake, RisMasses, Diameters, Units, TOC)
@@ -327,7 +327,7 @@ Namespace BribeLor
                             End If
 
                             'Tuned mass damper
-                            If Damp_Criteria.Vortex_Device = str_TMD Then
+                            If Damp_Criteria.Vortex_Device = VorDev_TMD Then
                                 Dim Output_TMD As New clsOutput_Collection
                                 For Each TMD As clsTMD In TMDCol
                                     ' Dampers whose ModeType equals str_Platform_Sing, compared
@@ -521,7 +521,7 @@ Namespace BribeLor
                                         .Cols.AddCol("Location", "Length", Unit_Len_Big_2, HorizontalAlignment.Right, HorizontalAlignment.Center, AE4_col, Str_No_Value, Units)
                                         .Cols.AddCol("Load", "Live", Unit_WindPress, HorizontalAlignment.Right, HorizontalAlignment.Center, AE5_col, Str_No_Value, Units)
                                         .Cols.AddCol("Load", "", Unit_Wt, HorizontalAlignment.Right, HorizontalAlignment.Center, AE6_col, Str_No_Value, Units)
-                                        .SetAll("Platform live load is applied as atatic load.", Str_Blank, "", 4, 85,
+                                        .SetAll("Platform live load is applied as atatic load.", "", "", 4, 85,
                                                  Font_Normal, Font_Normal, True, True, True, True, True, HorizontalAlignment.Center)
                                     End With
                                     Output_PlatLive.AddBlank()
@@ -572,7 +572,7 @@ Namespace BribeLor
                         .Cols.AddCol("Weight", "", Unit_Wt, HorizontalAlignment.Right, HorizontalAlignment.Center, w_list, Str_No_Value, Units)
                         ' US units get a second weight column over the same w_list, shown in force
                         ' units.
-                        If Units = str_US_Lengths Then
+                        If Units = MecaUS Then
                             .Cols.AddCol("Weight", "", Unit_Force, HorizontalAlignment.Right, HorizontalAlignment.Center, w_list, Str_No_Value, Units)
                         End If
                         .SetAll(Title, Title, "", 4, 85, Font_Normal, Font_Normal, True, True, True, True, True, HorizontalAlignment.Center)

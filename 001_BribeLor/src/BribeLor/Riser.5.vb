@@ -199,7 +199,7 @@ Partial Public Module Riser
 
                             'draw text with orientation
                             Dim ori As Single = CSng(.Orien(ii - 1))
-                            Dim sText As String = site & Str(i) & tab & Str(ii) & tab & Format(ori, Guy_Format)
+                            Dim sText As String = site & Str(i) & vbTab & Str(ii) & vbTab & Format(ori, Guy_Format)
                             Dim OrienDim As New Text(Plane.ZX, sText, AppState.GlobalState.DefaultScale, Text.alignmentType.TopCenter)
                             ' Y is the vertical axis in this model, so plan X/Y go to X/Z and the
                             ' guy elevation goes to Y.

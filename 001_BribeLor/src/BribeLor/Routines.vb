@@ -556,7 +556,7 @@ ErrorClearingArray:
             ' the table, or the table has fewer than two points, the result stays 0.
             For ii = 0 To vX.Length - 2
                 If x >= vX(ii) And x <= vX(ii + 1) Then
-                    Interpolate_Vectors = Interpolate_LinLin(vX(ii), x, vX(ii + 1), vY(ii), vY(ii + 1))
+                    Interpolate_Vectors = MecaLibrary.MecaFunctions.Interpolate_LinLin(vX(ii), x, vX(ii + 1), vY(ii), vY(ii + 1))
                     Exit For
                 End If
 

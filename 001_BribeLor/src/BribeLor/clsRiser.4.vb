@@ -1,6 +1,8 @@
 Option Strict Off
 Option Explicit On
 
+Imports Module_Eyeshot = MecaLibrary.Module_Eyeshot
+Imports MecaLibrary.Module_Eyeshot
 Imports MecaLibrary.Riser_Elements
 Imports MecaLibrary.Support_Reactions
 Imports MecaLibrary.StrucFlanges
@@ -455,15 +457,15 @@ Partial Public Module Riser
                     viewport.Layers.Empty(Module_Eyeshot.LayerDamper)
 
                     'Draw the TLD Damper
-                    If Me.Damp_Criteria.Vortex_Device = "TLD Device" Then Call DrawTLD(My.Forms.Mainmenu.MainViewport)
+                    If Me.Damp_Criteria.Vortex_Device = "TLD" Then Call DrawTLD(My.Forms.Mainmenu.MainViewport)
 
                     'Draw the TMD Damper
                     Msg = "Error drawing TMD"
-                    If Me.Damp_Criteria.Vortex_Device = "TMD Device" Then Call DrawTMD(My.Forms.Mainmenu.MainViewport)
+                    If Me.Damp_Criteria.Vortex_Device = "TMD" Then Call DrawTMD(My.Forms.Mainmenu.MainViewport)
 
                     'Draw Strakes if the Damper criteria is set
                     Msg = "Error drawing Strake"
-                    If Me.Damp_Criteria.Vortex_Device = "Strake" And Not Me.Damp_Criteria.Strakes Is Nothing Then
+                    If Me.Damp_Criteria.Vortex_Device = "Strakes" And Not Me.Damp_Criteria.Strakes Is Nothing Then
                         Dim Cnt As Integer = 200
 
                         Dim resp As Boolean

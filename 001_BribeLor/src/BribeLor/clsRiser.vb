@@ -191,15 +191,16 @@ Partial Public Module Riser
                 End If
 
                     ' Fourth check baseplate stiff 'line 1270 depth,thk,qty
-                If Not Baseplate Is Nothing Then
+                Dim BP As MecaLibrary.Baseplate_Module.clsBaseplate = Baseplate
+                If Not BP Is Nothing Then
                     Dim BPEl As Double = RisSupports.FindBaseplateEl  'Define ZeroEl of templates in Riser Template Edit  where this is the last template
                     ' BP.Hg is divided by 12 to compare with Elev. The base elevation itself is
                     ' included only when both are zero.
-                    If (Elev > BPEl And Elev <= BPEl + (Baseplate.Hg / 12)) Or (Elev = BPEl And Elev = 0) Then      'must also check against top of highest nozzle in or below
+                    If (Elev > BPEl And Elev <= BPEl + (BP.Hg / 12)) Or (Elev = BPEl And Elev = 0) Then      'must also check against top of highest nozzle in or below
                         lpConditionExceeded = True
                         ' Type strings must match exactly. Any other type adds nothing but still
                         ' sets the flag, so a plain cylinder is built.
-                        Select Case Baseplate.Type
+                        Select Case BP.Type
                             Case "Pedestal"
                                 ' One gusset per bolt is modelled as a vertical stiffener, and any
                                 ' other count uses the two-gusset shape.

@@ -159,7 +159,7 @@ Partial Module ViewSettings2
 
         Catch ex As Exception
             FileClose(GlobalState.Priority)
-            mecalogappend(rsMessages(262))
+            Classes_FileMgmt.mecalogappend(rsMessages(262))
             Return
         End Try
         FileClose(1)
@@ -244,7 +244,7 @@ Partial Module ViewSettings2
 
             Application.CurrentCulture = myCultureInfo
         Catch ex As Exception
-            mecalogappend(rsMessages(92))
+            Classes_FileMgmt.mecalogappend(rsMessages(92))
             Throw ex
         End Try
 
@@ -276,7 +276,7 @@ Partial Module ViewSettings2
             FileClose(GlobalState.Priority)
         Catch ex As Exception
             FileClose(GlobalState.Priority)
-            mecalogappend(rsMessages(394))
+            Classes_FileMgmt.mecalogappend(rsMessages(394))
             Throw ex
         End Try
     End Sub
@@ -297,7 +297,7 @@ Partial Module ViewSettings2
             FileClose(GlobalState.Priority)
         Catch ex As Exception
             FileClose(GlobalState.Priority)
-            mecalogappend(rsMessages(419))
+            Classes_FileMgmt.mecalogappend(rsMessages(419))
             Throw ex
         End Try
     End Sub
@@ -329,7 +329,7 @@ Partial Module ViewSettings2
             FileClose(GlobalState.Priority)
         Catch ex As Exception
             FileClose(GlobalState.Priority)
-            mecalogappend("Error in LoadLastFormeLib" + vbLf)
+            Classes_FileMgmt.mecalogappend("Error in LoadLastFormeLib" + vbLf)
             Throw ex
         End Try
     End Sub
@@ -355,7 +355,7 @@ Partial Module ViewSettings2
             FileClose(GlobalState.Priority)
         Catch ex As Exception
             FileClose(GlobalState.Priority)
-            mecalogappend("Error in SaveLastSaveddir")
+            Classes_FileMgmt.mecalogappend("Error in SaveLastSaveddir")
             Throw ex
         End Try
     End Sub
@@ -378,7 +378,7 @@ Partial Module ViewSettings2
             FileClose(GlobalState.Priority)
         Catch ex As Exception
             FileClose(GlobalState.Priority)
-            mecalogappend("Error in SaveLastproddir")
+            Classes_FileMgmt.mecalogappend("Error in SaveLastproddir")
             Throw ex
         End Try
     End Sub
@@ -412,7 +412,7 @@ endinput:
             FileClose(GlobalState.Priority)
         Catch ex As Exception
             FileClose(GlobalState.Priority)
-            mecalogappend("Error in LoadLastproddir")
+            Classes_FileMgmt.mecalogappend("Error in LoadLastproddir")
             Throw ex
         End Try
     End Sub
@@ -523,7 +523,7 @@ endinput:
             FileClose(GlobalState.Priority)
         Catch ex As Exception
             FileClose(GlobalState.Priority)
-            mecalogappend("Error in LoadLastitems")
+            Classes_FileMgmt.mecalogappend("Error in LoadLastitems")
             Throw ex
         End Try
     End Sub
@@ -851,7 +851,7 @@ endinput:
 
                 Application.CurrentCulture = myCultureInfo
             Catch ex As Exception
-                mecalogappend(rsMessages(408) + ex.Message)
+                Classes_FileMgmt.mecalogappend(rsMessages(408) + ex.Message)
                 ApplyDefaultColors(e)
                 FileClose(fileNumber)
 
@@ -875,7 +875,7 @@ endinput:
             Input(LocateInput, tmp)
             Return Color.FromArgb(CInt(tmp.ToString()))
         Catch ex As Exception
-            mecalogappend(rsMessages(410))
+            Classes_FileMgmt.mecalogappend(rsMessages(410))
 
             Throw ex
 
