@@ -168,7 +168,7 @@ Public Module Classes_StaadPro
                 ' switching to lb-ft or kg-m, and lb-in or N-mm is restored before the section
                 ' properties.
                 .AddLine("DEFINE MATERIAL START")
-                .Add(StaadPro_Units_lbin_Nmms(Units))
+                .AddLine("UNIT " & StaadPro_Units_lbin_Nmms(Units))
                 .AddLine("ISOTROPIC STEEL")
                 ' Member numbers and text lines are passed as parallel lists. Both were filled in
                 ' the same loop and have equal length and order.
@@ -180,13 +180,13 @@ Public Module Classes_StaadPro
                 For i As Integer = 0 To Arr1.Count - 1
                     .AddLine(Arr1.Item(i))
                 Next
-                .Add(StaadPro_Units_lbft_kgm(Units))
+                .AddLine("UNIT " & StaadPro_Units_lbft_kgm(Units))
                 Dim Arr11 As ArrayList = StaadPro_Consolidate(ArrayListMemberNum1, ArrayListMemberPR)
                 For i As Integer = 0 To Arr11.Count - 1
                     .AddLine(Arr11.Item(i))
                 Next
                 .AddLine("END DEFINE MATERIAL")
-                .Add(StaadPro_Units_lbin_Nmms(Units))
+                .AddLine("UNIT " & StaadPro_Units_lbin_Nmms(Units))
                 .AddLine("")
                 .AddLine("")
                 .AddLine("MEMBER PROPERTY PIPE")
@@ -308,7 +308,7 @@ Public Module Classes_StaadPro
 
             With StaadPro_DeadLoad
                 .AddLine("")
-                .Add(StaadPro_Units_lbft_kgm(Units))
+                .AddLine("UNIT " & StaadPro_Units_lbft_kgm(Units))
                 .AddLine("")
                 If Load_Case_Num > 0 Then
                     .AddLine("LOAD " & Load_Case_Num.ToString & " " & Load_Case_Desc)
@@ -445,7 +445,7 @@ Public Module Classes_StaadPro
             .AddLine("")
             .AddLine("PRINT ALL")
 
-            .Add(StaadPro_Units_lbin_Nmms(Units))
+            .AddLine("UNIT " & StaadPro_Units_lbin_Nmms(Units))
             Dim ArrayListMemberNum1 As New ArrayList
             Dim ArrayListMemberDens As New ArrayList
             Dim ArrayListMemberComplete As New ArrayList
@@ -617,6 +617,69 @@ Public Module Classes_StaadPro
 
         End Try
 
+    End Function
+
+    ''' <summary>STAAD units of lengths and forces in the lb-ft or kg-m system, for a UNIT line.</summary>
+    Public Function StaadPro_Units_lbft_kgm(ByVal Units As String) As String
+        Return If(Units = MecaUnits.MecaUS, "FEET POUND", "METER KG")
+    End Function
+
+    ''' <summary>STAAD units of lengths and forces in the lb-in or N-mm system, for a UNIT line.</summary>
+    Public Function StaadPro_Units_lbin_Nmms(ByVal Units As String) As String
+        Return If(Units = MecaUnits.MecaUS, "INCHES POUND", "MMS NEWTON")
+    End Function
+
+    ''' <summary>Writes the UNIT line of the lb-ft or kg-m system.</summary>
+    Public Sub StaadPro_Units_PoundFeet(ByVal RTB As RichTextBox, ByVal Units As String)
+        MecaRTB.RTB_Norm_Line(RTB, 0, "UNIT " & StaadPro_Units_lbft_kgm(Units))
+    End Sub
+
+    ''' <summary>Writes the UNIT line of the lb-in or N-mm system.</summary>
+    Public Sub StaadPro_Units_PoundInch(ByVal RTB As RichTextBox, ByVal Units As String)
+        MecaRTB.RTB_Norm_Line(RTB, 0, "UNIT " & StaadPro_Units_lbin_Nmms(Units))
+    End Sub
+
+    ''' <summary>
+    ''' Joins the numbers of Keys (members, joints) that carry the same text in Values into one
+    ''' line per text, in the order the texts first come, runs of numbers written "a TO b". With
+    ''' KeysFirst the numbers lead the line; otherwise a text that ends in ALL, when there is more
+    ''' than one text, gets the member list in place of ALL. Descs, when given, is cut down to the
+    ''' description of each line. Each line is indented by Indent spaces.
+    ''' </summary>
+    Public Function StaadPro_Consolidate(ByVal Keys As ArrayList, ByVal Values As ArrayList, Optional ByRef Descs As ArrayList = Nothing,
+                                         Optional ByVal Indent As Integer = 0, Optional ByVal KeysFirst As Boolean = False) As ArrayList
+        Dim Texts As New List(Of String), Groups As New List(Of List(Of String)), NewDescs As New ArrayList
+        For i As Integer = 0 To Keys.Count - 1
+            Dim k As Integer = Texts.IndexOf(CStr(Values(i)).Trim)
+            If k < 0 Then
+                Texts.Add(CStr(Values(i)).Trim)
+                Groups.Add(New List(Of String))
+                k = Texts.Count - 1
+                If Descs IsNot Nothing Then NewDescs.Add(Descs(i))
+            End If
+            Groups(k).Add(CStr(Keys(i)))
+        Next
+        Dim Lines As New ArrayList
+        For k As Integer = 0 To Texts.Count - 1
+            Dim Nums As New List(Of String), i As Integer = 0
+            While i < Groups(k).Count
+                Dim j As Integer = i
+                While j + 1 < Groups(k).Count AndAlso Val(Groups(k)(j + 1)) = Val(Groups(k)(j)) + 1
+                    j += 1
+                End While
+                Nums.Add(If(j > i, Groups(k)(i) & " TO " & Groups(k)(j), Groups(k)(i)))
+                i = j + 1
+            End While
+            Dim Text As String = Texts(k)
+            If KeysFirst Then
+                Text = String.Join(" ", Nums) & " " & Text
+            ElseIf Texts.Count > 1 And Text.EndsWith(" ALL") Then
+                Text = Text.Substring(0, Text.Length - 4) & " MEMB " & String.Join(" ", Nums)
+            End If
+            Lines.Add(Space(Indent) & Text)
+        Next
+        If Descs IsNot Nothing Then Descs = NewDescs
+        Return Lines
     End Function
 
 End Module
