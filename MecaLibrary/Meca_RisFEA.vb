@@ -18,7 +18,7 @@ Namespace MecaLibrary
     Public Module Meca_RisFEA
 
         Public Class clsRisFEA
-            Private _RisElems As Riser_Elements.clsRisElem_Collection
+            Private _RisElems As New Riser_Elements.clsRisElem_Collection
             Private _Members As New clsMemb_Collection
             Private _Joints As New clsJoint_Collection
             Private _Restraints As New clsJointRestraint_Collection
@@ -34,14 +34,14 @@ Namespace MecaLibrary
             Private _JointDefl As New clsJointDefl_Collection
             Private _MemberEndForces As New clsMembEndForce_Collection
             Private _Reactions As New clsReactions_Collection
-            Private _GuySys As Module_Guys.clsGuySys
+            Private _GuySys As New Module_Guys.clsGuySys
             Private _GuyTensions As New Module_Guys.clsGuyTension_Collection
-            Private _RisStiffRings As Stiffening_Rings.clsRiserStiffeningRing_Collection
-            Private _RefElevs As Meca_RefElevs.clsRefElevs
+            Private _RisStiffRings As New Stiffening_Rings.clsRiserStiffeningRing_Collection
+            Private _RefElevs As New Meca_RefElevs.clsRefElevs
             Private _DynModes As New clsDynMode_Collection
-            Private _Baseplate As MecaLibrary.Baseplate_Module.clsBaseplate
+            Private _Baseplate As New MecaLibrary.Baseplate_Module.clsBaseplate
             Private _Cones As Object
-            Private _StrucFlanges As MecaLibrary.StrucFlanges.clsStrucFlange_Collection
+            Private _StrucFlanges As New MecaLibrary.StrucFlanges.clsStrucFlange_Collection
             Private _Wt As Double
             Private _COG As Double
             Private _JointMass() As Double

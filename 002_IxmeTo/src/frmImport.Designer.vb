@@ -66,7 +66,7 @@ Partial Class frmImport
         '
         Me.SelectMaterial.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.DisplayedCellsExceptHeader
         Me.SelectMaterial.DataPropertyName = "SelectMaterial"
-        Me.SelectMaterial.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.SelectMaterial.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.SelectMaterial.HeaderText = "Select"
         Me.SelectMaterial.MinimumWidth = 7
         Me.SelectMaterial.Name = "SelectMaterial"
