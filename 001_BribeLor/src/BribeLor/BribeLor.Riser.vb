@@ -36,8 +36,8 @@ Partial Public Module Riser
                                     ByRef TOC As MecaLibrary.MecaOutput.clsTOC_Collection,
                                     ByRef Output As MecaLibrary.MecaOutput.clsOutput_Collection,
                                     Optional ByVal Damp_Pad_Est As Boolean = False) As Matrix
-            ' F_Downstream starts as an empty matrix, and only the EURO branch fills it. STS14,
-            ' CICIND10, NORSOK, the Device_List(0) path and ISO (when an FEA collection is given)
+            ' F_Downstream starts as an empty matrix, and only the EURO branch fills it. STS16,
+            ' CICIND10, a disabled vortex code, the strakes path and ISO (when an FEA collection is given)
             ' set it to Nothing. Indian, an unlisted code, and EURO with no loads return it empty.
             ' Callers must therefore handle both Nothing and an empty matrix.
             Dim F_Downstream As New Matrix
@@ -67,39 +67,39 @@ Partial Public Module Riser
                                 ' Answering No leaves the values as entered and the analysis
                                 ' continues with them.
                                 If MsgBox("BS less than 0.006. BS will be revised to 0.006 prior to analysis", vbYesNo, "Update BS") = vbYes Then
-                                    ' For the first STS14 criteria option, every mode's manual
+                                    ' For manual damping criteria, every mode's manual
                                     ' entry is set to 0.006, including entries that were above it.
-                                    If .Criteria_Struc = Codes.Vortex_STS14.Cmb_List(0) Then
+                                    If .Criteria_Struc = DampCriteria_Manual Then
                                         'Update the BS table
                                         For iMode2 As Integer = 0 To .NumOfModes - 1
                                             .BS_Manual_List(iMode2) = 0.006
                                         Next
                                     Else 'Pipe Stack
                                         ' For other criteria the table is not edited; the stack
-                                        ' type is switched to the first pipe type instead.
-                                        .STS_Stack_Type = Codes.Vortex_STS14.Cmb_List_PType(0)
+                                        ' type is switched to guyed (Bs 0.006) instead.
+                                        .STS_Stack_Type = STS_StackType_Guyed
                                     End If
                                 End If
                             Else
-                                If .Criteria_Struc = Codes.Vortex_STS14.Cmb_List(0) Then
+                                If .Criteria_Struc = DampCriteria_Manual Then
                                     'Update the BS table
                                     For iMode2 As Integer = 0 To .NumOfModes - 1
                                         .BS_Manual_List(iMode2) = 0.006
                                     Next
                                 Else 'Pipe Stack
-                                    .STS_Stack_Type = Codes.Vortex_STS14.Cmb_List_PType(0)
+                                    .STS_Stack_Type = STS_StackType_Guyed
                                 End If
                             End If
                         End If
 
                     End If
 
-                    ' For Device_List(0) no code check runs. Only a disclaimer is written: the red
+                    ' For strakes no code check runs. Only a disclaimer is written: the red
                     ' header when no strakes are defined, otherwise the criteria's own disclaimer
                     ' text.
-                    If .Vortex_Device = Codes.Device_List(0) Then
+                    If .Vortex_Device = VorDev_Strakes Then
                         If .Strakes.IsStrakeEmpty Then
-                            Output.AddHdr("Vortex Force", Units, "", Globals.Header_Contents.Strake_Disclaimer, HorizontalAlignment.Left, Color.Red)
+                            Output.AddHdr("Vortex Force", Units, "", "Strakes are selected but none are defined", HorizontalAlignment.Left, Color.Red)
                         Else
                             Output.AddHdr("Vortex Disclaimer", Units, "")
                             Output.AddBlank()
@@ -108,21 +108,21 @@ Partial Public Module Riser
                         F_Downstream = Nothing
                     Else
 
-                        ' A code not listed in these cases, such as Code_List(5), runs no check
+                        ' A code not listed in these cases, such as BS 4076, runs no check
                         ' and returns the empty matrix.
                         Select Case Codes.Vortex
-                            Case Codes.Code_List(0) 'STS14
+                            Case Code_Vortex_STS16
                                 'Calculate Wind
-                                If Codes.Wind <> Codes.Code_List(4) Then
+                                If Codes.Wind <> Code_Wind_ASCE705 Then
                                     With Codes.Wind_ASCE705
-                                        .Exposure = Codes.Wind_Exposure(0)
+                                        .Exposure = "C"
                                         .Category = 2
                                         .Entered_ASCE710_Speed = False
-                                        If Codes.Wind = Codes.Code_List(3) Then Codes.Wind_ASCE705.Category = Codes.Wind_ASCE710.Category
-                                        ' This is skipped when the wind code is Code_List(4).
-                                        ' Otherwise the Wind_ASCE705 object is reset to exposure 0
+                                        If Codes.Wind = Code_Wind_ASCE710 Then Codes.Wind_ASCE705.Category = Codes.Wind_ASCE710.Category
+                                        ' This is skipped when the wind code is ASCE 7-05.
+                                        ' Otherwise the Wind_ASCE705 object is reset to exposure C
                                         ' and category 2, taking the Wind_ASCE710 category when
-                                        ' the wind code is Code_List(3), and the converted speed
+                                        ' the wind code is ASCE 7-10, and the converted speed
                                         ' is then stored in V_Input.
                                         .V_Input = Codes.WindConversion(Nothing).Vortex_Convert_Wind_Speed(Codes.WindConversion(Output), Codes.Wind_ASCE705.Basis, "ASCE710", Units, Output)
                                     End With
@@ -185,17 +185,17 @@ Partial Public Module Riser
                                     Next
 
                                     Dim Vortex_Geom As Boolean
-                                    If .Vortex_Device = Codes.Device_List(0) Then
+                                    If .Vortex_Device = VorDev_Strakes Then
                                         Vortex_Geom = False
                                     Else
-                                        If Defl_Criteria.Vortex_Criteria = Options.Deflection_Criteria_Options(1) Then 'Vlr = V (Velocity at Vortex Device Entered)
+                                        If Defl_Criteria.Vortex_Criteria = DeflCriteria_Meca Then
                                             Vortex_Geom = False
                                         Else
                                             Vortex_Geom = True
                                         End If
                                     End If
 
-                                    If Not .Vortex_Device = Codes.Device_List(0) Then
+                                    If Not .Vortex_Device = VorDev_Strakes Then
                                         Output.Add(DynModes_All.Vortex_Shedding_Summary(iMinRef, Units, TOC, True, False, True, Vortex_Geom))
                                         ' The governing mode is handed back through the ByRef
                                         ' parameter. The Indian and ISO branches leave
@@ -236,13 +236,13 @@ Partial Public Module Riser
                                 F_Downstream = Nothing
                                 Exit Select
 
-                            Case Codes.Code_List(1) 'CICIND10
+                            Case Code_Vortex_CICIND10
                                 'Calculate Wind
-                                If Codes.Wind <> Codes.Code_List(6) Then
+                                If Codes.Wind <> Code_Wind_CICIND10 Then
                                     With Codes.Wind_CICIND10
                                         .Vb = Codes.WindConversion(Nothing).Vortex_Convert_Wind_Speed(Codes.WindConversion(Nothing), Codes.Wind_CICIND10.Basis, "ASCE710", Units, Output)
                                         ' The converted speed is scaled by Metric_Per_English
-                                        ' before it is kept. The STS14 branch stores its converted
+                                        ' before it is kept. The STS16 branch stores its converted
                                         ' speed without this step.
                                         .Vb = .Vb * Unit_Velocity.Metric_Per_English
                                     End With
@@ -292,7 +292,7 @@ Partial Public Module Riser
                                     DynMode_Vortex = DynModes_All(iMinRef)
                                     Codes.Vortex_CICIND10 = Vortex_Collection(iMinRef)
 
-                                    If Not .Vortex_Device = Codes.Device_List(0) Then
+                                    If Not .Vortex_Device = VorDev_Strakes Then
                                         Dim FAT_Loads_Collection As clsMembJointLoad_Collection = Codes.Vortex_CICIND10.FatigueLoads
                                         Dim F_Load_FAT As Vector = FEA_RisFems(iMinRef).Create_Load_Vector(FAT_Loads_Collection, Direction_Vector(0, 0, 1))
                                         Dim Title As String = "FEA nodal load vector for fatigue amplitude cross-flow extreme value loading"
@@ -304,9 +304,9 @@ Partial Public Module Riser
                                 F_Downstream = Nothing
                                 Exit Select
 
-                            Case Codes.Code_List(2) 'Indian
+                            Case Code_Vortex_Indian
                                 'Calculate Wind
-                                If Codes.Wind <> Codes.Code_List(8) Then
+                                If Codes.Wind <> Code_Wind_INDIAN Then
                                     With Codes.Wind_Indian
                                         .V = Codes.WindConversion(Nothing).Vortex_Convert_Wind_Speed(Codes.WindConversion(Nothing), Codes.Wind_Indian.Basis, "ASCE710", Units, Output)
                                         .V = .V * Unit_Velocity.Metric_Per_English
@@ -368,7 +368,7 @@ Partial Public Module Riser
                                         ' Cross-flow loads go to "Vortex After CF" and in-line
                                         ' loads to "Vortex Before CF". Each is added only when its
                                         ' collection has entries.
-                                        Loads.Add("Vortex After CF", Codes.NULL_STRING, "Vortex F (Across)", F_Load_SCF)
+                                        Loads.Add("Vortex After CF", "", "Vortex F (Across)", F_Load_SCF)
                                     End If
 
                                     If ALNG_Loads_Collection.Count > 0 Then
@@ -380,9 +380,9 @@ Partial Public Module Riser
                                 End If
                                 Exit Select
 
-                            Case Codes.Code_List(3) 'EURO
+                            Case Code_Vortex_Euro
                                 'Calculate Wind
-                                If Codes.Wind <> Codes.Code_List(7) Then
+                                If Codes.Wind <> Code_Wind_EURO Then
                                     With Codes.Wind_EURO
                                         .Vbo = Codes.WindConversion(Nothing).Vortex_Convert_Wind_Speed(Codes.WindConversion(Nothing), Codes.Wind_EURO.Basis, "ASCE710", Units, Output)
                                         .Vbo = .Vbo * Unit_Velocity.Metric_Per_English
@@ -429,14 +429,14 @@ Partial Public Module Riser
                                         Next
                                     Next
 
-                                    If .Vortex_Device = Codes.Device_List(0) Then
+                                    If .Vortex_Device = VorDev_Strakes Then
                                         Output.Add(DynModes_All.Vortex_Shedding_Summary(iMinRef, Units, TOC, False, False, True, False))
                                     Else
                                         Output.Add(DynModes_All.Vortex_Shedding_Summary(iMinRef, Units, TOC, True, False, True))
                                         DynMode_Vortex = DynModes_All(iMinRef)
                                     End If
 
-                                    If Not .Vortex_Device = Codes.Device_List(0) Then
+                                    If Not .Vortex_Device = VorDev_Strakes Then
                                         If Vortex_Output.Count > 0 Then Output.Add(Vortex_Output(iMinRef))
                                         Codes.Vortex_Euro = Vortex_Collection(iMinRef)
                                         Dim Euro_Loads_Collection As clsMembJointLoad_Collection = Codes.Vortex_Euro.VortexLoads
@@ -446,7 +446,7 @@ Partial Public Module Riser
                                             Title = "FEA Nodal Load Vector at Governing Resonance Vortex Shedding Electrode"
                                             Sub_Title = Title
                                             Output.Add(Euro_Loads_Collection.Output(FEA_RisFems(iMinRef), RefElevs.Elev_Adj(), Title, Sub_Title, "", Units, TOC))
-                                            Loads.Add("Vortex Before CF", Codes.NULL_STRING, "Vortex F", F_Load_Primary)
+                                            Loads.Add("Vortex Before CF", "", "Vortex F", F_Load_Primary)
                                             ' The matrix was created empty, so it is sized to the
                                             ' vector first. For example, a 24-entry load vector
                                             ' gives a 24 x 1 matrix holding that single column.
@@ -457,12 +457,12 @@ Partial Public Module Riser
                                 End If
                                 Exit Select
 
-                            ' NORSOK performs no vortex calculation here and returns Nothing.
-                            Case Codes.Code_List(4) 'NORSOK
+                            ' A disabled vortex code performs no vortex calculation and returns Nothing.
+                            Case Code_Vortex_Disable
                                 F_Downstream = Nothing
                                 Exit Select
 
-                            Case Codes.Code_List(6) 'ISO_STS
+                            Case Code_Vortex_ISO13705
                                 Dim Vortex_ASMEs As New ArrayList
                                 Dim Vortex_AISCs As New ArrayList
                                 Dim Vortex_CSAs As New ArrayList

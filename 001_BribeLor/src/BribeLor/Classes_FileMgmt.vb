@@ -83,6 +83,8 @@ Public Module Classes_FileMgmt
     ''' </summary>
     Public Function mecalogappend(ByVal textstring As String) As Boolean
         Try
+            ' Without the log's (hidden) name the path is the app data folder itself: no log to append to.
+            If IO.Directory.Exists(AppDataSetup.AppDataFileSetup.GetAppDataPath() & Resources2.StringTable.GetString(1822)) Then Return False
             Dim fileID As Integer = FreeFile()
             FileOpen(fileID, AppDataSetup.AppDataFileSetup.GetAppDataPath() & Resources2.StringTable.GetString(1822), OpenMode.Append, OpenAccess.Write)
             WriteLine(fileID, textstring)

@@ -157,10 +157,10 @@ L0:
 
     Property Risers() As Riser.clsRiser_Collection
         Get
-            Risers = m_Risers
+            Risers = RiserCollection
         End Get
         Set(ByVal Value As Riser.clsRiser_Collection)
-            m_Risers = Value
+            RiserCollection = Value
         End Set
     End Property
 

@@ -86,6 +86,8 @@ Partial Public Class Mainmenu
             ' Path.Combine gets a single string that is already joined. The separator must
             ' therefore come from GetAppDataPath or from the table entry.
             strFilePath = Path.Combine(AppDataFileSetup.GetAppDataPath() + StringTable.GetString(72942))
+            ' Without the company file's (hidden) name the path is the app data folder: no file to use.
+            If IO.Directory.Exists(strFilePath) Then Exit Sub
             If IO.File.Exists(strFilePath) = False Then
                 ' The file is created empty so that the StreamReader below cannot fail for a
                 ' missing file. Dispose releases the handle before the file is opened again.
