@@ -346,12 +346,11 @@ Namespace MecaLibrary
 
             ''' <summary>
             ''' The point of the drawing plane under the mouse, through the viewport's
-            ''' ScreenToPlane (reached late-bound; it is asked only once an entity was picked).
+            ''' ScreenToPlane (Nothing when the plane is seen edge-on).
             ''' </summary>
             Private Function WorldPoint(ByVal e As MouseEventArgs) As Point3D
                 Dim pt As Point3D = Nothing
-                Dim V As Object = _VP
-                V.ScreenToPlane(e.Location, Plane.XY, pt)
+                _VP.ScreenToPlane(e.Location, Plane.XY, pt)
                 Return pt
             End Function
 

@@ -1,8 +1,10 @@
 ' Stand-in for the viewport control (devDept.Eyeshot.ViewportLayout) of the commercial 3D
 ' viewport library, which can't be had here. It is a plain UserControl that keeps what it is
-' given: entities, layers, labels, viewports, camera and view settings. It draws no scene; its
-' surface shows the background colours only, and the raster exports, the clipboard copy and
-' the prints give that surface. Only the members the project calls are here.
+' given: entities, layers, labels, viewports, camera and view settings. It renders nothing: its
+' surface shows the background colours and a plain parallel view of what it holds along the
+' camera (faces filled flat, curves, dimensions and texts as lines and strings), the mouse
+' queries answer from that same view, and the raster exports, the clipboard copy and the prints
+' give that surface. Only the members the project calls are here.
 
 Imports System.Collections.ObjectModel
 Imports System.ComponentModel
@@ -589,8 +591,8 @@ Namespace devDept.Eyeshot
         End Sub
 
         ''' <summary>
-        ''' Turns the camera by a mouse drag; the stand-in shows no scene, so the turn is kept
-        ''' only as the location the drag started from.
+        ''' Turns the camera by a mouse drag; the stand-in does not turn its plain view, it keeps
+        ''' only the location the drag started from.
         ''' </summary>
         Public Sub RotateCamera(ByVal location As Point)
             _lastRotateLocation = location
@@ -608,44 +610,237 @@ Namespace devDept.Eyeshot
 #Region "Mouse queries"
 
         ''' <summary>
-        ''' The index of the entity under the mouse; no scene is drawn, so there is none (-1).
+        ''' The index of the entity drawn under the mouse (the last drawn first), -1 for none.
         ''' </summary>
         Public Function GetEntityUnderMouseCursor(ByVal mousePosition As Point, Optional ByVal firstOnly As Boolean = True) As Integer
+            For i As Integer = _entities.Count - 1 To 0 Step -1
+                If Shown(_entities(i)) AndAlso Hits(_entities(i), mousePosition) Then Return i
+            Next
             Return -1
         End Function
 
         ''' <summary>
-        ''' The indices of the labels under the mouse; no scene is drawn, so there are none.
+        ''' The indices of the visible labels whose text lies under the mouse (only the first
+        ''' found with firstOnly).
         ''' </summary>
         Public Function GetAllLabelsUnderMouseCursor(ByVal mousePosition As Point, Optional ByVal firstOnly As Boolean = True) As Integer()
-            Return New Integer() {}
+            Dim found As New List(Of Integer)
+            For i As Integer = 0 To _labels.Count - 1
+                If _labels(i).Visible AndAlso LabelBox(_labels(i)).Contains(mousePosition) Then
+                    found.Add(i)
+                    If firstOnly Then Exit For
+                End If
+            Next
+            Return found.ToArray()
         End Function
 
         ''' <summary>
-        ''' The index of the vertex closest to the mouse within a distance in pixels; no scene is
-        ''' drawn, so there is none (-1) and the vertex is left as it was.
+        ''' The index of the vertex closest to the mouse within a distance in pixels; the plain
+        ''' view marks no vertices, so there is none (-1) and the vertex is left as it was.
         ''' </summary>
         Public Function FindClosestVertex(ByVal mousePosition As Point, ByVal maxDistance As Double, ByRef vertex As Point3D) As Integer
             Return -1
         End Function
 
         ''' <summary>
-        ''' The triangle of an entity under the mouse; no scene is drawn, so there is none (-1).
+        ''' The triangle of an entity under the mouse; the plain view keeps no triangle indices,
+        ''' so there is none (-1).
         ''' </summary>
         Public Function FindClosestTriangle(ByVal entity As Entity, ByVal mousePosition As Point, ByRef point As Point3D, ByRef triangleIndex As Integer) As Integer
             triangleIndex = -1
             Return -1
         End Function
 
+        ''' <summary>
+        ''' The point of a plane under a screen point, along the view direction; False when the
+        ''' plane is seen edge-on.
+        ''' </summary>
+        Public Function ScreenToPlane(ByVal mousePosition As Point, ByVal plane As Plane, ByRef point As Point3D) As Boolean
+            Dim cam As Camera = Camera
+            Dim k As Double = PixelsPerUnit()
+            Dim right As Vector3D = cam.Rotation.Rotate(Vector3D.AxisX), up As Vector3D = cam.Rotation.Rotate(Vector3D.AxisY)
+            Dim dir As Vector3D = -cam.Rotation.Rotate(Vector3D.AxisZ)
+            Dim o As Point3D = cam.Target + right * ((mousePosition.X - Width / 2.0) / k) + up * ((Height / 2.0 - mousePosition.Y) / k)
+            Dim n As Vector3D = plane.AxisZ
+            Dim denom As Double = Vector3D.Dot(dir, n)
+            If Math.Abs(denom) < 0.000000000001 Then Return False
+            point = o + dir * (Vector3D.Dot(plane.Origin - o, n) / denom)
+            Return True
+        End Function
+
+#End Region
+
+#Region "Plain view"
+
+        ''' <summary>
+        ''' Screen pixels per model unit: the height seen at the camera distance fills the control.
+        ''' </summary>
+        Private Function PixelsPerUnit() As Double
+            Dim cam As Camera = Camera
+            Dim seen As Double = 2 * Math.Max(cam.Distance, 0.000001) * Math.Tan(Utility.DegToRad(Math.Max(1.0, cam.FieldOfView)) / 2)
+            Return Math.Max(Height, 1) / seen
+        End Function
+
+        ''' <summary>
+        ''' The screen point of a model point, seen along the camera with its target in the middle.
+        ''' </summary>
+        Private Function ToScreen(ByVal p As Point3D) As PointF
+            Dim cam As Camera = Camera
+            Dim d As Vector3D = p - cam.Target
+            Dim k As Double = PixelsPerUnit()
+            Return New PointF(CSng(Width / 2.0 + Vector3D.Dot(d, cam.Rotation.Rotate(Vector3D.AxisX)) * k),
+                              CSng(Height / 2.0 - Vector3D.Dot(d, cam.Rotation.Rotate(Vector3D.AxisY)) * k))
+        End Function
+
+        Private Function Shown(ByVal e As Entity) As Boolean
+            If Not e.Visible Then Return False
+            Dim li As Integer = _layers.IndexOf(e.LayerName)
+            Return li < 0 OrElse _layers(li).Visible
+        End Function
+
+        Private Function ColorOf(ByVal e As Entity) As Color
+            Dim li As Integer = _layers.IndexOf(e.LayerName)
+            If e.ColorMethod = colorMethodType.byLayer AndAlso li >= 0 Then Return _layers(li).Color
+            Return e.Color
+        End Function
+
+        ''' <summary>
+        ''' The lines an entity is drawn with, in screen points: a dimension's extension and
+        ''' dimension lines or leader, a curve's polyline; none for faces and texts.
+        ''' </summary>
+        Private Function Lines(ByVal e As Entity) As List(Of PointF())
+            Dim r As New List(Of PointF())
+            If TypeOf e Is LinearDim Then
+                Dim d As LinearDim = CType(e, LinearDim), ay As Vector3D = d.Plane.AxisY
+                Dim a As Point3D = d.ExtLine1 + ay * Vector3D.Dot(d.DimLinePosition - d.ExtLine1, ay)
+                Dim b As Point3D = d.ExtLine2 + ay * Vector3D.Dot(d.DimLinePosition - d.ExtLine2, ay)
+                r.Add({ToScreen(d.ExtLine1), ToScreen(a), ToScreen(b), ToScreen(d.ExtLine2)})
+            ElseIf TypeOf e Is CircularDimension Then
+                Dim d As CircularDimension = CType(e, CircularDimension)
+                r.Add({ToScreen(d.Center), ToScreen(d.TextPosition)})
+            ElseIf Not TypeOf e Is Text AndAlso e.GetTriangles().Length = 0 Then
+                r.Add(e.CurvePoints().Select(Function(p) ToScreen(p)).ToArray())
+            End If
+            Return r
+        End Function
+
+        ''' <summary>
+        ''' The text an entity shows (Nothing for none), its font and its screen box: a text at
+        ''' its insertion point, a dimension's text in the middle of its dimension line or at its
+        ''' text position.
+        ''' </summary>
+        Private Function TextOf(ByVal e As Entity, ByVal g As System.Drawing.Graphics, ByRef box As RectangleF, ByRef font As Font) As String
+            Dim s As String, at As PointF, h As Double, al As Text.alignmentType
+            If TypeOf e Is Text Then
+                Dim t As Text = CType(e, Text)
+                s = t.TextString : at = ToScreen(t.InsertionPoint) : h = t.Height : al = t.Alignment
+            ElseIf TypeOf e Is LinearDim Then
+                Dim d As LinearDim = CType(e, LinearDim), p As PointF() = Lines(e)(0)
+                s = d.DisplayedText : h = d.TextHeight : al = d.Alignment
+                at = New PointF((p(1).X + p(2).X) / 2, (p(1).Y + p(2).Y) / 2)
+            ElseIf TypeOf e Is CircularDimension Then
+                Dim d As CircularDimension = CType(e, CircularDimension)
+                s = d.DisplayedText : h = d.TextHeight : al = d.Alignment : at = ToScreen(d.TextPosition)
+            Else
+                Return Nothing
+            End If
+            If s Is Nothing Then s = ""
+            font = New Font(FontFamily.GenericSansSerif, CSng(Math.Min(Math.Max(h * PixelsPerUnit(), 6), 200)), GraphicsUnit.Pixel)
+            Dim sz As SizeF = g.MeasureString(s, font)
+            Dim n As String = al.ToString()
+            Dim x As Single = at.X - If(n.EndsWith("Center"), sz.Width / 2, If(n.EndsWith("Right"), sz.Width, 0))
+            Dim y As Single = at.Y - If(n.StartsWith("Middle"), sz.Height / 2, If(n.StartsWith("Bottom") Or n.StartsWith("Baseline"), sz.Height, 0))
+            box = New RectangleF(x, y, sz.Width, sz.Height)
+            Return s
+        End Function
+
+        Private Function LabelBox(ByVal l As Label) As RectangleF
+            If Not TypeOf l Is LeaderAndText Then Return RectangleF.Empty
+            Dim t As LeaderAndText = CType(l, LeaderAndText)
+            Dim p As PointF = ToScreen(t.AnchorPoint)
+            If t.Offset IsNot Nothing Then p = New PointF(CSng(p.X + t.Offset.X), CSng(p.Y - t.Offset.Y))
+            Using g As System.Drawing.Graphics = CreateGraphics()
+                Return New RectangleF(p, g.MeasureString(If(t.Text, ""), If(t.Font, Font)))
+            End Using
+        End Function
+
+        ''' <summary>
+        ''' Whether a screen point lies on what the entity is drawn with: within 4 pixels of a
+        ''' line, inside a face or a text box.
+        ''' </summary>
+        Private Function Hits(ByVal e As Entity, ByVal m As Point) As Boolean
+            For Each pl As PointF() In Lines(e)
+                For j As Integer = 0 To pl.Length - 2
+                    If SegmentDistance(m, pl(j), pl(j + 1)) <= 4 Then Return True
+                Next
+            Next
+            For Each t As Point3D() In e.GetTriangles()
+                Using path As New GraphicsPath()
+                    path.AddPolygon(t.Select(Function(p) ToScreen(p)).ToArray())
+                    If path.IsVisible(m) Then Return True
+                End Using
+            Next
+            Using g As System.Drawing.Graphics = CreateGraphics()
+                Dim box As RectangleF, f As Font = Nothing
+                If TextOf(e, g, box, f) Is Nothing Then Return False
+                f.Dispose()
+                Return box.Contains(m)
+            End Using
+        End Function
+
+        Private Shared Function SegmentDistance(ByVal m As Point, ByVal a As PointF, ByVal b As PointF) As Double
+            Dim dx As Double = b.X - a.X, dy As Double = b.Y - a.Y
+            Dim l2 As Double = dx * dx + dy * dy
+            Dim t As Double = If(l2 = 0, 0, Math.Max(0, Math.Min(1, ((m.X - a.X) * dx + (m.Y - a.Y) * dy) / l2)))
+            Return Math.Sqrt((m.X - a.X - t * dx) ^ 2 + (m.Y - a.Y - t * dy) ^ 2)
+        End Function
+
+        ''' <summary>
+        ''' Draws what the control holds in the plain view: faces first, then lines, texts and labels.
+        ''' </summary>
+        Private Sub PaintScene(ByVal g As System.Drawing.Graphics)
+            For Each e As Entity In _entities
+                If Not Shown(e) Then Continue For
+                Using b As New SolidBrush(ColorOf(e))
+                    For Each t As Point3D() In e.GetTriangles()
+                        g.FillPolygon(b, t.Select(Function(p) ToScreen(p)).ToArray())
+                    Next
+                End Using
+            Next
+            For Each e As Entity In _entities
+                If Not Shown(e) Then Continue For
+                Using pen As New Pen(ColorOf(e), Math.Max(1.0!, e.LineWeight)), b As New SolidBrush(ColorOf(e))
+                    For Each pl As PointF() In Lines(e)
+                        If pl.Length > 1 Then g.DrawLines(pen, pl)
+                    Next
+                    Dim box As RectangleF, f As Font = Nothing
+                    Dim s As String = TextOf(e, g, box, f)
+                    If s IsNot Nothing Then
+                        g.DrawString(s, f, b, box.Location)
+                        f.Dispose()
+                    End If
+                End Using
+            Next
+            For Each l As Label In _labels
+                If Not l.Visible OrElse Not TypeOf l Is LeaderAndText Then Continue For
+                Dim t As LeaderAndText = CType(l, LeaderAndText), box As RectangleF = LabelBox(l)
+                Using pen As New Pen(t.Color), b As New SolidBrush(t.Color)
+                    g.DrawLine(pen, ToScreen(t.AnchorPoint), box.Location)
+                    g.DrawString(If(t.Text, ""), If(t.Font, Font), b, box.Location)
+                End Using
+            Next
+        End Sub
+
 #End Region
 
 #Region "Surface, exports and prints"
 
         ''' <summary>
-        ''' Paints the background of the active viewport; no scene is drawn.
+        ''' Paints the background of the active viewport and the plain view of what it holds.
         ''' </summary>
         Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
             PaintBackground(e.Graphics, ClientRectangle)
+            PaintScene(e.Graphics)
             MyBase.OnPaint(e)
         End Sub
 

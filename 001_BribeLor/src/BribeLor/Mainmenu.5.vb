@@ -196,7 +196,9 @@ Partial Public Class Mainmenu
                 End If
             Next I
 
-            CmDialog1Open.Filter = "Meca Riser Files (*.mfm)|*.mfm"
+            ' Lists the extensions the program writes: Save As (.mecs), the demo copies (.m4stk) and
+            ' the converted old files (.mfd).
+            CmDialog1Open.Filter = "Meca Riser Files (*.mecs;*.m4stk;*.mfm;*.mfd)|*.mecs;*.m4stk;*.mfm;*.mfd"
             CmDialog1Open.FilterIndex = 1
             CmDialog1Open.ShowDialog()
 

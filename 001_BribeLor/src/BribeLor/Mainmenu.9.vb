@@ -275,7 +275,10 @@ Partial Public Class Mainmenu
             ProcessCompanyInfoFile()
 
 
-            If GlobalState.IsLicensed Then
+            ' A project named on the command line, or saved as the start-up default, is opened in
+            ' either mode; the demo choice comes only without one.
+            ViewSettings2.LoadSingleValue()
+            If GlobalState.IsLicensed And String.IsNullOrEmpty(GlobalState.PendingMessage) Then
 
                 Dim curStackHt = SecuritySoftware.Demo_Stack_Ht("in")
                 Dim maxStackHt = SecuritySoftware.Demo_Stack_Ht("ft")
@@ -329,7 +332,6 @@ Partial Public Class Mainmenu
                     End If
                 End If
             Else
-                ViewSettings2.LoadSingleValue()
                 ' A pending message holds the path of the file to open on start.
                 If Not String.IsNullOrEmpty(GlobalState.PendingMessage) Then
                     GlobalState.OutputPath = GlobalState.PendingMessage

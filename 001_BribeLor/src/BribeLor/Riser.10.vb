@@ -35,6 +35,10 @@ Namespace BribeLor
                 Try
                     'check for new file
                     ReadOrWrite = UCase(ReadOrWrite)
+                    ' The sections below know only READ and WRITE; the callers also say "open",
+                    ' "SAVEFILE", "SAVERiserCollection" and so on: a SAVE... writes, any other reads.
+                    If Left(ReadOrWrite, 4) = "SAVE" Then ReadOrWrite = "WRITE"
+                    If ReadOrWrite <> "WRITE" Then ReadOrWrite = "READ"
 
                     ' An empty path or the NO_FILE marker stops here, before any file is opened.
                     If Len(GlobalState.OutputPath) = 0 Or GlobalState.OutputPath = "NO_FILE" Then

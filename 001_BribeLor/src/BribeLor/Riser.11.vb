@@ -194,7 +194,7 @@ Partial Public Module Riser
 			Next R
 
 			'Create setup independent summary for each criteria.
-			DampCriteria = CType(List.Item(0).DampCriteria, clsDamp_Criteria)
+			DampCriteria = CType(List.Item(0).Damp_Criteria, clsDamp_Criteria)
 
 
 			GlobalState.ProgressForm.AddItem("Begin Setup FEA Models")

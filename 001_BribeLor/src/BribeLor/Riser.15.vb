@@ -60,7 +60,7 @@ Partial Public Module Riser
                 Select Case Codes.Wind
                     Case "Manual"
                         With Codes.Wind_ASCE705
-                            .PassParams(FEA, FEA.DynModes.MinFreqMode, CType(List(0).DampCriteria, clsDamp_Criteria))
+                            .PassParams(FEA, FEA.DynModes.MinFreqMode, CType(List(0).Damp_Criteria, clsDamp_Criteria))
                             ' STS basis applies only under CSA O-322 with a single restraint. With
                             ' two or more restraints, or any other standard, it is off.
                             If MatchStr(Codes.Standard, "CSA O-322") Then
@@ -103,7 +103,7 @@ Partial Public Module Riser
                         End With
                     Case "ASCE7-10"
                         With Codes.Wind_ASCE710
-                            .PassParams(FEA, FEA.DynModes.MinFreqMode, CType(List(0).DampCriteria, clsDamp_Criteria))
+                            .PassParams(FEA, FEA.DynModes.MinFreqMode, CType(List(0).Damp_Criteria, clsDamp_Criteria))
                             Output.Add(.Calc_Wind_Press(FEA, Units, TOC))
                             List_WindPress = .WindPress
                             LoadVector = FEA.Create_Load_Vector(.WindLoads, Direction_Vector(1, 0, 0), 1)
@@ -115,7 +115,7 @@ Partial Public Module Riser
                         End With
                     Case "ASCE7-16"
                         With Codes.Wind_ASCE716
-                            .PassParams(FEA, FEA.DynModes.MinFreqMode, CType(List(0).DampCriteria, clsDamp_Criteria))
+                            .PassParams(FEA, FEA.DynModes.MinFreqMode, CType(List(0).Damp_Criteria, clsDamp_Criteria))
                             Output.Add(.Calc_Wind_Press(FEA, Units, TOC))
                             List_WindPress = .WindPress
                             ' This code passes -1 as the last argument to Create_Load_Vector,
@@ -132,7 +132,7 @@ Partial Public Module Riser
                             Dim MinMode As Meca_FEA.clsDynMode = FEA.DynModes.MinFreqMode
                             ' MinMode is not passed on. This code takes RefElevs and the damping
                             ' criteria directly.
-                            Output.Add(.Calc_Wind_Press(FEA, RefElevs, CType(List(0).DampCriteria, clsDamp_Criteria), Units, TOC))
+                            Output.Add(.Calc_Wind_Press(FEA, RefElevs, CType(List(0).Damp_Criteria, clsDamp_Criteria), Units, TOC))
                             List_WindPress = .WindPress
                             LoadVector = FEA.Create_Load_Vector(.WindLoads, Direction_Vector(1, 0, 0), 1)
                             Load_Wind.Resize(LoadVector.Length, 1)
@@ -143,7 +143,7 @@ Partial Public Module Riser
                         End With
                     Case "Indian"
                         With Codes.Wind_Indian
-                            Output.Add(.Calc_Wind_Press(FEA, RefElevs, CType(List(0).DampCriteria, clsDamp_Criteria), IsLined, Units, TOC))
+                            Output.Add(.Calc_Wind_Press(FEA, RefElevs, CType(List(0).Damp_Criteria, clsDamp_Criteria), IsLined, Units, TOC))
                             List_WindPress = .WindPress
                             LoadVector = FEA.Create_Load_Vector(.WindLoads, Direction_Vector(1, 0, 0), 1)
                             Dim LoadVector_Static As Vector = FEA.Create_Load_Vector(.WindLoads_Static, Direction_Vector(1, 0, 0), 1)
@@ -161,7 +161,7 @@ Partial Public Module Riser
                         End With
                     Case "NBCC-10"
                         With Codes.Wind_NBCC10
-                            Output.Add(.Calc_Wind_Press(FEA, CType(List(0).DampCriteria, clsDamp_Criteria), IsLined, Units, TOC))
+                            Output.Add(.Calc_Wind_Press(FEA, CType(List(0).Damp_Criteria, clsDamp_Criteria), IsLined, Units, TOC))
                             List_WindPress = .WindPress
                             LoadVector = FEA.Create_Load_Vector(.WindLoads, Direction_Vector(1, 0, 0), 1)
                             Load_Wind.Resize(LoadVector.Length, 1)
@@ -172,7 +172,7 @@ Partial Public Module Riser
                         End With
                     Case "NBCC-15"
                         With Codes.Wind_NBCC15
-                            Output.Add(.Calc_Wind_Press(FEA, CType(List(0).DampCriteria, clsDamp_Criteria), IsLined, Units, TOC))
+                            Output.Add(.Calc_Wind_Press(FEA, CType(List(0).Damp_Criteria, clsDamp_Criteria), IsLined, Units, TOC))
                             List_WindPress = .WindPress
                             LoadVector = FEA.Create_Load_Vector(.WindLoads, Direction_Vector(1, 0, 0), 1)
                             Load_Wind.Resize(LoadVector.Length, 1)
@@ -183,7 +183,7 @@ Partial Public Module Riser
                         End With
                     Case "EURO"
                         With Codes.Wind_EURO
-                            Output.Add(.Calc_Wind_Press(FEA, CType(List(0).DampCriteria, clsDamp_Criteria), Units, TOC))
+                            Output.Add(.Calc_Wind_Press(FEA, CType(List(0).Damp_Criteria, clsDamp_Criteria), Units, TOC))
                             List_WindPress = .WindPress
                             LoadVector = FEA.Create_Load_Vector(.WindLoads, Direction_Vector(1, 0, 0), 1)
                             Load_Wind.Resize(LoadVector.Length, 1)
@@ -202,13 +202,13 @@ Partial Public Module Riser
                                 ' filled from the current settings through Conversion. Conversion
                                 ' also receives Output.
                                 Dim WindBSCP3 As New IxmeTo.Code_BS.clsWind_BSCP3
-                                WindBSCP3.Conversion("British", Codes, FEA, CType(List(0).DampCriteria, clsDamp_Criteria), Units, TOC, Output)
-                                Output.Add(Codes.Vortex_BS4076.Vortex(FEA, FEA.DynModes.MinFreqMode, WindBSCP3, CType(List(0).DampCriteria, clsDamp_Criteria), Units, TOC))
+                                WindBSCP3.Conversion("British", Codes, FEA, CType(List(0).Damp_Criteria, clsDamp_Criteria), Units, TOC, Output)
+                                Output.Add(Codes.Vortex_BS4076.Vortex(FEA, FEA.DynModes.MinFreqMode, WindBSCP3, CType(List(0).Damp_Criteria, clsDamp_Criteria), Units, TOC))
                                 .Fac_BS4076 = Codes.Vortex_BS4076.Along_Factor
                             Else
                                 .Fac_BS4076 = 1
                             End If
-                            Output.Add(.Calc_Wind_Press(FEA, CType(List(0).DampCriteria, clsDamp_Criteria), Units, TOC))
+                            Output.Add(.Calc_Wind_Press(FEA, CType(List(0).Damp_Criteria, clsDamp_Criteria), Units, TOC))
                             List_WindPress = .WindPress
                             LoadVector = FEA.Create_Load_Vector(.WindLoads, Direction_Vector(1, 0, 0), 1)
                             Load_Wind.Resize(LoadVector.Length, 1)
@@ -222,12 +222,12 @@ Partial Public Module Riser
                             If Codes.Vortex = "YES" Then
                                 ' Under CP3, the code object itself is passed to the vortex check,
                                 ' so no conversion step is needed.
-                                Output.Add(Codes.Vortex_BS4076.Vortex(FEA, FEA.DynModes.MinFreqMode, Codes.Wind_BSCP3, CType(List(0).DampCriteria, clsDamp_Criteria), Units, TOC))
+                                Output.Add(Codes.Vortex_BS4076.Vortex(FEA, FEA.DynModes.MinFreqMode, Codes.Wind_BSCP3, CType(List(0).Damp_Criteria, clsDamp_Criteria), Units, TOC))
                                 .Fac_BS4076 = Codes.Vortex_BS4076.Along_Factor
                             Else
                                 .Fac_BS4076 = 1
                             End If
-                            Output.Add(.Calc_Wind_Press(FEA, CType(List(0).DampCriteria, clsDamp_Criteria), Units, TOC))
+                            Output.Add(.Calc_Wind_Press(FEA, CType(List(0).Damp_Criteria, clsDamp_Criteria), Units, TOC))
                             List_WindPress = .WindPress
                             LoadVector = FEA.Create_Load_Vector(.WindLoads, Direction_Vector(1, 0, 0), 1)
                             Load_Wind.Resize(LoadVector.Length, 1)
@@ -238,7 +238,7 @@ Partial Public Module Riser
                         End With
                     Case "MANUAL"
                         With Codes.Wind_Manual
-                            .PassParams(FEA, CType(List(0).DampCriteria, clsDamp_Criteria))
+                            .PassParams(FEA, CType(List(0).Damp_Criteria, clsDamp_Criteria))
                             Output.Add(.Calc_Wind_Press(FEA, Units, TOC))
                             List_WindPress = .WindPress
                             LoadVector = FEA.Create_Load_Vector(.WindLoads, Direction_Vector(1, 0, 0), 1)

@@ -196,9 +196,8 @@ Partial Public Class clsRiser_Collection
                 Generate_Output.Add(Defl_Criteria.Generate_Output(RiserDiameter, Stack_Ht, NumGuys, Units))
             End If
 
-            ' Always printed from the first riser, including for lift analysis, so this also needs
-            ' a non-empty collection.
-            Generate_Output.Add(List(0).Configs.Generate_Output(Units))
+            ' The load configurations of the run, also printed for lift analysis.
+            Generate_Output.Add(Configs.Generate_Output(Units))
 
         Catch ex As Exception
             ' With error handling off, the exception reaches the caller and no partial report is

@@ -184,7 +184,7 @@ Friend Class ExitConfirmDialog
 		Try
 		
 					' The extension is added when the typed name has none.
-					bh.DefaultExt = "Riserjobs"
+					bh.DefaultExt = "mecs"
 					bh.InitialDirectory = Nothing
 					bh.ShowDialog()
 			

@@ -308,6 +308,8 @@ Partial Module ViewSettings2
         Try
             file = AppDataFileSetup.GetAppDataPath() & rForme
             If Not MecaFileIO.FileExists(file) Then
+                ' Without a stored default the command-line value still applies.
+                If PendingValue <> "" Then GlobalState.PendingMessage = PendingValue
                 Exit Sub
             End If
 
