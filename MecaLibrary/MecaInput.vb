@@ -91,7 +91,8 @@ Namespace MecaLibrary
 
             ''' <summary>
             ''' Takes the value from the grid cell's content (shown in the units it was last sent
-            ''' to the grid in) and returns it in Units; the input keeps it in its own units.
+            ''' to the grid in) and returns it in the units the input keeps it in (those it was
+            ''' added with, e.g. mph for a speed added as ENGLISH whatever the grid shows).
             ''' </summary>
             Public Function GetFromDGV(ByVal CellValue As Object, ByVal Units As String) As Object
                 Select Case InputType
@@ -106,10 +107,7 @@ Namespace MecaLibrary
                         Dim v As Double = From_English(Eng, UnitType, Units_Kept)
                         If InputType = "INTEGER" Then v = Math.Round(v)
                         Value = v
-                        If String.IsNullOrEmpty(Units) Then Return v
-                        Dim r As Double = From_English(Eng, UnitType, Units)
-                        If InputType = "INTEGER" Then r = Math.Round(r)
-                        Return r
+                        Return v
                     Case "CHECKBOX"
                         If CellValue Is Nothing OrElse IsDBNull(CellValue) Then
                             Value = False
@@ -255,6 +253,14 @@ Namespace MecaLibrary
             End Sub
 
             ''' <summary>
+            ''' Mono's cell-collection setter inserts the new cell before the old one instead of
+            ''' replacing it; the old cell, now after it, is dropped so the row keeps one cell a column.
+            ''' </summary>
+            Private Shared Sub ReplacedCellFix(ByVal Row As DataGridViewRow, ByVal Index As Integer)
+                If Row.Cells.Count > Row.DataGridView.ColumnCount Then Row.Cells.Remove(Row.Cells(Index + 1))
+            End Sub
+
+            ''' <summary>
             ''' Fills the grid with one row per input, row i showing input i: values in Units,
             ''' drop-downs as combo cells, check boxes as check cells, buttons as button cells and
             ''' titles as coloured rows. Show_ToolTips puts the help text on the row's cells;
@@ -276,11 +282,13 @@ Namespace MecaLibrary
                             Row.Cells(0).Value = u.GetParameter
                             Dim b As New DataGridViewButtonCell
                             Row.Cells(1) = b
+                            ReplacedCellFix(Row, 1)
                             Row.Cells(1).Value = If(u.GetDescription <> "", u.GetDescription, u.GetParameter)
                         Case "CHECKBOX"
                             Row.Cells(0).Value = u.GetParameter
                             Row.Cells(1).Value = u.GetDescription
                             Row.Cells(2) = New DataGridViewCheckBoxCell
+                            ReplacedCellFix(Row, 2)
                             Row.Cells(2).Value = u.SendStrToDGV(Units)
                         Case "DROPDOWN"
                             Row.Cells(0).Value = u.GetParameter
@@ -293,6 +301,7 @@ Namespace MecaLibrary
                                 Dim v As String = u.SendStrToDGV(Units).ToString
                                 If Not cb.Items.Contains(v) Then cb.Items.Add(v)
                                 Row.Cells(2) = cb
+                                ReplacedCellFix(Row, 2)
                             End If
                             Row.Cells(2).Value = u.SendStrToDGV(Units)
                         Case Else
@@ -315,9 +324,9 @@ Namespace MecaLibrary
             End Sub
 
             ''' <summary>
-            ''' Reads the value of input Name (or Var_Name) from its row of dgv and returns it in
-            ''' Units: a Double for numbers, a Boolean for a check box, else the text. The input
-            ''' keeps the value read.
+            ''' Reads the value of input Name (or Var_Name) from its row of dgv, shown there in
+            ''' Units, and returns it in the units the input keeps it in: a Double for numbers, a
+            ''' Boolean for a check box, else the text. The input keeps the value read.
             ''' </summary>
             Public Function GetValFromDGV(Optional ByVal Name As String = "", Optional ByVal Units As String = "ENGLISH", Optional ByVal dgv As DataGridView = Nothing, Optional ByVal Var_Name As String = "") As Object
                 Dim i As Integer = IndexOf(If(String.IsNullOrEmpty(Var_Name), Name, Var_Name))
@@ -329,7 +338,7 @@ Namespace MecaLibrary
                 Return u.GetFromDGV(dgv.Rows(i).Cells(2).Value, Units)
             End Function
 
-            ''' <summary>Sets input Name to Value, given in Units, and shows it in its row of dgv.</summary>
+            ''' <summary>Sets input Name to Value, in the units the input keeps it in, and shows it in its row of dgv.</summary>
             Public Sub SetValToDGV(ByVal Name As String, ByVal Value As Object, ByVal Units As String, ByVal dgv As DataGridView)
                 Dim i As Integer = IndexOf(Name)
                 If i < 0 Then Throw New ArgumentException("No input named '" & Name & "'.")
@@ -337,7 +346,7 @@ Namespace MecaLibrary
                 Select Case u.InputType
                     Case "DOUBLE", "SINGLE", "INTEGER"
                         If Value IsNot Nothing AndAlso IsNumeric(Value) AndAlso Not TypeOf Value Is String Then
-                            u.Value = From_English(To_English(CDbl(Value), u.UnitType, Units), u.UnitType, If(u.Units, "ENGLISH"))
+                            u.Value = CDbl(Value)
                         Else
                             u.Value = Value
                         End If

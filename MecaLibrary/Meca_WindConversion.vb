@@ -30,7 +30,6 @@ Namespace MecaLibrary
 
         ''' <summary>Ratio of the T-year speed to the 50-year speed: 0.36 + 0.1 ln(12 T).</summary>
         Public Function Recurrence_Factor_V50(ByVal Years As Double) As Double
-            If Years <= 0 Then Throw New ArgumentOutOfRangeException("Recurrence", "The return period must be greater than zero.")
             Return 0.36 + 0.1 * Math.Log(12 * Years)
         End Function
 

@@ -903,9 +903,8 @@ Namespace devDept.Eyeshot
         End Sub
 
         Public Sub CopyToClipboardRaster(Optional ByVal scale As Single = 1.0!)
-            Using bmp As Bitmap = RenderToBitmap(scale)
-                Clipboard.SetImage(bmp)
-            End Using
+            ' The clipboard keeps the image itself until it is asked for it, so it is not disposed.
+            Clipboard.SetImage(RenderToBitmap(scale))
         End Sub
 
         ''' <summary>

@@ -408,6 +408,8 @@ Partial Public Class frmDesignCodes
                             ' cell stays a plain text cell.
                             ButtonCell = New DataGridViewButtonCell
                                 .Rows(RowNew).Cells(1) = ButtonCell
+                                ' Mono inserts a cell set by index before the old one; the old one is dropped.
+                                If .Rows(RowNew).Cells.Count > .ColumnCount Then .Rows(RowNew).Cells.Remove(.Rows(RowNew).Cells(2))
                                 .Rows(RowNew).Cells(1).Value = UserInput(i).GetDescription
                             ButtonCell = Nothing
                             .Rows(RowNew).Cells(2).Value = UserInput(i).SendStrToDGV(units)
@@ -419,6 +421,7 @@ Partial Public Class frmDesignCodes
                                 ' The check box replaces the value cell itself, so it sits in the
                                 ' editable column.
                                 .Rows(RowNew).Cells(2) = CheckBoxCell
+                                If .Rows(RowNew).Cells.Count > .ColumnCount Then .Rows(RowNew).Cells.Remove(.Rows(RowNew).Cells(3))
                                 .Rows(RowNew).Cells(2).Value = UserInput(i).SendStrToDGV(units)
                             CheckBoxCell = Nothing
                             .Rows(RowNew).Cells(3).Value = UserInput(i).GetUnits(units)
@@ -437,6 +440,7 @@ Partial Public Class frmDesignCodes
                                     DropDownCell.Items.Add(UserInput(i).GetDropDownList()(j))
                                 Next
                                 .Rows(RowNew).Cells(2) = DropDownCell
+                                If .Rows(RowNew).Cells.Count > .ColumnCount Then .Rows(RowNew).Cells.Remove(.Rows(RowNew).Cells(3))
                             End If
                             .Rows(RowNew).Cells(2).Value = UserInput(i).SendStrToDGV(units)
                             .Rows(RowNew).Cells(2).ValueType = UserInput(i).SendStrToDGV(units).GetType

@@ -27,7 +27,7 @@ Partial Public Class Mainmenu
         Try
 
             Dim objRefElevs As New frmRefElevs
-            objRefElevs.LaunchForm(CurrentRiser.RefElevs, Units, True)
+            objRefElevs.LaunchForm(Risers.RefElevs, Units, True)
             ' The reference elevations are flagged as entered only when the form was not
             ' cancelled.
             If objRefElevs.Cancel = False Then
