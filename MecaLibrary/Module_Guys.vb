@@ -554,8 +554,10 @@ Namespace MecaLibrary
         Partial Public Class clsGuySet_Collection
             Inherits CollectionBase
 
+            ''' <summary>The guy set at Index; Nothing when there is none (the drawings test for it).</summary>
             Default Public Property Item(ByVal Index As Integer) As clsGuySet
                 Get
+                    If Index < 0 Or Index >= List.Count Then Return Nothing
                     Return CType(List.Item(Index), clsGuySet)
                 End Get
                 Set(ByVal value As clsGuySet)

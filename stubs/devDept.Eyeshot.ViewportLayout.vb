@@ -1,10 +1,9 @@
 ' Stand-in for the viewport control (devDept.Eyeshot.ViewportLayout) of the commercial 3D
 ' viewport library, which can't be had here. It is a plain UserControl that keeps what it is
-' given: entities, layers, labels, viewports, camera and view settings. It renders nothing: its
-' surface shows the background colours and a plain parallel view of what it holds along the
-' camera (faces filled flat, curves, dimensions and texts as lines and strings), the mouse
-' queries answer from that same view, and the raster exports, the clipboard copy and the prints
-' give that surface. Only the members the project calls are here.
+' given: entities, layers, labels, viewports, camera and view settings. It draws no scene: its
+' surface shows the background colours only. The mouse queries answer from what it holds, placed
+' on the control by a plain parallel projection along the camera; the raster exports, the
+' clipboard copy and the prints give the surface. Only the members the project calls are here.
 
 Imports System.Collections.ObjectModel
 Imports System.ComponentModel
@@ -795,52 +794,15 @@ Namespace devDept.Eyeshot
             Return Math.Sqrt((m.X - a.X - t * dx) ^ 2 + (m.Y - a.Y - t * dy) ^ 2)
         End Function
 
-        ''' <summary>
-        ''' Draws what the control holds in the plain view: faces first, then lines, texts and labels.
-        ''' </summary>
-        Private Sub PaintScene(ByVal g As System.Drawing.Graphics)
-            For Each e As Entity In _entities
-                If Not Shown(e) Then Continue For
-                Using b As New SolidBrush(ColorOf(e))
-                    For Each t As Point3D() In e.GetTriangles()
-                        g.FillPolygon(b, t.Select(Function(p) ToScreen(p)).ToArray())
-                    Next
-                End Using
-            Next
-            For Each e As Entity In _entities
-                If Not Shown(e) Then Continue For
-                Using pen As New Pen(ColorOf(e), Math.Max(1.0!, e.LineWeight)), b As New SolidBrush(ColorOf(e))
-                    For Each pl As PointF() In Lines(e)
-                        If pl.Length > 1 Then g.DrawLines(pen, pl)
-                    Next
-                    Dim box As RectangleF, f As Font = Nothing
-                    Dim s As String = TextOf(e, g, box, f)
-                    If s IsNot Nothing Then
-                        g.DrawString(s, f, b, box.Location)
-                        f.Dispose()
-                    End If
-                End Using
-            Next
-            For Each l As Label In _labels
-                If Not l.Visible OrElse Not TypeOf l Is LeaderAndText Then Continue For
-                Dim t As LeaderAndText = CType(l, LeaderAndText), box As RectangleF = LabelBox(l)
-                Using pen As New Pen(t.Color), b As New SolidBrush(t.Color)
-                    g.DrawLine(pen, ToScreen(t.AnchorPoint), box.Location)
-                    g.DrawString(If(t.Text, ""), If(t.Font, Font), b, box.Location)
-                End Using
-            Next
-        End Sub
-
 #End Region
 
 #Region "Surface, exports and prints"
 
         ''' <summary>
-        ''' Paints the background of the active viewport and the plain view of what it holds.
+        ''' Paints the background of the active viewport; no scene is drawn.
         ''' </summary>
         Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
             PaintBackground(e.Graphics, ClientRectangle)
-            PaintScene(e.Graphics)
             MyBase.OnPaint(e)
         End Sub
 

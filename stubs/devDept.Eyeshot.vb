@@ -1,8 +1,7 @@
 ' Stand-in for the viewport control (devDept.Eyeshot) of the commercial 3D viewport library,
 ' which can't be had here. The ViewportLayout is a plain UserControl that keeps what it is
-' given (entities, layers, labels, viewports, camera, view settings) and renders nothing: its
-' surface shows the background and a plain flat view of what it holds along the camera.
-' Raster exports, copies and prints give that surface.
+' given (entities, layers, labels, viewports, camera, view settings) and draws no scene: its
+' surface shows the background only. Raster exports, copies and prints give that surface.
 ' Only the members the project calls are here.
 
 Imports devDept.Geometry

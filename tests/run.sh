@@ -5,6 +5,10 @@ cd "$(dirname "$0")/.."
 runner="${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe"
 out="$(mktemp -d)"
 export MONO_IOMAP=all
+# The program keeps its settings under the user's application data (XDG_CONFIG_HOME under Mono):
+# the tests get a folder of their own.
+export XDG_CONFIG_HOME="$out/config"
+mkdir -p "$XDG_CONFIG_HOME"
 status=0
 xvfb-run -a mono "$runner" tests/bin/Release/net48/Tests.dll -noshadow -parallel none -xml "$out/results.xml" || status=$?
 python3 - "$out/results.xml" <<'PY'

@@ -605,7 +605,8 @@ Public Class frmAnalOutput
                 Dim pageUri = New Uri(HtmlFilePath)
                 WebBrowser1.Url = pageUri
                 HtmlSrc = WebBrowser1.DocumentText
-                HtmlDoc = WebBrowser1.Document.DomDocument
+                ' A browser without an engine has no document, and so no DOM to search.
+                HtmlDoc = WebBrowser1.Document?.DomDocument
 
             End If
 

@@ -1729,8 +1729,8 @@ Public Class frmStrucFlgMenu
         Try
 
 
-            ' Header cell changes arrive with RowIndex -1.
-            If e.RowIndex >= 0 Then
+            ' Header cell changes arrive with RowIndex -1; column 0 holds the row caption.
+            If e.RowIndex >= 0 And e.ColumnIndex > 0 Then
                 If dgvFlangType.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = "With Gussets" Then
 
                     dgvFlangData1.Rows(19).Cells(e.ColumnIndex).ReadOnly = False

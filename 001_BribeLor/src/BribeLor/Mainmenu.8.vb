@@ -34,8 +34,9 @@ Partial Public Class Mainmenu
                     itm.ForeColor = layer.Color
                 End If
 
-                ' remove from list box layer elevations because it is not checkable
-                If itm.Text <> "Elevations" Then
+                ' Layer 0 (the viewport's own default layer) is left out, so list item i is layer i + 1
+                ' as EditLayerColor and LayerItemChecked take it.
+                If MainViewport.Layers.IndexOf(layer.Name) <> 0 Then
                     itm.SubItems.Add(layer.Color.ToString)
                     layerListView.Items.Add(itm)
                 End If

@@ -34,7 +34,7 @@ Partial Public Class Mainmenu
         End Try
     End Sub
 
-    Private Sub OnViewportMouseMove(e As Object, o As System.Windows.Forms.MouseEventArgs)
+    Private Sub OnViewportMouseMove(e As Object, o As System.Windows.Forms.MouseEventArgs) Handles MainViewport.MouseMove
         Try
             If MainViewport.ActionMode = actionType.None Then
                 ' While IsBusy is set, moving the mouse rotates the camera and turns off the

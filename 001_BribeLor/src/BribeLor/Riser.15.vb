@@ -58,7 +58,7 @@ Partial Public Module Riser
                 End With
 
                 Select Case Codes.Wind
-                    Case "Manual"
+                    Case IxmeTo.Module_Codes.Code_Wind_ASCE705
                         With Codes.Wind_ASCE705
                             .PassParams(FEA, FEA.DynModes.MinFreqMode, CType(List(0).Damp_Criteria, clsDamp_Criteria))
                             ' STS basis applies only under CSA O-322 with a single restraint. With
@@ -101,7 +101,7 @@ Partial Public Module Riser
 
                             Output.Add(.WindLoads.Generate_Output(FEA, RefElevs.Elev_Adj, , , "", Units, TOC))
                         End With
-                    Case "ASCE7-10"
+                    Case IxmeTo.Module_Codes.Code_Wind_ASCE710
                         With Codes.Wind_ASCE710
                             .PassParams(FEA, FEA.DynModes.MinFreqMode, CType(List(0).Damp_Criteria, clsDamp_Criteria))
                             Output.Add(.Calc_Wind_Press(FEA, Units, TOC))
@@ -113,7 +113,7 @@ Partial Public Module Riser
 
                             Output.Add(.WindLoads.Generate_Output(FEA, RefElevs.Elev_Adj, , , "", Units, TOC))
                         End With
-                    Case "ASCE7-16"
+                    Case IxmeTo.Module_Codes.Code_Wind_ASCE716
                         With Codes.Wind_ASCE716
                             .PassParams(FEA, FEA.DynModes.MinFreqMode, CType(List(0).Damp_Criteria, clsDamp_Criteria))
                             Output.Add(.Calc_Wind_Press(FEA, Units, TOC))
@@ -127,7 +127,7 @@ Partial Public Module Riser
 
                             Output.Add(.WindLoads.Generate_Output(FEA, RefElevs.Elev_Adj, , , "", Units, TOC))
                         End With
-                    Case "CICIND-10"
+                    Case IxmeTo.Module_Codes.Code_Wind_CICIND10
                         With Codes.Wind_CICIND10
                             Dim MinMode As Meca_FEA.clsDynMode = FEA.DynModes.MinFreqMode
                             ' MinMode is not passed on. This code takes RefElevs and the damping
@@ -141,7 +141,7 @@ Partial Public Module Riser
 
                             Output.Add(.WindLoads.Generate_Output(FEA, RefElevs.Elev_Adj, , , "", Units, TOC))
                         End With
-                    Case "Indian"
+                    Case IxmeTo.Module_Codes.Code_Wind_INDIAN
                         With Codes.Wind_Indian
                             Output.Add(.Calc_Wind_Press(FEA, RefElevs, CType(List(0).Damp_Criteria, clsDamp_Criteria), IsLined, Units, TOC))
                             List_WindPress = .WindPress
@@ -159,7 +159,7 @@ Partial Public Module Riser
                             ' told apart from the first.
                             Output.Add(.WindLoads_Static.Generate_Output(FEA, RefElevs.Elev_Adj, "LOADCASE 2  ", "  TORQUE  ", , Units, TOC))
                         End With
-                    Case "NBCC-10"
+                    Case IxmeTo.Module_Codes.Code_Wind_NBCC10
                         With Codes.Wind_NBCC10
                             Output.Add(.Calc_Wind_Press(FEA, CType(List(0).Damp_Criteria, clsDamp_Criteria), IsLined, Units, TOC))
                             List_WindPress = .WindPress
@@ -170,7 +170,7 @@ Partial Public Module Riser
 
                             Output.Add(.WindLoads.Generate_Output(FEA, RefElevs.Elev_Adj, , , "", Units, TOC))
                         End With
-                    Case "NBCC-15"
+                    Case IxmeTo.Module_Codes.Code_Wind_NBCC15
                         With Codes.Wind_NBCC15
                             Output.Add(.Calc_Wind_Press(FEA, CType(List(0).Damp_Criteria, clsDamp_Criteria), IsLined, Units, TOC))
                             List_WindPress = .WindPress
@@ -181,7 +181,7 @@ Partial Public Module Riser
 
                             Output.Add(.WindLoads.Generate_Output(FEA, RefElevs.Elev_Adj, , , "", Units, TOC))
                         End With
-                    Case "EURO"
+                    Case IxmeTo.Module_Codes.Code_Wind_EURO
                         With Codes.Wind_EURO
                             Output.Add(.Calc_Wind_Press(FEA, CType(List(0).Damp_Criteria, clsDamp_Criteria), Units, TOC))
                             List_WindPress = .WindPress
@@ -192,12 +192,12 @@ Partial Public Module Riser
 
                             Output.Add(.WindLoads.Generate_Output(FEA, RefElevs.Elev_Adj, , , "", Units, TOC))
                         End With
-                    Case "British"
+                    Case IxmeTo.Module_Codes.Code_Wind_BS6399
                         With Codes.Wind_BS6399
                             ' The vortex check must run before Calc_Wind_Press. The along-wind
                             ' factor it sets feeds the pressure calculation. With vortex off, the
                             ' factor is 1 and leaves pressures unscaled.
-                            If Codes.Vortex = "YES" Then
+                            If Codes.Vortex = IxmeTo.Module_Codes.Code_Vortex_BS4076 Then
                                 ' BS 4076 vortex takes a CP3 wind object, so a temporary one is
                                 ' filled from the current settings through Conversion. Conversion
                                 ' also receives Output.
@@ -217,9 +217,9 @@ Partial Public Module Riser
 
                             Output.Add(.WindLoads.Generate_Output(FEA, RefElevs.Elev_Adj, , , "", Units, TOC))
                         End With
-                    Case "British-CP3"
+                    Case IxmeTo.Module_Codes.Code_Wind_BSCP3
                         With Codes.Wind_BSCP3
-                            If Codes.Vortex = "YES" Then
+                            If Codes.Vortex = IxmeTo.Module_Codes.Code_Vortex_BS4076 Then
                                 ' Under CP3, the code object itself is passed to the vortex check,
                                 ' so no conversion step is needed.
                                 Output.Add(Codes.Vortex_BS4076.Vortex(FEA, FEA.DynModes.MinFreqMode, Codes.Wind_BSCP3, CType(List(0).Damp_Criteria, clsDamp_Criteria), Units, TOC))
@@ -236,7 +236,7 @@ Partial Public Module Riser
 
                             Output.Add(.WindLoads.Generate_Output(FEA, RefElevs.Elev_Adj, , , "", Units, TOC))
                         End With
-                    Case "MANUAL"
+                    Case IxmeTo.Module_Codes.Code_Wind_Manual
                         With Codes.Wind_Manual
                             .PassParams(FEA, CType(List(0).Damp_Criteria, clsDamp_Criteria))
                             Output.Add(.Calc_Wind_Press(FEA, Units, TOC))

@@ -313,10 +313,10 @@ Partial Public Module Riser
 
       Try
         With Flare
-          If .Type = "None" Then
-          ElseIf .Type = "Straight" Then
+          If .Type = "NONE" Then
+          ElseIf .Type = "SINGLE" Then
             DrawCone(Mainmenu.MainViewport, .Barrel_OD / 12, .Barrel_OD / 12, 1 / 48, .Length / 12, 0, Stack_Ht - .Length / 12 + Elev_Adj, 0, LayerFlare)
-          ElseIf .Type = "StraightFlare" Then
+          ElseIf .Type = "MULTI" Then
             ' The barrel, a transition of height 1 and the multi-point section sum to Length/12,
             ' so the tip ends at Stack_Ht. Length 120 with Barrel_Len 60 gives 5 + 1 + 4. A Length
             ' below Barrel_Len + 12 gives the last section a negative height.

@@ -45,7 +45,7 @@ Partial Public Module Riser
                 ' The match is on the exact string. Any value not listed falls to Case Else, and
                 ' only the user-defined earthquake loads are returned.
                 Select Case Codes.Seismic
-                    Case "1.630" 'IBC 12
+                    Case IxmeTo.Module_Codes.Code_Seismic_IBC12
                         With Codes.EQ_IBC12
 
                             '- Get the load factors.
@@ -91,7 +91,7 @@ Partial Public Module Riser
                         Load_Seismic.Resize(Seismic.Length, 1)
                         Load_Seismic.SetColumn(0, Seismic)
 
-                    Case "1.634" 'IBC 15
+                    Case IxmeTo.Module_Codes.Code_Seismic_IBC15
                         With Codes.EQ_IBC15
 
                             LF.Add("Seismic", 1)
@@ -126,7 +126,7 @@ Partial Public Module Riser
                         Load_Seismic.Resize(Seismic.Length, 1)
                         Load_Seismic.SetColumn(0, Seismic)
 
-                    Case "303621"
+                    Case IxmeTo.Module_Codes.Code_Seismic_Indian
                         With Codes.EQ_Indian
 
                             '- Get the load factors.
@@ -158,7 +158,7 @@ Partial Public Module Riser
                         Load_Seismic.Resize(Seismic.Length, 1)
                         Load_Seismic.SetColumn(0, Seismic)
 
-                    Case "2005 NBCC"
+                    Case IxmeTo.Module_Codes.Code_Seismic_NBCC10
                         With Codes.EQ_NBCC10
 
                             '- Get the load factors.
@@ -188,7 +188,7 @@ Partial Public Module Riser
                         Load_Seismic.Resize(Seismic.Length, 1)
                         Load_Seismic.SetColumn(0, Seismic)
 
-                    Case "2010 NBCC"
+                    Case IxmeTo.Module_Codes.Code_Seismic_NBCC15
                         With Codes.EQ_NBCC15
 
                             '- Get the load factors.
@@ -218,7 +218,7 @@ Partial Public Module Riser
                         Load_Seismic.Resize(Seismic.Length, 1)
                         Load_Seismic.SetColumn(0, Seismic)
 
-                    Case "1604 UBC97"
+                    Case IxmeTo.Module_Codes.Code_Seismic_UBC
                         With Codes.EQ_UBC
 
                             '- Get the load factors.
@@ -248,7 +248,7 @@ Partial Public Module Riser
                         Load_Seismic.Resize(Seismic.Length, 1)
                         Load_Seismic.SetColumn(0, Seismic)
 
-                    Case "Response Spectrum"
+                    Case IxmeTo.Module_Codes.Code_Seismic_Response
                         With Codes.EQ_Response
 
                             '- Get the load factors.
@@ -285,7 +285,7 @@ Partial Public Module Riser
                         Load_Seismic.Resize(Seismic.Length, 1)
                         Load_Seismic.SetColumn(0, Seismic)
 
-                    Case "Euro"
+                    Case IxmeTo.Module_Codes.Code_Seismic_Euro
                         With Codes.EQ_Euro
 
                             '- Get the load factors.
@@ -318,7 +318,7 @@ Partial Public Module Riser
 
                     ' Unlike the other cases, Manual does not fill Load_Seismic inside its branch.
                     ' It is filled after the Select like the rest.
-                    Case "Manual"
+                    Case IxmeTo.Module_Codes.Code_Seismic_Manual
                         With Codes.EQ_Manual
 
                             '- Get the load factors.
