@@ -300,6 +300,7 @@ Namespace MecaLibrary
                                 Next
                                 Dim v As String = u.SendStrToDGV(Units).ToString
                                 If Not cb.Items.Contains(v) Then cb.Items.Add(v)
+                                cb.Value = v
                                 Row.Cells(2) = cb
                                 ReplacedCellFix(Row, 2)
                             End If
@@ -326,11 +327,12 @@ Namespace MecaLibrary
             ''' <summary>
             ''' Reads the value of input Name (or Var_Name) from its row of dgv, shown there in
             ''' Units, and returns it in the units the input keeps it in: a Double for numbers, a
-            ''' Boolean for a check box, else the text. The input keeps the value read.
+            ''' Boolean for a check box, else the text. The input keeps the value read. A name with no
+            ''' input gives Nothing: callers read back rows that are built only for some choices.
             ''' </summary>
             Public Function GetValFromDGV(Optional ByVal Name As String = "", Optional ByVal Units As String = "ENGLISH", Optional ByVal dgv As DataGridView = Nothing, Optional ByVal Var_Name As String = "") As Object
                 Dim i As Integer = IndexOf(If(String.IsNullOrEmpty(Var_Name), Name, Var_Name))
-                If i < 0 Then Throw New ArgumentException("No input named '" & If(String.IsNullOrEmpty(Var_Name), Name, Var_Name) & "'.")
+                If i < 0 Then Return Nothing
                 Dim u As clsUserInput = Item(i)
                 If dgv Is Nothing OrElse i >= dgv.Rows.Count Then Return u.Value
                 dgv.EndEdit()

@@ -738,33 +738,13 @@ Namespace MecaLibrary
 
 #Region "Member end forces"
         ''' <summary>
-        ''' Section forces at one end of a member in member axes, lb and in-lb. Fx is positive in
-        ''' tension; the forces are those the rest of the member carries at that end.
+        ''' A result for one load number and iteration, kept in a clsLoadResult_Collection under
+        ''' its key (the numbers that name it, then the load and the iteration).
         ''' </summary>
-        Public Class clsMembEndForce
-            Private _MembNum As Integer
-            Private _EndNum As Integer
+        Public MustInherit Class clsLoadResult
             Private _LoadNum As Integer
             Private _Iter As Integer
-            Private _Fx, _Fy, _Fz, _Mx, _My, _Mz As Double
 
-            Public Property MembNum() As Integer
-                Get
-                    Return _MembNum
-                End Get
-                Set(ByVal value As Integer)
-                    _MembNum = value
-                End Set
-            End Property
-            ''' <summary>1 at the start joint, 2 at the end joint.</summary>
-            Public Property EndNum() As Integer
-                Get
-                    Return _EndNum
-                End Get
-                Set(ByVal value As Integer)
-                    _EndNum = value
-                End Set
-            End Property
             Public Property LoadNum() As Integer
                 Get
                     Return _LoadNum
@@ -781,6 +761,26 @@ Namespace MecaLibrary
                     _Iter = value
                 End Set
             End Property
+
+            Friend Shared Function MakeKey(ByVal ParamArray Nums() As Integer) As String
+                Return String.Join("|", Nums)
+            End Function
+
+            Friend MustOverride Function Key() As String
+
+            ''' <summary>Adds the values of Other (a result of the same kind) to this one.</summary>
+            Friend MustOverride Sub AddValues(ByVal Other As clsLoadResult)
+
+            Friend Function Copy() As clsLoadResult
+                Return CType(Me.MemberwiseClone(), clsLoadResult)
+            End Function
+        End Class
+
+        ''' <summary>Forces Fx, Fy, Fz and moments Mx, My, Mz of one load and iteration, lb and in-lb.</summary>
+        Public MustInherit Class clsForceSet
+            Inherits clsLoadResult
+            Private _Fx, _Fy, _Fz, _Mx, _My, _Mz As Double
+
             Public Property Fx() As Double
                 Get
                     Return _Fx
@@ -830,14 +830,135 @@ Namespace MecaLibrary
                 End Set
             End Property
 
+            Public Sub AddForces(ByVal Other As clsForceSet)
+                Fx += Other.Fx : Fy += Other.Fy : Fz += Other.Fz
+                Mx += Other.Mx : My += Other.My : Mz += Other.Mz
+            End Sub
+
+            Friend Overrides Sub AddValues(ByVal Other As clsLoadResult)
+                AddForces(CType(Other, clsForceSet))
+            End Sub
+        End Class
+
+        ''' <summary>
+        ''' Results keyed by what they belong to, the load and the iteration; entries of the same key
+        ''' are summed by AddTo.
+        ''' </summary>
+        Public MustInherit Class clsLoadResult_Collection(Of T As clsLoadResult, TC As {clsLoadResult_Collection(Of T, TC), New})
+            Inherits CollectionBase
+
+            Private _Index As New Dictionary(Of String, T)
+
+            Default Public Property Item(ByVal index As Integer) As T
+                Get
+                    Return CType(List.Item(index), T)
+                End Get
+                Set(ByVal value As T)
+                    List.Item(index) = value
+                End Set
+            End Property
+
+            ''' <summary>Adds copies of all the results of Results under the iteration Iter.</summary>
+            Public Overloads Sub Add(ByVal Results As TC, ByVal Iter As Integer)
+                For Each R As T In Results
+                    Dim C As T = CType(R.Copy, T)
+                    C.Iter = Iter
+                    List.Add(C)
+                Next
+            End Sub
+
+            ''' <summary>Adds the values to the entry of the same key, or stores a copy when there is none.</summary>
+            Public Sub AddTo(ByVal R As T)
+                Dim E As T = Nothing
+                If _Index.TryGetValue(R.Key, E) Then
+                    E.AddValues(R)
+                Else
+                    List.Add(R.Copy)
+                End If
+            End Sub
+
+            Protected Function FindKey(ByVal Key As String) As T
+                Dim R As T = Nothing
+                If _Index.TryGetValue(Key, R) Then Return R
+                Return Nothing
+            End Function
+
+            ''' <summary>Sum over the iterations of the results for LoadNum, stored as iteration 0.</summary>
+            Public Function Add_All_Iterations(ByVal LoadNum As Integer) As TC
+                Dim C As New TC
+                For Each R As T In List
+                    If R.LoadNum = LoadNum Then
+                        Dim S As T = CType(R.Copy, T)
+                        S.Iter = 0
+                        C.AddTo(S)
+                    End If
+                Next
+                Return C
+            End Function
+
+            Protected Overrides Sub OnInsertComplete(ByVal index As Integer, ByVal value As Object)
+                Dim R As T = CType(value, T)
+                _Index(R.Key) = R
+            End Sub
+            Protected Overrides Sub OnClearComplete()
+                _Index.Clear()
+            End Sub
+            Protected Overrides Sub OnRemoveComplete(ByVal index As Integer, ByVal value As Object)
+                Rebuild()
+            End Sub
+            Protected Overrides Sub OnSetComplete(ByVal index As Integer, ByVal oldValue As Object, ByVal newValue As Object)
+                Rebuild()
+            End Sub
+            Private Sub Rebuild()
+                _Index.Clear()
+                For Each R As T In List
+                    _Index(R.Key) = R
+                Next
+            End Sub
+
+            Public Function Clone() As TC
+                Dim C As New TC
+                For Each R As T In List
+                    C.List.Add(R.Copy)
+                Next
+                Return C
+            End Function
+        End Class
+
+        ''' <summary>
+        ''' Section forces at one end of a member in member axes, lb and in-lb. Fx is positive in
+        ''' tension; the forces are those the rest of the member carries at that end.
+        ''' </summary>
+        Public Class clsMembEndForce
+            Inherits clsForceSet
+            Private _MembNum As Integer
+            Private _EndNum As Integer
+
+            Public Property MembNum() As Integer
+                Get
+                    Return _MembNum
+                End Get
+                Set(ByVal value As Integer)
+                    _MembNum = value
+                End Set
+            End Property
+            ''' <summary>1 at the start joint, 2 at the end joint.</summary>
+            Public Property EndNum() As Integer
+                Get
+                    Return _EndNum
+                End Get
+                Set(ByVal value As Integer)
+                    _EndNum = value
+                End Set
+            End Property
+
             Public Sub SetForces(ByVal F As Double())
                 Fx = F(0) : Fy = F(1) : Fz = F(2) : Mx = F(3) : My = F(4) : Mz = F(5)
             End Sub
 
-            Public Sub AddForces(ByVal Other As clsMembEndForce)
-                Fx += Other.Fx : Fy += Other.Fy : Fz += Other.Fz
-                Mx += Other.Mx : My += Other.My : Mz += Other.Mz
-            End Sub
+            Friend Overrides Function Key() As String
+                Return MakeKey(MembNum, EndNum, LoadNum, Iter)
+            End Function
 
             Public Function Clone() As clsMembEndForce
                 Return CType(Me.MemberwiseClone(), clsMembEndForce)
@@ -845,50 +966,14 @@ Namespace MecaLibrary
         End Class
 
         Public Class clsMembEndForce_Collection
-            Inherits CollectionBase
-
-            Private _Index As New Dictionary(Of String, clsMembEndForce)
-
-            Private Shared Function Key(ByVal MembNum As Integer, ByVal EndNum As Integer, ByVal LoadNum As Integer, ByVal Iter As Integer) As String
-                Return MembNum & "|" & EndNum & "|" & LoadNum & "|" & Iter
-            End Function
-
-            Default Public Property Item(ByVal index As Integer) As clsMembEndForce
-                Get
-                    Return CType(List.Item(index), clsMembEndForce)
-                End Get
-                Set(ByVal value As clsMembEndForce)
-                    List.Item(index) = value
-                End Set
-            End Property
+            Inherits clsLoadResult_Collection(Of clsMembEndForce, clsMembEndForce_Collection)
 
             Public Overloads Sub Add(ByVal F As clsMembEndForce)
                 List.Add(F)
             End Sub
 
-            ''' <summary>Adds copies of all the forces of Forces under the iteration Iter.</summary>
-            Public Overloads Sub Add(ByVal Forces As clsMembEndForce_Collection, ByVal Iter As Integer)
-                For Each F As clsMembEndForce In Forces
-                    Dim C As clsMembEndForce = F.Clone
-                    C.Iter = Iter
-                    List.Add(C)
-                Next
-            End Sub
-
-            ''' <summary>Adds the forces to the entry for the same member, end, load and iteration.</summary>
-            Public Sub AddTo(ByVal F As clsMembEndForce)
-                Dim E As clsMembEndForce = Find(F.MembNum, F.EndNum, F.LoadNum, F.Iter)
-                If E Is Nothing Then
-                    List.Add(F.Clone)
-                Else
-                    E.AddForces(F)
-                End If
-            End Sub
-
             Public Function Find(ByVal MembNum As Integer, ByVal EndNum As Integer, ByVal LoadNum As Integer, ByVal Iter As Integer) As clsMembEndForce
-                Dim F As clsMembEndForce = Nothing
-                If _Index.TryGetValue(Key(MembNum, EndNum, LoadNum, Iter), F) Then Return F
-                Return Nothing
+                Return FindKey(clsLoadResult.MakeKey(MembNum, EndNum, LoadNum, Iter))
             End Function
 
             ''' <summary>End forces of a member for a load; an empty force when none is stored.</summary>
@@ -908,57 +993,14 @@ Namespace MecaLibrary
                 Next
                 Return C
             End Function
-
-            ''' <summary>Sum over the iterations of the forces for LoadNum, stored as iteration 0.</summary>
-            Public Function Add_All_Iterations(ByVal LoadNum As Integer) As clsMembEndForce_Collection
-                Dim C As New clsMembEndForce_Collection
-                For Each F As clsMembEndForce In List
-                    If F.LoadNum = LoadNum Then
-                        Dim S As clsMembEndForce = F.Clone
-                        S.Iter = 0
-                        C.AddTo(S)
-                    End If
-                Next
-                Return C
-            End Function
-
-            Protected Overrides Sub OnInsertComplete(ByVal index As Integer, ByVal value As Object)
-                Dim F As clsMembEndForce = CType(value, clsMembEndForce)
-                _Index(Key(F.MembNum, F.EndNum, F.LoadNum, F.Iter)) = F
-            End Sub
-            Protected Overrides Sub OnClearComplete()
-                _Index.Clear()
-            End Sub
-            Protected Overrides Sub OnRemoveComplete(ByVal index As Integer, ByVal value As Object)
-                Rebuild()
-            End Sub
-            Protected Overrides Sub OnSetComplete(ByVal index As Integer, ByVal oldValue As Object, ByVal newValue As Object)
-                Rebuild()
-            End Sub
-            Private Sub Rebuild()
-                _Index.Clear()
-                For Each F As clsMembEndForce In List
-                    _Index(Key(F.MembNum, F.EndNum, F.LoadNum, F.Iter)) = F
-                Next
-            End Sub
-
-            Public Function Clone() As clsMembEndForce_Collection
-                Dim C As New clsMembEndForce_Collection
-                For Each F As clsMembEndForce In List
-                    C.Add(F.Clone)
-                Next
-                Return C
-            End Function
         End Class
 #End Region
 
 #Region "Reactions"
         ''' <summary>Support reaction at a restrained joint in global axes, lb and in-lb.</summary>
         Public Class clsReactions
+            Inherits clsForceSet
             Private _JointNum As Integer
-            Private _LoadNum As Integer
-            Private _Iter As Integer
-            Private _Fx, _Fy, _Fz, _Mx, _My, _Mz As Double
 
             Public Property JointNum() As Integer
                 Get
@@ -968,70 +1010,6 @@ Namespace MecaLibrary
                     _JointNum = value
                 End Set
             End Property
-            Public Property LoadNum() As Integer
-                Get
-                    Return _LoadNum
-                End Get
-                Set(ByVal value As Integer)
-                    _LoadNum = value
-                End Set
-            End Property
-            Public Property Iter() As Integer
-                Get
-                    Return _Iter
-                End Get
-                Set(ByVal value As Integer)
-                    _Iter = value
-                End Set
-            End Property
-            Public Property Fx() As Double
-                Get
-                    Return _Fx
-                End Get
-                Set(ByVal value As Double)
-                    _Fx = value
-                End Set
-            End Property
-            Public Property Fy() As Double
-                Get
-                    Return _Fy
-                End Get
-                Set(ByVal value As Double)
-                    _Fy = value
-                End Set
-            End Property
-            Public Property Fz() As Double
-                Get
-                    Return _Fz
-                End Get
-                Set(ByVal value As Double)
-                    _Fz = value
-                End Set
-            End Property
-            Public Property Mx() As Double
-                Get
-                    Return _Mx
-                End Get
-                Set(ByVal value As Double)
-                    _Mx = value
-                End Set
-            End Property
-            Public Property My() As Double
-                Get
-                    Return _My
-                End Get
-                Set(ByVal value As Double)
-                    _My = value
-                End Set
-            End Property
-            Public Property Mz() As Double
-                Get
-                    Return _Mz
-                End Get
-                Set(ByVal value As Double)
-                    _Mz = value
-                End Set
-            End Property
 
             Public Sub Subtract(ByVal Other As clsReactions)
                 If Other Is Nothing Then Exit Sub
@@ -1039,14 +1017,13 @@ Namespace MecaLibrary
                 Mx -= Other.Mx : My -= Other.My : Mz -= Other.Mz
             End Sub
 
-            Public Sub AddForces(ByVal Other As clsReactions)
-                Fx += Other.Fx : Fy += Other.Fy : Fz += Other.Fz
-                Mx += Other.Mx : My += Other.My : Mz += Other.Mz
-            End Sub
-
             Public Sub Flip()
                 Fx = -Fx : Fy = -Fy : Fz = -Fz : Mx = -Mx : My = -My : Mz = -Mz
             End Sub
+
+            Friend Overrides Function Key() As String
+                Return MakeKey(JointNum, LoadNum, Iter)
+            End Function
 
             Public Function Clone() As clsReactions
                 Return CType(Me.MemberwiseClone(), clsReactions)
@@ -1054,43 +1031,10 @@ Namespace MecaLibrary
         End Class
 
         Public Class clsReactions_Collection
-            Inherits CollectionBase
-
-            Private _Index As New Dictionary(Of String, clsReactions)
-
-            Private Shared Function Key(ByVal JointNum As Integer, ByVal LoadNum As Integer, ByVal Iter As Integer) As String
-                Return JointNum & "|" & LoadNum & "|" & Iter
-            End Function
-
-            Default Public Property Item(ByVal index As Integer) As clsReactions
-                Get
-                    Return CType(List.Item(index), clsReactions)
-                End Get
-                Set(ByVal value As clsReactions)
-                    List.Item(index) = value
-                End Set
-            End Property
+            Inherits clsLoadResult_Collection(Of clsReactions, clsReactions_Collection)
 
             Public Overloads Sub Add(ByVal R As clsReactions)
                 List.Add(R)
-            End Sub
-
-            ''' <summary>Adds copies of all the reactions of Reactions under the iteration Iter.</summary>
-            Public Overloads Sub Add(ByVal Reactions As clsReactions_Collection, ByVal Iter As Integer)
-                For Each R As clsReactions In Reactions
-                    Dim C As clsReactions = R.Clone
-                    C.Iter = Iter
-                    List.Add(C)
-                Next
-            End Sub
-
-            Public Sub AddTo(ByVal R As clsReactions)
-                Dim E As clsReactions = Find_Reactions(R.JointNum, R.LoadNum, R.Iter, False)
-                If E Is Nothing Then
-                    List.Add(R.Clone)
-                Else
-                    E.AddForces(R)
-                End If
             End Sub
 
             ''' <summary>
@@ -1098,24 +1042,11 @@ Namespace MecaLibrary
             ''' returned (and not stored) when none is found.
             ''' </summary>
             Public Function Find_Reactions(ByVal JointNum As Integer, ByVal LoadNum As Integer, ByVal Iter As Integer, Optional ByVal CreateEmpty As Boolean = True) As clsReactions
-                Dim R As clsReactions = Nothing
-                If _Index.TryGetValue(Key(JointNum, LoadNum, Iter), R) Then Return R
-                If Not CreateEmpty Then Return Nothing
+                Dim R As clsReactions = FindKey(clsLoadResult.MakeKey(JointNum, LoadNum, Iter))
+                If R IsNot Nothing OrElse Not CreateEmpty Then Return R
                 R = New clsReactions
                 R.JointNum = JointNum : R.LoadNum = LoadNum : R.Iter = Iter
                 Return R
-            End Function
-
-            Public Function Add_All_Iterations(ByVal LoadNum As Integer) As clsReactions_Collection
-                Dim C As New clsReactions_Collection
-                For Each R As clsReactions In List
-                    If R.LoadNum = LoadNum Then
-                        Dim S As clsReactions = R.Clone
-                        S.Iter = 0
-                        C.AddTo(S)
-                    End If
-                Next
-                Return C
             End Function
 
             ''' <summary>Sorted distinct joint numbers and load numbers held.</summary>
@@ -1138,24 +1069,16 @@ Namespace MecaLibrary
                 Return ""
             End Function
 
-            ''' <summary>Sum of the reactions of all supports for every load.</summary>
-            Public Function Summation_Forces(ByVal LoadInfo As Meca_LoadInfo.clsLoadInfo_Collection, ByVal Units As String, ByRef TOC As clsTOC_Collection, Optional ByVal Iter As Integer = 0) As clsOutput_Collection
-                Dim Output As New clsOutput_Collection
-                Dim JointNums As List(Of Integer) = Nothing, LoadNums As List(Of Integer) = Nothing
-                Lists(JointNums, LoadNums)
+            ''' <summary>Reactions one row a load: load, description, forces (lb) and moments (ft-lb).</summary>
+            Private Function LoadTable(ByVal Rows As List(Of clsReactions), ByVal LoadInfo As Meca_LoadInfo.clsLoadInfo_Collection, ByVal Units As String) As clsTableData
                 Dim arLoad As New ArrayList, arDesc As New ArrayList
                 Dim arFx As New ArrayList, arFy As New ArrayList, arFz As New ArrayList
                 Dim arMx As New ArrayList, arMy As New ArrayList, arMz As New ArrayList
-                For Each LN As Integer In LoadNums
-                    Dim S As New clsReactions
-                    For Each JN As Integer In JointNums
-                        Dim R As clsReactions = Find_Reactions(JN, LN, Iter, False)
-                        If R IsNot Nothing Then S.AddForces(R)
-                    Next
-                    arLoad.Add(LN)
-                    arDesc.Add(LoadDesc(LoadInfo, LN))
-                    arFx.Add(S.Fx) : arFy.Add(S.Fy) : arFz.Add(S.Fz)
-                    arMx.Add(S.Mx / 12) : arMy.Add(S.My / 12) : arMz.Add(S.Mz / 12)
+                For Each R As clsReactions In Rows
+                    arLoad.Add(R.LoadNum)
+                    arDesc.Add(LoadDesc(LoadInfo, R.LoadNum))
+                    arFx.Add(R.Fx) : arFy.Add(R.Fy) : arFz.Add(R.Fz)
+                    arMx.Add(R.Mx / 12) : arMy.Add(R.My / 12) : arMz.Add(R.Mz / 12)
                 Next
                 Dim T As New clsTableData
                 With T
@@ -1167,8 +1090,27 @@ Namespace MecaLibrary
                     .Cols.AddCol("Mx", "", Unit_Moment, HorizontalAlignment.Right, HorizontalAlignment.Center, arMx, "ENGLISH", Units)
                     .Cols.AddCol("My", "", Unit_Moment, HorizontalAlignment.Right, HorizontalAlignment.Center, arMy, "ENGLISH", Units)
                     .Cols.AddCol("Mz", "", Unit_Moment, HorizontalAlignment.Right, HorizontalAlignment.Center, arMz, "ENGLISH", Units)
-                    .SetAll("Sum of Support Reactions", "Sum of Support Reactions", "", 8, 85, Font_Normal, Font_Normal, True, False, True, True, False, HorizontalAlignment.Center, False)
                 End With
+                Return T
+            End Function
+
+            ''' <summary>Sum of the reactions of all supports for every load.</summary>
+            Public Function Summation_Forces(ByVal LoadInfo As Meca_LoadInfo.clsLoadInfo_Collection, ByVal Units As String, ByRef TOC As clsTOC_Collection, Optional ByVal Iter As Integer = 0) As clsOutput_Collection
+                Dim Output As New clsOutput_Collection
+                Dim JointNums As List(Of Integer) = Nothing, LoadNums As List(Of Integer) = Nothing
+                Lists(JointNums, LoadNums)
+                Dim Rows As New List(Of clsReactions)
+                For Each LN As Integer In LoadNums
+                    Dim S As New clsReactions
+                    S.LoadNum = LN
+                    For Each JN As Integer In JointNums
+                        Dim R As clsReactions = Find_Reactions(JN, LN, Iter, False)
+                        If R IsNot Nothing Then S.AddForces(R)
+                    Next
+                    Rows.Add(S)
+                Next
+                Dim T As clsTableData = LoadTable(Rows, LoadInfo, Units)
+                T.SetAll("Sum of Support Reactions", "Sum of Support Reactions", "", 8, 85, Font_Normal, Font_Normal, True, False, True, True, False, HorizontalAlignment.Center, False)
                 Output.AddTable(T, TOC)
                 Output.AddBlank()
                 Return Output
@@ -1192,32 +1134,16 @@ Namespace MecaLibrary
                 Dim JointNums As List(Of Integer) = Nothing, LoadNums As List(Of Integer) = Nothing
                 Lists(JointNums, LoadNums)
                 For Each JN As Integer In JointNums
-                    Dim arLoad As New ArrayList, arDesc As New ArrayList
-                    Dim arFx As New ArrayList, arFy As New ArrayList, arFz As New ArrayList
-                    Dim arMx As New ArrayList, arMy As New ArrayList, arMz As New ArrayList
+                    Dim Rows As New List(Of clsReactions)
                     For Each LN As Integer In LoadNums
                         Dim R As clsReactions = Find_Reactions(JN, LN, 0, False)
-                        If R Is Nothing Then Continue For
-                        arLoad.Add(LN)
-                        arDesc.Add(LoadDesc(FEA.LoadInfo, LN))
-                        arFx.Add(R.Fx) : arFy.Add(R.Fy) : arFz.Add(R.Fz)
-                        arMx.Add(R.Mx / 12) : arMy.Add(R.My / 12) : arMz.Add(R.Mz / 12)
+                        If R IsNot Nothing Then Rows.Add(R)
                     Next
                     Dim Desc As String = ""
                     Dim JR As clsJointRestraint = FEA.Restraints.FindInst(JN)
                     If JR IsNot Nothing Then Desc = JR.Desc
-                    Dim T As New clsTableData
-                    With T
-                        .Cols.AddCol("Load", "", Unit_Integer, HorizontalAlignment.Right, HorizontalAlignment.Center, arLoad, "ENGLISH", Units)
-                        .Cols.AddCol("Description", "", Unit_String, HorizontalAlignment.Left, HorizontalAlignment.Center, arDesc, "ENGLISH", Units)
-                        .Cols.AddCol("Fx", "", Unit_Force, HorizontalAlignment.Right, HorizontalAlignment.Center, arFx, "ENGLISH", Units)
-                        .Cols.AddCol("Fy", "", Unit_Force, HorizontalAlignment.Right, HorizontalAlignment.Center, arFy, "ENGLISH", Units)
-                        .Cols.AddCol("Fz", "", Unit_Force, HorizontalAlignment.Right, HorizontalAlignment.Center, arFz, "ENGLISH", Units)
-                        .Cols.AddCol("Mx", "", Unit_Moment, HorizontalAlignment.Right, HorizontalAlignment.Center, arMx, "ENGLISH", Units)
-                        .Cols.AddCol("My", "", Unit_Moment, HorizontalAlignment.Right, HorizontalAlignment.Center, arMy, "ENGLISH", Units)
-                        .Cols.AddCol("Mz", "", Unit_Moment, HorizontalAlignment.Right, HorizontalAlignment.Center, arMz, "ENGLISH", Units)
-                        .SetAll("Reactions at Joint " & JN.ToString & " " & Desc, "Reactions at Joint " & JN.ToString, "", 8, 85, Font_Normal, Font_Normal, True, False, True, True, False, HorizontalAlignment.Center, False)
-                    End With
+                    Dim T As clsTableData = LoadTable(Rows, FEA.LoadInfo, Units)
+                    T.SetAll("Reactions at Joint " & JN.ToString & " " & Desc, "Reactions at Joint " & JN.ToString, "", 8, 85, Font_Normal, Font_Normal, True, False, True, True, False, HorizontalAlignment.Center, False)
                     Output.AddTable(T, TOC)
                     Output.AddBlank()
                 Next
@@ -1271,44 +1197,15 @@ Namespace MecaLibrary
                     Case Else : Return R.Mz
                 End Select
             End Function
-
-            Protected Overrides Sub OnInsertComplete(ByVal index As Integer, ByVal value As Object)
-                Dim R As clsReactions = CType(value, clsReactions)
-                _Index(Key(R.JointNum, R.LoadNum, R.Iter)) = R
-            End Sub
-            Protected Overrides Sub OnClearComplete()
-                _Index.Clear()
-            End Sub
-            Protected Overrides Sub OnRemoveComplete(ByVal index As Integer, ByVal value As Object)
-                Rebuild()
-            End Sub
-            Protected Overrides Sub OnSetComplete(ByVal index As Integer, ByVal oldValue As Object, ByVal newValue As Object)
-                Rebuild()
-            End Sub
-            Private Sub Rebuild()
-                _Index.Clear()
-                For Each R As clsReactions In List
-                    _Index(Key(R.JointNum, R.LoadNum, R.Iter)) = R
-                Next
-            End Sub
-
-            Public Function Clone() As clsReactions_Collection
-                Dim C As New clsReactions_Collection
-                For Each R As clsReactions In List
-                    C.Add(R.Clone)
-                Next
-                Return C
-            End Function
         End Class
 #End Region
 
 #Region "Joint deflections"
         ''' <summary>Displacement of one degree of freedom (1 to 6) of a joint, in or rad.</summary>
         Public Class clsJointDefl
+            Inherits clsLoadResult
             Private _JointNum As Integer
             Private _DOF As Integer
-            Private _LoadNum As Integer
-            Private _Iter As Integer
             Private _Defl As Double
 
             Public Property JointNum() As Integer
@@ -1327,22 +1224,6 @@ Namespace MecaLibrary
                     _DOF = value
                 End Set
             End Property
-            Public Property LoadNum() As Integer
-                Get
-                    Return _LoadNum
-                End Get
-                Set(ByVal value As Integer)
-                    _LoadNum = value
-                End Set
-            End Property
-            Public Property Iter() As Integer
-                Get
-                    Return _Iter
-                End Get
-                Set(ByVal value As Integer)
-                    _Iter = value
-                End Set
-            End Property
             Public Property Defl() As Double
                 Get
                     Return _Defl
@@ -1352,28 +1233,21 @@ Namespace MecaLibrary
                 End Set
             End Property
 
+            Friend Overrides Function Key() As String
+                Return MakeKey(JointNum, DOF, LoadNum, Iter)
+            End Function
+
+            Friend Overrides Sub AddValues(ByVal Other As clsLoadResult)
+                Defl += CType(Other, clsJointDefl).Defl
+            End Sub
+
             Public Function Clone() As clsJointDefl
                 Return CType(Me.MemberwiseClone(), clsJointDefl)
             End Function
         End Class
 
         Public Class clsJointDefl_Collection
-            Inherits CollectionBase
-
-            Private _Index As New Dictionary(Of String, clsJointDefl)
-
-            Private Shared Function Key(ByVal JointNum As Integer, ByVal DOF As Integer, ByVal LoadNum As Integer, ByVal Iter As Integer) As String
-                Return JointNum & "|" & DOF & "|" & LoadNum & "|" & Iter
-            End Function
-
-            Default Public Property Item(ByVal index As Integer) As clsJointDefl
-                Get
-                    Return CType(List.Item(index), clsJointDefl)
-                End Get
-                Set(ByVal value As clsJointDefl)
-                    List.Item(index) = value
-                End Set
-            End Property
+            Inherits clsLoadResult_Collection(Of clsJointDefl, clsJointDefl_Collection)
 
             Public Overloads Sub Add(ByVal JointNum As Integer, ByVal DOF As Integer, ByVal LoadNum As Integer, ByVal Iter As Integer, ByVal Defl As Double)
                 Dim D As New clsJointDefl
@@ -1381,28 +1255,16 @@ Namespace MecaLibrary
                 List.Add(D)
             End Sub
 
-            ''' <summary>Adds copies of all the deflections of Defls under the iteration Iter.</summary>
-            Public Overloads Sub Add(ByVal Defls As clsJointDefl_Collection, ByVal Iter As Integer)
-                For Each D As clsJointDefl In Defls
-                    Dim C As clsJointDefl = D.Clone
-                    C.Iter = Iter
-                    List.Add(C)
-                Next
-            End Sub
-
             ''' <summary>Adds Defl to the iteration-0 entry of the joint, DOF and load.</summary>
-            Public Sub AddTo(ByVal JointNum As Integer, ByVal DOF As Integer, ByVal LoadNum As Integer, ByVal Defl As Double)
-                Dim D As clsJointDefl = Nothing
-                If _Index.TryGetValue(Key(JointNum, DOF, LoadNum, 0), D) Then
-                    D.Defl += Defl
-                Else
-                    Add(JointNum, DOF, LoadNum, 0, Defl)
-                End If
+            Public Overloads Sub AddTo(ByVal JointNum As Integer, ByVal DOF As Integer, ByVal LoadNum As Integer, ByVal Defl As Double)
+                Dim D As New clsJointDefl
+                D.JointNum = JointNum : D.DOF = DOF : D.LoadNum = LoadNum : D.Defl = Defl
+                AddTo(D)
             End Sub
 
             Public Function GetDefl(ByVal JointNum As Integer, ByVal DOF As Integer, ByVal LoadNum As Integer, Optional ByVal Iter As Integer = 0) As Double
-                Dim D As clsJointDefl = Nothing
-                If _Index.TryGetValue(Key(JointNum, DOF, LoadNum, Iter), D) Then Return D.Defl
+                Dim D As clsJointDefl = FindKey(clsLoadResult.MakeKey(JointNum, DOF, LoadNum, Iter))
+                If D IsNot Nothing Then Return D.Defl
                 Return 0
             End Function
 
@@ -1425,14 +1287,6 @@ Namespace MecaLibrary
                     Return M
                 End Get
             End Property
-
-            Public Function Add_All_Iterations(ByVal LoadNum As Integer) As clsJointDefl_Collection
-                Dim C As New clsJointDefl_Collection
-                For Each D As clsJointDefl In List
-                    If D.LoadNum = LoadNum Then C.AddTo(D.JointNum, D.DOF, D.LoadNum, D.Defl)
-                Next
-                Return C
-            End Function
 
             ''' <summary>
             ''' Largest horizontal deflection (resultant of X and Z) of any joint for a load at the
@@ -1506,34 +1360,6 @@ Namespace MecaLibrary
                     Output.AddBlank()
                 Next
                 Return Output
-            End Function
-
-            Protected Overrides Sub OnInsertComplete(ByVal index As Integer, ByVal value As Object)
-                Dim D As clsJointDefl = CType(value, clsJointDefl)
-                _Index(Key(D.JointNum, D.DOF, D.LoadNum, D.Iter)) = D
-            End Sub
-            Protected Overrides Sub OnClearComplete()
-                _Index.Clear()
-            End Sub
-            Protected Overrides Sub OnRemoveComplete(ByVal index As Integer, ByVal value As Object)
-                Rebuild()
-            End Sub
-            Protected Overrides Sub OnSetComplete(ByVal index As Integer, ByVal oldValue As Object, ByVal newValue As Object)
-                Rebuild()
-            End Sub
-            Private Sub Rebuild()
-                _Index.Clear()
-                For Each D As clsJointDefl In List
-                    _Index(Key(D.JointNum, D.DOF, D.LoadNum, D.Iter)) = D
-                Next
-            End Sub
-
-            Public Function Clone() As clsJointDefl_Collection
-                Dim C As New clsJointDefl_Collection
-                For Each D As clsJointDefl In List
-                    C.Add(D.JointNum, D.DOF, D.LoadNum, D.Iter, D.Defl)
-                Next
-                Return C
             End Function
         End Class
 #End Region
@@ -2054,10 +1880,11 @@ Namespace MecaLibrary
                 Next
             End Sub
 
-            ''' <summary>Elevations (ft) where the mode shape crosses zero; IncludeEnds adds end points where it is zero.</summary>
+            ''' <summary>Elevations (ft) where the mode shape crosses zero; IncludeEnds adds the two end points, which bound the end spans.</summary>
             Public Function Find_Nodes(Optional ByVal IncludeEnds As Boolean = False) As ArrayList
                 Dim L As New ArrayList
                 Dim n As Integer = PointCount()
+                If IncludeEnds AndAlso n > 0 AndAlso Phi(0) <> 0 Then L.Add(CDbl(_Elevs(0)))
                 For i As Integer = 0 To n - 2
                     Dim a As Double = Phi(i), b As Double = Phi(i + 1)
                     Dim ea As Double = CDbl(_Elevs(i)), eb As Double = CDbl(_Elevs(i + 1))
@@ -2067,7 +1894,7 @@ Namespace MecaLibrary
                         L.Add(ea + (eb - ea) * a / (a - b))
                     End If
                 Next
-                If IncludeEnds AndAlso n > 0 AndAlso Phi(n - 1) = 0 Then L.Add(CDbl(_Elevs(n - 1)))
+                If IncludeEnds AndAlso n > 0 Then L.Add(CDbl(_Elevs(n - 1)))
                 Return L
             End Function
 

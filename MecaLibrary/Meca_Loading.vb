@@ -34,6 +34,46 @@ Namespace MecaLibrary
             Return String.Compare(Trim(A), Trim(B), True) = 0
         End Function
 
+        ''' <summary>Adds LoadType to L unless a load type of the same name is there.</summary>
+        Private Sub AddUniqueType(ByVal L As ArrayList, ByVal LoadType As String)
+            For Each S As String In L
+                If SameType(S, LoadType) Then Exit Sub
+            Next
+            L.Add(LoadType)
+        End Sub
+
+        ''' <summary>A numbered load (primary load or combination) with its short and long descriptions.</summary>
+        Public MustInherit Class clsNumberedLoad
+            Private _Number As Integer
+            Private _Desc_Short As String = ""
+            Private _Desc_Long As String = ""
+
+            Public Property Number() As Integer
+                Get
+                    Return _Number
+                End Get
+                Set(ByVal value As Integer)
+                    _Number = value
+                End Set
+            End Property
+            Public Property Desc_Short() As String
+                Get
+                    Return _Desc_Short
+                End Get
+                Set(ByVal value As String)
+                    _Desc_Short = value
+                End Set
+            End Property
+            Public Property Desc_Long() As String
+                Get
+                    Return _Desc_Long
+                End Get
+                Set(ByVal value As String)
+                    _Desc_Long = value
+                End Set
+            End Property
+        End Class
+
 #Region "Load factors"
         Public Class clsLoadFac
             Private _LoadType As String = ""
@@ -167,36 +207,10 @@ Namespace MecaLibrary
 
 #Region "Primary loads"
         Public Class clsLoadPrimary
-            Private _Number As Integer
-            Private _Desc_Short As String = ""
-            Private _Desc_Long As String = ""
+            Inherits clsNumberedLoad
             Private _LoadType As String = ""
             Private _Forces As New Vector
 
-            Public Property Number() As Integer
-                Get
-                    Return _Number
-                End Get
-                Set(ByVal value As Integer)
-                    _Number = value
-                End Set
-            End Property
-            Public Property Desc_Short() As String
-                Get
-                    Return _Desc_Short
-                End Get
-                Set(ByVal value As String)
-                    _Desc_Short = value
-                End Set
-            End Property
-            Public Property Desc_Long() As String
-                Get
-                    Return _Desc_Long
-                End Get
-                Set(ByVal value As String)
-                    _Desc_Long = value
-                End Set
-            End Property
             Public Property LoadType() As String
                 Get
                     Return _LoadType
@@ -268,11 +282,7 @@ Namespace MecaLibrary
             Public Function Unique_Primary_Loads() As ArrayList
                 Dim L As New ArrayList
                 For Each P As clsLoadPrimary In List
-                    Dim Found As Boolean = False
-                    For Each S As String In L
-                        If SameType(S, P.LoadType) Then Found = True
-                    Next
-                    If Not Found Then L.Add(P.LoadType)
+                    AddUniqueType(L, P.LoadType)
                 Next
                 Return L
             End Function
@@ -315,9 +325,7 @@ Namespace MecaLibrary
 
 #Region "Load combinations"
         Public Class clsLoadCombo
-            Private _Number As Integer
-            Private _Desc_Short As String = ""
-            Private _Desc_Long As String = ""
+            Inherits clsNumberedLoad
             Private _Config As Meca_FEA.clsConfig
             Private _Stress As Boolean
             Private _Defl As Boolean
@@ -325,30 +333,6 @@ Namespace MecaLibrary
             Private _Load_Factors As New clsLoadFac_Collection
             Private _PrimaryLoads As clsLoadPrimary_Collection
 
-            Public Property Number() As Integer
-                Get
-                    Return _Number
-                End Get
-                Set(ByVal value As Integer)
-                    _Number = value
-                End Set
-            End Property
-            Public Property Desc_Short() As String
-                Get
-                    Return _Desc_Short
-                End Get
-                Set(ByVal value As String)
-                    _Desc_Short = value
-                End Set
-            End Property
-            Public Property Desc_Long() As String
-                Get
-                    Return _Desc_Long
-                End Get
-                Set(ByVal value As String)
-                    _Desc_Long = value
-                End Set
-            End Property
             Public Property Config() As Meca_FEA.clsConfig
                 Get
                     Return _Config
@@ -515,15 +499,7 @@ Namespace MecaLibrary
 
             ''' <summary>Adds a combination numbered after the last one.</summary>
             Public Sub AddStandard(ByVal Desc As String, ByVal Stress As Boolean, ByVal Defl As Boolean, ByVal SF As Double, ByVal Load_Factors As clsLoadFac_Collection)
-                Dim C As New clsLoadCombo
-                C.Desc_Long = Desc
-                C.Desc_Short = Desc
-                C.Stress = Stress
-                C.Defl = Defl
-                C.SF = SF
-                C.Load_Factors = Load_Factors
-                C.Number = List.Count + 1
-                List.Add(C)
+                Add(Desc, Desc, Nothing, Stress, Defl, SF, Load_Factors, Nothing, List.Count + 1)
             End Sub
 
             ''' <summary>As AddStandard; a guyed stack always carries its guy pre-tension, so Pre-Stress is added at 1.0.</summary>
@@ -548,11 +524,7 @@ Namespace MecaLibrary
                 For Each C As clsLoadCombo In List
                     If C.Load_Factors Is Nothing Then Continue For
                     For Each F As clsLoadFac In C.Load_Factors
-                        Dim Found As Boolean = False
-                        For Each S As String In L
-                            If SameType(S, F.LoadType) Then Found = True
-                        Next
-                        If Not Found Then L.Add(F.LoadType)
+                        AddUniqueType(L, F.LoadType)
                     Next
                 Next
                 Return L

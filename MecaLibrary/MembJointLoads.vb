@@ -104,24 +104,22 @@ Namespace MecaLibrary
                 Next
             End Sub
 
-            Public Sub AddJointLd(ByVal Name As String, ByVal JointNum As Integer, ByVal PointLoad_lb As Double, Optional ByVal Comments As String = "")
+            Private Sub AddLoad(ByVal Name As String, ByVal Number As Integer, ByVal LoadingType As String, ByVal Load As Double, ByVal Comments As String)
                 Dim L As New clsMembJointLoad
                 L.Name = Name
-                L.Number = JointNum
-                L.LoadingType = LoadingType_AdditionMass
-                L.Load = PointLoad_lb
+                L.Number = Number
+                L.LoadingType = LoadingType
+                L.Load = Load
                 L.Comments = Comments
                 List.Add(L)
             End Sub
 
+            Public Sub AddJointLd(ByVal Name As String, ByVal JointNum As Integer, ByVal PointLoad_lb As Double, Optional ByVal Comments As String = "")
+                AddLoad(Name, JointNum, LoadingType_AdditionMass, PointLoad_lb, Comments)
+            End Sub
+
             Public Sub AddMembUni_lb_per_in(ByVal Name As String, ByVal MemNum As Integer, ByVal lb_per_in As Double, Optional ByVal Comments As String = "")
-                Dim L As New clsMembJointLoad
-                L.Name = Name
-                L.Number = MemNum
-                L.LoadingType = LoadingType_ContentMass
-                L.Load = lb_per_in
-                L.Comments = Comments
-                List.Add(L)
+                AddLoad(Name, MemNum, LoadingType_ContentMass, lb_per_in, Comments)
             End Sub
 
             Public Sub AddMembUni_lb_per_ft(ByVal Name As String, ByVal MemNum As Integer, ByVal lb_per_ft As Double, Optional ByVal Comments As String = "")

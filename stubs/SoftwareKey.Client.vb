@@ -1005,10 +1005,10 @@ End Namespace
 
 ' The web service clients of the licence server. Their addresses are set by the program; there is no
 ' server to answer them.
-Namespace com.softwarekey.Client.WebService.XmlActivationService
+Namespace com.softwarekey.Client.WebService
 
-    <System.Web.Services.WebServiceBindingAttribute(Name:="XmlActivationServiceSoap")>
-    Public Class XmlActivationService
+    ''' <summary>What the web service clients have in common: the address they are given.</summary>
+    Public MustInherit Class XmlServiceClient
         Inherits System.Web.Services.Protocols.SoapHttpClientProtocol
 
         Private _Url As String = String.Empty
@@ -1027,6 +1027,15 @@ Namespace com.softwarekey.Client.WebService.XmlActivationService
                 If Uri.TryCreate(value, UriKind.Absolute, address) Then MyBase.Url = value
             End Set
         End Property
+    End Class
+
+End Namespace
+
+Namespace com.softwarekey.Client.WebService.XmlActivationService
+
+    <System.Web.Services.WebServiceBindingAttribute(Name:="XmlActivationServiceSoap")>
+    Public Class XmlActivationService
+        Inherits com.softwarekey.Client.WebService.XmlServiceClient
     End Class
 
     ''' <summary>Checks the status of an installation with the licence server.</summary>
@@ -1044,24 +1053,7 @@ Namespace com.softwarekey.Client.WebService.XmlLicenseService
 
     <System.Web.Services.WebServiceBindingAttribute(Name:="XmlLicenseServiceSoap")>
     Public Class XmlLicenseService
-        Inherits System.Web.Services.Protocols.SoapHttpClientProtocol
-
-        Private _Url As String = String.Empty
-
-        ''' <summary>
-        ''' The service's address, kept as given. Only an absolute address is handed on to the base
-        ''' client, whose setter under Mono rejects any other.
-        ''' </summary>
-        Public Shadows Property Url() As String
-            Get
-                Return _Url
-            End Get
-            Set(ByVal value As String)
-                _Url = value
-                Dim address As Uri = Nothing
-                If Uri.TryCreate(value, UriKind.Absolute, address) Then MyBase.Url = value
-            End Set
-        End Property
+        Inherits com.softwarekey.Client.WebService.XmlServiceClient
     End Class
 
 End Namespace
@@ -1070,24 +1062,7 @@ Namespace com.softwarekey.Client.WebService.XmlLicenseFileService
 
     <System.Web.Services.WebServiceBindingAttribute(Name:="XmlLicenseFileServiceSoap")>
     Public Class XmlLicenseFileService
-        Inherits System.Web.Services.Protocols.SoapHttpClientProtocol
-
-        Private _Url As String = String.Empty
-
-        ''' <summary>
-        ''' The service's address, kept as given. Only an absolute address is handed on to the base
-        ''' client, whose setter under Mono rejects any other.
-        ''' </summary>
-        Public Shadows Property Url() As String
-            Get
-                Return _Url
-            End Get
-            Set(ByVal value As String)
-                _Url = value
-                Dim address As Uri = Nothing
-                If Uri.TryCreate(value, UriKind.Absolute, address) Then MyBase.Url = value
-            End Set
-        End Property
+        Inherits com.softwarekey.Client.WebService.XmlServiceClient
     End Class
 
 End Namespace
@@ -1096,24 +1071,7 @@ Namespace com.softwarekey.Client.WebService.XmlNetworkFloatingService
 
     <System.Web.Services.WebServiceBindingAttribute(Name:="XmlNetworkFloatingServiceSoap")>
     Public Class XmlNetworkFloatingService
-        Inherits System.Web.Services.Protocols.SoapHttpClientProtocol
-
-        Private _Url As String = String.Empty
-
-        ''' <summary>
-        ''' The service's address, kept as given. Only an absolute address is handed on to the base
-        ''' client, whose setter under Mono rejects any other.
-        ''' </summary>
-        Public Shadows Property Url() As String
-            Get
-                Return _Url
-            End Get
-            Set(ByVal value As String)
-                _Url = value
-                Dim address As Uri = Nothing
-                If Uri.TryCreate(value, UriKind.Absolute, address) Then MyBase.Url = value
-            End Set
-        End Property
+        Inherits com.softwarekey.Client.WebService.XmlServiceClient
     End Class
 
 End Namespace

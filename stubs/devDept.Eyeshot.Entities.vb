@@ -667,10 +667,36 @@ Namespace devDept.Eyeshot.Entities
 #Region "Faceted entities"
 
     ''' <summary>
+    ''' What the mesh, the solid and the surface share: vertices and the index triangles over them.
+    ''' </summary>
+    Public MustInherit Class FacetedEntity
+        Inherits Entity
+
+        Protected _vertices As Point3D() = New Point3D() {}
+        Protected _triangles As IndexTriangle() = New IndexTriangle() {}
+
+        Public Overrides Sub TransformBy(ByVal transform As Transformation)
+            TransformPoints(_vertices, transform)
+        End Sub
+
+        Protected Function CloneTriangles() As IndexTriangle()
+            Return _triangles.Select(Function(t) New IndexTriangle(t.V1, t.V2, t.V3)).ToArray()
+        End Function
+
+        Friend Overrides Function GetPoints() As Point3D()
+            Return _vertices
+        End Function
+
+        Friend Overrides Function GetTriangles() As Point3D()()
+            Return Faceting.TrianglePoints(_vertices, _triangles)
+        End Function
+    End Class
+
+    ''' <summary>
     ''' A triangle mesh: vertices and index triangles.
     ''' </summary>
     Public Class Mesh
-        Inherits Entity
+        Inherits FacetedEntity
 
         Public Enum natureType
             Plain
@@ -692,8 +718,6 @@ Namespace devDept.Eyeshot.Entities
 
         Private _nature As natureType
         Private _edgeStyle As edgeStyleType = edgeStyleType.Sharp
-        Private _vertices As Point3D() = New Point3D() {}
-        Private _triangles As IndexTriangle() = New IndexTriangle() {}
 
         Public Sub New()
             Me.New(natureType.Plain)
@@ -745,22 +769,10 @@ Namespace devDept.Eyeshot.Entities
             End Set
         End Property
 
-        Public Overrides Sub TransformBy(ByVal transform As Transformation)
-            TransformPoints(_vertices, transform)
-        End Sub
-
         Public Overrides Function Clone() As Object
-            Dim m As New Mesh(ClonePoints(_vertices), _triangles.Select(Function(t) New IndexTriangle(t.V1, t.V2, t.V3)).ToArray(), _nature)
+            Dim m As New Mesh(ClonePoints(_vertices), CloneTriangles(), _nature)
             m.EdgeStyle = _edgeStyle
             Return CopyCommonTo(m)
-        End Function
-
-        Friend Overrides Function GetPoints() As Point3D()
-            Return _vertices
-        End Function
-
-        Friend Overrides Function GetTriangles() As Point3D()()
-            Return Faceting.TrianglePoints(_vertices, _triangles)
         End Function
     End Class
 
@@ -769,10 +781,8 @@ Namespace devDept.Eyeshot.Entities
     ''' region and the moves made since, so holes can later be cut through it.
     ''' </summary>
     Public Class Solid
-        Inherits Entity
+        Inherits FacetedEntity
 
-        Private _vertices As Point3D() = New Point3D() {}
-        Private _triangles As IndexTriangle() = New IndexTriangle() {}
         Private _profile As Region
         Private _extrusion As Vector3D
         Private _placement As New Transformation()
@@ -824,12 +834,12 @@ Namespace devDept.Eyeshot.Entities
         End Sub
 
         Public Overrides Sub TransformBy(ByVal transform As Transformation)
-            TransformPoints(_vertices, transform)
+            MyBase.TransformBy(transform)
             _placement = transform * _placement
         End Sub
 
         Public Overrides Function Clone() As Object
-            Dim s As New Solid(ClonePoints(_vertices), _triangles.Select(Function(t) New IndexTriangle(t.V1, t.V2, t.V3)).ToArray())
+            Dim s As New Solid(ClonePoints(_vertices), CloneTriangles())
             If _profile IsNot Nothing Then
                 s._profile = CType(_profile.Clone(), Region)
                 s._extrusion = CType(_extrusion.Clone(), Vector3D)
@@ -837,24 +847,14 @@ Namespace devDept.Eyeshot.Entities
             End If
             Return CopyCommonTo(s)
         End Function
-
-        Friend Overrides Function GetPoints() As Point3D()
-            Return _vertices
-        End Function
-
-        Friend Overrides Function GetTriangles() As Point3D()()
-            Return Faceting.TrianglePoints(_vertices, _triangles)
-        End Function
     End Class
 
     ''' <summary>
     ''' A surface, kept as its triangles.
     ''' </summary>
     Public Class Surface
-        Inherits Entity
+        Inherits FacetedEntity
 
-        Private _vertices As Point3D() = New Point3D() {}
-        Private _triangles As IndexTriangle() = New IndexTriangle() {}
 
         Public Sub New(ByVal vertices As Point3D(), ByVal triangles As IndexTriangle())
             _vertices = vertices
@@ -892,20 +892,8 @@ Namespace devDept.Eyeshot.Entities
             End Get
         End Property
 
-        Public Overrides Sub TransformBy(ByVal transform As Transformation)
-            TransformPoints(_vertices, transform)
-        End Sub
-
         Public Overrides Function Clone() As Object
-            Return CopyCommonTo(New Surface(ClonePoints(_vertices), _triangles.Select(Function(t) New IndexTriangle(t.V1, t.V2, t.V3)).ToArray()))
-        End Function
-
-        Friend Overrides Function GetPoints() As Point3D()
-            Return _vertices
-        End Function
-
-        Friend Overrides Function GetTriangles() As Point3D()()
-            Return Faceting.TrianglePoints(_vertices, _triangles)
+            Return CopyCommonTo(New Surface(ClonePoints(_vertices), CloneTriangles()))
         End Function
     End Class
 

@@ -17,18 +17,16 @@ Namespace devDept.Geometry
     End Enum
 
     ''' <summary>
-    ''' A point in a plane.
+    ''' The X and Y coordinates that points and vectors have in common.
     ''' </summary>
-    Public Class Point2D
-        Implements ICloneable
-
+    Public MustInherit Class XYCoordinates
         Private _x As Double
         Private _y As Double
 
-        Public Sub New()
+        Protected Sub New()
         End Sub
 
-        Public Sub New(ByVal x As Double, ByVal y As Double)
+        Protected Sub New(ByVal x As Double, ByVal y As Double)
             _x = x
             _y = y
         End Sub
@@ -50,6 +48,21 @@ Namespace devDept.Geometry
                 _y = value
             End Set
         End Property
+    End Class
+
+    ''' <summary>
+    ''' A point in a plane.
+    ''' </summary>
+    Public Class Point2D
+        Inherits XYCoordinates
+        Implements ICloneable
+
+        Public Sub New()
+        End Sub
+
+        Public Sub New(ByVal x As Double, ByVal y As Double)
+            MyBase.New(x, y)
+        End Sub
 
         ''' <summary>
         ''' Distance to another point in the plane.
@@ -178,34 +191,14 @@ Namespace devDept.Geometry
     ''' A direction in a plane.
     ''' </summary>
     Public Class Vector2D
-        Private _x As Double
-        Private _y As Double
+        Inherits XYCoordinates
 
         Public Sub New()
         End Sub
 
         Public Sub New(ByVal x As Double, ByVal y As Double)
-            _x = x
-            _y = y
+            MyBase.New(x, y)
         End Sub
-
-        Public Property X() As Double
-            Get
-                Return _x
-            End Get
-            Set(ByVal value As Double)
-                _x = value
-            End Set
-        End Property
-
-        Public Property Y() As Double
-            Get
-                Return _y
-            End Get
-            Set(ByVal value As Double)
-                _y = value
-            End Set
-        End Property
 
         Public ReadOnly Property Length() As Double
             Get
@@ -222,18 +215,16 @@ Namespace devDept.Geometry
     ''' A direction in space.
     ''' </summary>
     Public Class Vector3D
+        Inherits XYCoordinates
         Implements ICloneable
 
-        Private _x As Double
-        Private _y As Double
         Private _z As Double
 
         Public Sub New()
         End Sub
 
         Public Sub New(ByVal x As Double, ByVal y As Double, ByVal z As Double)
-            _x = x
-            _y = y
+            MyBase.New(x, y)
             _z = z
         End Sub
 
@@ -243,24 +234,6 @@ Namespace devDept.Geometry
         Public Sub New(ByVal fromPoint As Point3D, ByVal toPoint As Point3D)
             Me.New(toPoint.X - fromPoint.X, toPoint.Y - fromPoint.Y, toPoint.Z - fromPoint.Z)
         End Sub
-
-        Public Property X() As Double
-            Get
-                Return _x
-            End Get
-            Set(ByVal value As Double)
-                _x = value
-            End Set
-        End Property
-
-        Public Property Y() As Double
-            Get
-                Return _y
-            End Get
-            Set(ByVal value As Double)
-                _y = value
-            End Set
-        End Property
 
         Public Property Z() As Double
             Get

@@ -33,7 +33,7 @@ Public Class ViewTests
         Return GetType(BribeLor.Mainmenu).Assembly.GetType("AppState.GlobalState").GetField(name, Any).GetValue(Nothing)
     End Function
 
-    Private Shared Sub Click(ByVal mm As BribeLor.Mainmenu, ByVal name As String, ByVal ParamArray answers() As Action(Of Form))
+    Friend Shared Sub Click(ByVal mm As BribeLor.Mainmenu, ByVal name As String, ByVal ParamArray answers() As Action(Of Form))
         FormDriver.Answer(Sub() Part(Of Object)(mm, name).PerformClick(), answers)
     End Sub
 
@@ -50,7 +50,7 @@ Public Class ViewTests
     ''' A new project (File > New, not saved) with a 100 ft stack of 2 ft OD and 1/2 in A36 shell,
     ''' fixed at its base, drawn by the Rebuild button; the side panel is opened.
     ''' </summary>
-    Private Shared Function NewStack() As BribeLor.Mainmenu
+    Friend Shared Function NewStack() As BribeLor.Mainmenu
         ' As SecuritySoftware.MainStartup does, so the saved view settings carry a version line.
         Meca_Version.Ver.SetVer(5, 4, 8, 6, DateSerial(2019, 7, 31))
         Dim mm As BribeLor.Mainmenu = MainForm()
@@ -94,12 +94,13 @@ Public Class ViewTests
     End Function
 
     ''' <summary>Fills a Save As dialog with a file name (and a file type) and saves.</summary>
-    Private Shared Function SaveAs(ByVal file As String, Optional ByVal typeIndex As Integer = -1) As Action(Of Form)
+    Friend Shared Function SaveAs(ByVal file As String, Optional ByVal typeIndex As Integer = -1) As Action(Of Form)
         Return Sub(f)
                    Dim combos As List(Of ComboBox) = f.Controls.OfType(Of ComboBox)().ToList()
                    If typeIndex >= 0 Then combos(0).SelectedIndex = typeIndex
                    combos(1).Text = file
-                   Button(f, "Save").PerformClick()
+                   ' Posted, so a message the dialog shows on Save is answered in turn.
+                   f.BeginInvoke(New MethodInvoker(Sub() Button(f, "Save").PerformClick()))
                End Sub
     End Function
 
@@ -212,29 +213,6 @@ Public Class ViewTests
         Assert.True(vp.Entities(i).Visible)
     End Sub
 
-    ''' <summary>
-    ''' The picture goes to the clipboard; the 3-D model is written as STL (the preselected type)
-    ''' or IGES (the type picked in the dialog).
-    ''' </summary>
-    <Fact>
-    Public Sub PictureAndModelExportsWriteTheirOutput()
-        Dim mm As BribeLor.Mainmenu = NewStack()
-        Clipboard.Clear()
-        Click(mm, "tbCopy")
-        Assert.True(Clipboard.ContainsImage())
-
-        Dim stl As String = Path.Combine(Path.GetTempPath(), "ViewTests_" & Guid.NewGuid.ToString("N") & ".stl")
-        Dim igs As String = Path.ChangeExtension(stl, ".igs")
-        Try
-            Click(mm, "BtnExport", SaveAs(stl))
-            Assert.StartsWith("solid", System.IO.File.ReadAllText(stl))
-            Click(mm, "BtnExport", SaveAs(igs, 2))
-            Assert.True(New FileInfo(igs).Length > 0)
-        Finally
-            System.IO.File.Delete(stl)
-            System.IO.File.Delete(igs)
-        End Try
-    End Sub
 
     ''' <summary>
     ''' The drawing's print page (PrintDocument.PrintPage) draws the stack from the front into the
@@ -387,5 +365,36 @@ Public Class ViewTests
         Assert.True(split.Panel2Collapsed)
         Click(mm, "btnCollapse")
         Assert.False(split.Panel2Collapsed)
+    End Sub
+End Class
+
+''' <summary>
+''' The picture and model exports (jobs 54, 55), in a process of their own: Mono's save dialog can
+''' stay blocked after the other view tests' dialogs in the same process.
+''' </summary>
+Public Class ExportTests
+
+    ''' <summary>
+    ''' The picture goes to the clipboard; the 3-D model is written as STL (the preselected type)
+    ''' or IGES (the type picked in the dialog).
+    ''' </summary>
+    <Fact>
+    Public Sub PictureAndModelExportsWriteTheirOutput()
+        Dim mm As BribeLor.Mainmenu = ViewTests.NewStack()
+        Clipboard.Clear()
+        ViewTests.Click(mm, "tbCopy")
+        Assert.True(Clipboard.ContainsImage())
+
+        Dim stl As String = Path.Combine(Path.GetTempPath(), "ViewTests_" & Guid.NewGuid.ToString("N") & ".stl")
+        Dim igs As String = Path.ChangeExtension(stl, ".igs")
+        Try
+            ViewTests.Click(mm, "BtnExport", ViewTests.SaveAs(stl))
+            Assert.StartsWith("solid", System.IO.File.ReadAllText(stl))
+            ViewTests.Click(mm, "BtnExport", ViewTests.SaveAs(igs, 2))
+            Assert.True(New FileInfo(igs).Length > 0)
+        Finally
+            System.IO.File.Delete(stl)
+            System.IO.File.Delete(igs)
+        End Try
     End Sub
 End Class

@@ -2537,7 +2537,7 @@ Public Module Module_Codes
                                  Units, WorstRisStresses, TOC, False))
 
                     Case Code_Std_ISO13705
-                        ' WindPress() returns Nothing for Manual, CICIND99 and UBC97 wind, and
+                        ' WindPress() returns Nothing for CICIND99 and UBC97 wind, and
                         ' WindConversion() returns Nothing for CICIND99 and UBC97. Those values
                         ' are passed on unchanged.
                         Perform_Analysis.Add(Stress_ISO13705.Stiff_Rings_Static(FEA, False, Me.WindPress(), Units, TOC))
@@ -3558,10 +3558,12 @@ Public Module Module_Codes
 
         Public Function WindPress() As ArrayList
             Try
-                ' Manual, CICIND99 and UBC97 wind return Nothing here.
+                ' CICIND99 and UBC97 wind return Nothing here.
                 Select Case Wind
                     Case Code_Wind_ASCE705
                         Return Wind_ASCE705.WindPress
+                    Case Code_Wind_Manual
+                        Return Wind_Manual.WindPress
                     Case Code_Wind_ASCE710
                         Return Wind_ASCE710.WindPress
                     Case Code_Wind_ASCE716

@@ -512,7 +512,6 @@ Public Module Module_EQ_Response
                 Dim Static_Shear_Force_edu_SRSS_List As New ArrayList
                 Dim SS_DXn_Vert_List As New ArrayList
                 For Pt As Integer = 0 To nopts
-                    Dim FeaMemb As clsMemb = FEA.Members.Item(Pt)
                     tmpArray(Pt) = tmpArray(Pt) ^ 0.5
                     Dim SS_DX As Single
                     If Pt = 0 Then
@@ -527,6 +526,7 @@ Public Module Module_EQ_Response
                     ' Only points with a member get a distributed lateral load. The share is
                     ' spread over the member length as lb per inch.
                     If Pt < nopts Then
+                        Dim FeaMemb As clsMemb = FEA.Members.Item(Pt)
                         Static_Shear_Force_edu_SRSS_List.Add(SS_DX)
                         Dim DE_DXn As Double = SS_DX / FeaMemb.Length
                         SeismicLoads.AddMembUni_lb_per_in(Name:="Seismic Load Memb # " & FeaMemb.Num.ToString, MemNum:=FeaMemb.Num, lb_per_in:=DE_DXn, Comments:="Seismic")

@@ -209,7 +209,7 @@ Public Class frmBreech1Menu
             ' The row count is taken before the add, so it equals the index of the new row.
             Dim RowCount As Integer = dgvBreechList.Rows.Count
 
-            dgvBreechList.Rows.Add(New Object() {"", "", "", "", "", "", ""})
+            dgvBreechList.Rows.Add(New Object() {"", "", "", "", "", ""})
 
             dgvBreechList.CurrentCell = dgvBreechList.Rows(RowCount).Cells(0)
 

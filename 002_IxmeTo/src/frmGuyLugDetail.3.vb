@@ -102,9 +102,9 @@ Partial Public Class frmGuyLugDetail
                 inMaterialName = GuyLug_Col.Item(index).Material
 
                 'Set Mat combo
-                If GuyLug_Col.Item(index).EffGuyLugType() = "Single" Then
+                If GuyLug_Col.Item(index).EffGuyLugType() = "Single Lug" Then
                     ComboBox1.SelectedValue = inMaterialName
-                ElseIf GuyLug_Col.Item(index).EffGuyLugType() = "Double" Then
+                ElseIf GuyLug_Col.Item(index).EffGuyLugType() = "Double Lug" Then
                     ComboBox2.SelectedValue = inMaterialName
                 End If
 

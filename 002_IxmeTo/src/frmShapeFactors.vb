@@ -94,7 +94,7 @@ Public Class frmShapeFactors
 
                 chbLPOverride.Checked = Form_ShapeFactor.Override_LandP
                 If chbLPOverride.Checked Then
-                    txtLPShapeFac.Text = MecaUnits.Unit_Elev.SendStrToForm(Form_ShapeFactor.LandP, Units_Form)
+                    txtLPShapeFac.Text = MecaUnits.Unit_None3.SendStrToForm(Form_ShapeFactor.LandP, Units_Form)
                 End If
 
                 rbManually.Checked = Form_ShapeFactor.Override_Riser
@@ -331,7 +331,7 @@ Public Class frmShapeFactors
 
             Form_ShapeFactor.Override_LandP = chbLPOverride.Checked
             If Form_ShapeFactor.Override_LandP Then
-                Form_ShapeFactor.LandP = MecaUnits.Unit_Elev.SendStrToForm(txtLPShapeFac.Text.Trim, Units_Form, True)
+                Form_ShapeFactor.LandP = MecaUnits.Unit_None3.GetValFromForm(txtLPShapeFac.Text.Trim, Units_Form)
             End If
 
             Form_ShapeFactor.Override_Riser = rbManually.Checked

@@ -529,7 +529,7 @@ Public Class frmStackDims
     ''' 60, 60, 0} with n = 3 gives True, {100, 120, 0} with n = 2 gives False.
     ''' </summary>
     Public Function SortedList(ByVal arr As ArrayList, ByVal n As Integer) As Boolean
-        If n = 0 Or n = 1 Then Return True
+        If n <= 0 Then Return True
         For j As Integer = 1 To n
             If (arr(j - 1) < arr(j)) Then Return False
         Next j

@@ -264,7 +264,7 @@ Partial Public Module Riser
                         ThisGuyLug = ThisGuy.GuyLug
                         ' Lug dimensions are divided by 12 to match elevation units, and 3/12 is
                         ' the 3" minimum. Example: H 12 gives points at Elev + 0.5 and Elev - 0.5.
-                        If ThisGuyLug.EffGuyLugType = "LG1" Then
+                        If ThisGuyLug.EffGuyLugType = "Double Lug" Then
                             With ThisGuyLug
                                 ' set to 3" min
                                 ToR = .H / 2.0 / 12.0
@@ -274,10 +274,10 @@ Partial Public Module Riser
                             End With
                             MecaFunctions.Arraylist_Add_Unique_Object(Seq_List, ThisGuy.Elev + ToR)
                             MecaFunctions.Arraylist_Add_Unique_Object(Seq_List, ThisGuy.Elev - ToL)
-                        ElseIf ThisGuyLug.EffGuyLugType = "SPR1" Then
+                        ElseIf ThisGuyLug.EffGuyLugType = "Single Lug" Then
                             With ThisGuyLug
-                                ' For SPR1, ToL is added above the guy elevation and ToR is
-                                ' subtracted below it, the reverse of LG1. Offsets below 0 are
+                                ' For a single lug, ToL is added above the guy elevation and ToR is
+                                ' subtracted below it, the reverse of the double lug. Offsets below 0 are
                                 ' dropped later by the negative filter.
                                 ToL = (.D + .Rt + .Rs) / 12.0
                                 ToR = (.B + .Rs) / 12.0

@@ -486,9 +486,9 @@ Partial Public Class frmDrawPart
                 ' Lug dimensions start at yoffset / 2, half of the FindDia value at the guy
                 ' elevation.
                 yoffset = RiserData.Diameters.FindDia(GSet.Elev, Nothing, False)
-                ' Only the "2 Hole" and "Single Hole Bolted" lug types get dimensions; any other
+                ' Only the "Double Lug" and "Single Lug" types get dimensions; any other
                 ' type draws nothing here.
-                If GSet.GuyLug.EffGuyLugType() = "2 Hole" Then
+                If GSet.GuyLug.EffGuyLugType() = "Double Lug" Then
 
                     Dim Gl = GSet.GuyLug
                     Dim r1 As Single
@@ -611,7 +611,7 @@ Partial Public Class frmDrawPart
                     lin_dim.TextOverride = "Washer Thk= " & Unit_Len.SendStrToForm(Gl.Pt, Units_Form, True, False)
                     PartViewport.Entities.Add(lin_dim, Module_Eyeshot.LayerDimension + 1)
 
-                ElseIf GSet.GuyLug.EffGuyLugType() = "Single Hole Bolted" Then
+                ElseIf GSet.GuyLug.EffGuyLugType() = "Single Lug" Then
 
                     Dim Gl = GSet.GuyLug
 

@@ -6,35 +6,57 @@ Namespace UnmanagedLicenseSample
 ''' loads, saves it as this installation's licence file, which the next start checks.
 ''' </summary>
 Public Class frmActivateManually
-    Inherits Form
-
-    Private _StartupForm As Form
-    Private _License As BribeLor.UnmanagedLicense.UnmanagedLicense
-    Private txtRequest As New TextBox
-    Private txtResponse As New TextBox
-    Private WithEvents btnActivate As New Button
-    Private WithEvents btnCancel As New Button
+    Inherits frmManualLicense
 
     Public Sub New(ByVal startupForm As Form, ByVal license As BribeLor.UnmanagedLicense.UnmanagedLicense)
-        _StartupForm = startupForm
-        _License = license
-        ManualLicenseLayout.Build(Me, "Manual Activation", "Request (take it to the activation page):", txtRequest, "Licence given by the activation page:", txtResponse, btnActivate, "Activate", btnCancel)
-        txtRequest.Text = ManualLicenseLayout.RequestText(license)
+        MyBase.New(startupForm, license, "Manual Activation", "Request (take it to the activation page):", "Licence given by the activation page:", "Activate", "Please paste the licence given by the activation page.")
     End Sub
 
-    Private Sub btnActivate_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnActivate.Click
-        If txtResponse.Text.Trim = "" Then
-            MessageBox.Show(Me, "Please paste the licence given by the activation page.", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-            txtResponse.Focus()
-            Exit Sub
-        End If
-        If _License.Load(txtResponse.Text.Trim) AndAlso _License.SaveLicenseFile() Then
+    Protected Overrides Sub Apply(ByVal response As String)
+        If _License.Load(response) AndAlso _License.SaveLicenseFile() Then
             ' The licence file is checked like any other at the next start.
             MessageBox.Show(Me, "The activation is complete. Please restart the program.", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
             Me.Close()
         Else
             MessageBox.Show(Me, "The activation failed: " & _License.LastError.ErrorString, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End If
+    End Sub
+
+End Class
+
+''' <summary>
+''' What the two manual licence forms share: the licence, the request shown, the box for what the
+''' licence web page gives back, the action button (which asks for that first) and Cancel.
+''' </summary>
+Public MustInherit Class frmManualLicense
+    Inherits Form
+
+    Private _StartupForm As Form
+    Protected _License As BribeLor.UnmanagedLicense.UnmanagedLicense
+    Private _MissingResponse As String
+    Private txtRequest As New TextBox
+    Private txtResponse As New TextBox
+    Private WithEvents btnAction As New Button
+    Private WithEvents btnCancel As New Button
+
+    Protected Sub New(ByVal startupForm As Form, ByVal license As BribeLor.UnmanagedLicense.UnmanagedLicense, ByVal title As String, ByVal requestCaption As String, ByVal responseCaption As String, ByVal actionText As String, ByVal missingResponse As String)
+        _StartupForm = startupForm
+        _License = license
+        _MissingResponse = missingResponse
+        ManualLicenseLayout.Build(Me, title, requestCaption, txtRequest, responseCaption, txtResponse, btnAction, actionText, btnCancel)
+        txtRequest.Text = ManualLicenseLayout.RequestText(license)
+    End Sub
+
+    ''' <summary>Does the form's work with what the licence web page gave back (trimmed, not empty).</summary>
+    Protected MustOverride Sub Apply(ByVal response As String)
+
+    Private Sub btnAction_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnAction.Click
+        If txtResponse.Text.Trim = "" Then
+            MessageBox.Show(Me, _MissingResponse, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            txtResponse.Focus()
+            Exit Sub
+        End If
+        Apply(txtResponse.Text.Trim)
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnCancel.Click

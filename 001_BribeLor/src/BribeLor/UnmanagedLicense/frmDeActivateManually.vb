@@ -6,29 +6,14 @@ Namespace UnmanagedLicenseSample
 ''' and returns the program to its limited mode.
 ''' </summary>
 Public Class frmDeActivateManually
-    Inherits Form
-
-    Private _StartupForm As Form
-    Private _License As BribeLor.UnmanagedLicense.UnmanagedLicense
-    Private txtRequest As New TextBox
-    Private txtResponse As New TextBox
-    Private WithEvents btnDeactivate As New Button
-    Private WithEvents btnCancel As New Button
+    Inherits frmManualLicense
 
     Public Sub New(ByVal startupForm As Form, ByVal license As BribeLor.UnmanagedLicense.UnmanagedLicense)
-        _StartupForm = startupForm
-        _License = license
-        ManualLicenseLayout.Build(Me, "Manual Deactivation", "Request (take it to the deactivation page):", txtRequest, "Confirmation given by the deactivation page:", txtResponse, btnDeactivate, "Deactivate", btnCancel)
-        txtRequest.Text = ManualLicenseLayout.RequestText(license)
+        MyBase.New(startupForm, license, "Manual Deactivation", "Request (take it to the deactivation page):", "Confirmation given by the deactivation page:", "Deactivate", "Please paste the confirmation given by the deactivation page.")
     End Sub
 
-    Private Sub btnDeactivate_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnDeactivate.Click
-        If txtResponse.Text.Trim = "" Then
-            MessageBox.Show(Me, "Please paste the confirmation given by the deactivation page.", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-            txtResponse.Focus()
-            Exit Sub
-        End If
-        If _License.Load(txtResponse.Text.Trim) Then
+    Protected Overrides Sub Apply(ByVal response As String)
+        If _License.Load(response) Then
             System.IO.File.Delete(_License.GetLicenseFilePath())
             AppState.GlobalState.IsLicensed = True
             BribeLor.SecuritySoftware.UpdateMenu()
@@ -37,10 +22,6 @@ Public Class frmDeActivateManually
         Else
             MessageBox.Show(Me, "The deactivation failed: " & _License.LastError.ErrorString, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End If
-    End Sub
-
-    Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnCancel.Click
-        Me.Close()
     End Sub
 
 End Class
