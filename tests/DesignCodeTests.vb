@@ -44,30 +44,30 @@ Public Class DesignCodeTests
     End Sub
 
     ''' <summary>
-    ''' The Basis menu item: in the design-code editor, Customized frees the code lists; the code is
-    ''' chosen in its family's list (cbStress, cbWind, ...) and OK keeps it.
+    ''' The Basis menu item: in the design-code editor, Customized frees the code lists; each code is
+    ''' chosen in its family's list (cbStress, cbWind, ...) and OK keeps them.
     ''' </summary>
-    Private Shared Function ChooseCode(mm As BribeLor.Mainmenu, family As String, code As String) As List(Of String)
-        Dim seen As New List(Of String)
+    Private Shared Sub ChooseCodes(mm As BribeLor.Mainmenu, codes As IDictionary(Of String, String))
         FormDriver.Answer(Sub() Item(mm, "Basis").PerformClick(),
                           Repeat(Sub(f)
-                                     seen.Add(f.Name & ":" & DialogText(f))
                                      If TypeOf f Is IxmeTo.frmDesignCodes Then
                                          FormDriver.Find(Of CheckBox)(f, "chkbxCustomized").Checked = True
-                                         FormDriver.Find(Of ComboBox)(f, "cb" & family).SelectedValue = code
+                                         For Each kv In codes
+                                             FormDriver.Find(Of ComboBox)(f, "cb" & kv.Key).SelectedValue = kv.Value
+                                         Next
                                          FormDriver.Find(Of Button)(f, "btnOk").PerformClick()
                                      Else
                                          f.Close()
                                      End If
                                  End Sub))
-        Return seen
-    End Function
+    End Sub
 
     ''' <summary>
-    ''' F2: Error_Checking, the settings dialog (OK), the progress form's worker and the report
-    ''' window. Returns the dialogs that opened; report holds the report window's text.
+    ''' F2: Error_Checking, the settings dialog (OK, optionally with an element size in ft and a
+    ''' wind direction step in degrees), the progress form's worker and the report window. Returns
+    ''' the dialogs that opened; report holds the text of the report page the window writes.
     ''' </summary>
-    Private Shared Function RunAnalysis(mm As BribeLor.Mainmenu, ByRef report As String) As List(Of String)
+    Private Shared Function RunAnalysis(mm As BribeLor.Mainmenu, ByRef report As String, Optional elemSize As String = Nothing, Optional dirAngle As String = Nothing) As List(Of String)
         SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
         IxmeTo.Module_Main.objAnalOut = Nothing
         Dim seen As New List(Of String)
@@ -80,10 +80,12 @@ Public Class DesignCodeTests
                           Repeat(Sub(f)
                                      seen.Add(f.GetType.Name & ":" & DialogText(f))
                                      If f.Name = "frmSettings" Then
+                                         If elemSize IsNot Nothing Then FormDriver.Find(Of TextBox)(f, "ES").Text = elemSize
+                                         If dirAngle IsNot Nothing Then FormDriver.Find(Of ComboBox)(f, "DirCombo").Text = dirAngle
                                          FormDriver.Find(Of Button)(f, "OK").PerformClick()
                                      ElseIf TypeOf f Is IxmeTo.frmAnalOutput Then
                                          Try
-                                             text = ReportText(CType(f, IxmeTo.frmAnalOutput).Output)
+                                             text = PageText(CType(f, IxmeTo.frmAnalOutput).HtmlFilePath)
                                          Finally
                                              done = True
                                              f.Close()
@@ -96,12 +98,10 @@ Public Class DesignCodeTests
         Return seen
     End Function
 
-    ''' <summary>The report as plain text.</summary>
-    Private Shared Function ReportText(o As MecaLibrary.MecaOutput.clsOutput_Collection) As String
-        Using rtb As New RichTextBox
-            o.RTBAdd("", New MecaLibrary.MecaOutput.clsTOC_Collection, rtb, 0, False, 10, 64)
-            Return rtb.Text
-        End Using
+    ''' <summary>The text of an HTML page: tags dropped, entities decoded, whitespace runs as one space.</summary>
+    Private Shared Function PageText(path As String) As String
+        Dim text = System.Text.RegularExpressions.Regex.Replace(IO.File.ReadAllText(path), "<[^>]*>", " ")
+        Return System.Text.RegularExpressions.Regex.Replace(Net.WebUtility.HtmlDecode(text), "\s+", " ")
     End Function
 
     Private Shared Function Repeat(answer As Action(Of Form)) As Action(Of Form)()
@@ -148,53 +148,66 @@ Public Class DesignCodeTests
 
     ''' <summary>The line of the report's design basis that names the chosen code of a family.</summary>
     Private Shared ReadOnly CriteriaLine As New Dictionary(Of String, String) From {
-        {"Stress", "Stress Criteria:  "}, {"Wind", "Wind Load Criteria:  "}, {"Vortex", "Vortex Shedding Criteria:  "},
-        {"Fatigue", "Fatigue Criteria:  "}, {"Seismic", "Seismic Criteria:  "}}
+        {"Stress", "Stress Criteria:"}, {"Wind", "Wind Load Criteria:"}, {"Vortex", "Vortex Shedding Criteria:"},
+        {"Fatigue", "Fatigue Criteria:"}, {"Seismic", "Seismic Criteria:"}}
 
     ''' <summary>
-    ''' Issue 24: each code of each list, chosen in the editor over the defaults of the others, runs
-    ''' through F2 to the report window with no error dialog, and the report's design basis names it
-    ''' (the list's long description). Manual wind gets its pressure table (260 ft: 40 psf, grade:
-    ''' 30 psf). Left out: UBC, NBCC 2010/2015 and Indian seismic, which weigh the members by a type
-    ''' name that is hidden (string table), so under the hidden table they find no weights and end in
-    ''' their own error path with no report. CICIND 2010 stress runs with the CICIND 2010 vortex
-    ''' check, whose tables its fatigue check reads.
+    ''' Stress checks that read the results of their own vortex check (CICIND 2010 fatigue reads the
+    ''' CICIND 2010 vortex tables; Eurocode fatigue reads the vortex load), with that vortex code.
     ''' </summary>
-    <Fact(Skip:="The loop over every offered design code runs minutes under Mono; some codes still fail (see the closing note)")>
+    Private Shared ReadOnly Partner As New Dictionary(Of String, String) From {
+        {IxmeTo.Module_Codes.Code_Stress_CICIND10, IxmeTo.Module_Codes.Code_Vortex_CICIND10},
+        {IxmeTo.Module_Codes.Code_Stress_Euro, IxmeTo.Module_Codes.Code_Vortex_Euro}}
+
+    ''' <summary>
+    ''' Issue 24: each code of each list is chosen in the editor and runs through F2 to the report
+    ''' window with no error dialog, and the report's design basis names it (the list's long
+    ''' description). Run i takes the i-th code of every list (past its end, a list gives its first
+    ''' code), and the stress codes of Partner are moved to the run of their vortex code; so each
+    ''' code runs once, on a coarse model (65 ft elements, wind every 90 degrees). Manual wind gets
+    ''' its pressure table (260 ft: 40 psf, grade: 30 psf). Left out: UBC and NBCC 2010/2015 seismic,
+    ''' which weigh only members of a type whose name is hidden (string table), and Indian seismic,
+    ''' which reads its damping criteria through a hidden property name; under the hidden table they
+    ''' end in their own error path with no report.
+    ''' </summary>
+    <Fact>
     Public Sub EachOfferedDesignCodeRunsToItsReport()
         Dim hidden = {"Code_Seismic_UBC", "Code_Seismic_NBCC10", "Code_Seismic_NBCC15", "Code_Seismic_Indian"}
+        Dim lists = CriteriaLine.Keys.ToDictionary(Function(k) k, Function(k) Offered(k).Except(hidden).ToList())
+        Dim runs = Enumerable.Range(0, lists.Values.Max(Function(l) l.Count)).Select(
+            Function(i) lists.ToDictionary(Function(kv) kv.Key, Function(kv) kv.Value(If(i < kv.Value.Count, i, 0)))).ToList()
+        For Each p In Partner
+            Dim a = runs.First(Function(r) r("Stress") = p.Key), b = runs.First(Function(r) r("Vortex") = p.Value)
+            a("Stress") = b("Stress") : b("Stress") = p.Key
+        Next
         Dim mm = NewMainmenu()
         Dim failures As New List(Of String)
         Try
             BuildStack(mm)
-            For Each family In CriteriaLine.Keys
-                Dim codes = Offered(family)
-                Assert.NotEmpty(codes)
-                For Each code In codes.Except(hidden)
-                    If code = IxmeTo.Module_Codes.Code_Stress_CICIND10 Then ChooseCode(mm, "Vortex", IxmeTo.Module_Codes.Code_Vortex_CICIND10)
-                    ChooseCode(mm, family, code)
-                    Dim c = mm.Risers.Codes
-                    If CStr(CallByName(c, family, CallType.Get)) <> code Then failures.Add(code & ": not chosen") : Continue For
-                    If code = IxmeTo.Module_Codes.Code_Wind_Manual Then
-                        c.Wind_Manual.Clear()
-                        c.Wind_Manual.Add(260, 40)
-                        c.Wind_Manual.Add(0, 30)
+            For Each chosen In runs
+                ChooseCodes(mm, chosen)
+                Dim c = mm.Risers.Codes
+                If chosen("Wind") = IxmeTo.Module_Codes.Code_Wind_Manual Then
+                    c.Wind_Manual.Clear()
+                    c.Wind_Manual.Add(260, 40)
+                    c.Wind_Manual.Add(0, 30)
+                End If
+                Dim report As String = Nothing
+                Dim seen = RunAnalysis(mm, report, "65", "90")
+                If report Is Nothing OrElse seen.Any(Function(d) d.StartsWith("frmCustomMessage")) Then
+                    failures.Add(String.Join(", ", chosen.Values) & ": " & If(report Is Nothing, "no report; ", "") & String.Join(" | ", seen))
+                    Continue For
+                End If
+                For Each kv In chosen
+                    Dim line = CriteriaLine(kv.Key) & " " & CStr(CallByName(c, kv.Key & "CodeLongDesc", CallType.Get))
+                    If CStr(CallByName(c, kv.Key, CallType.Get)) <> kv.Value Then
+                        failures.Add(kv.Value & ": not chosen")
+                    ElseIf Not report.Contains(line) Then
+                        failures.Add(kv.Value & ": no '" & line & "'")
                     End If
-                    Dim report As String = Nothing
-                    Dim seen = RunAnalysis(mm, report)
-                    Dim longDesc = CStr(CallByName(c, family & "CodeLongDesc", CallType.Get))
-                    If report Is Nothing Then
-                        failures.Add(code & ": no report")
-                    ElseIf seen.Any(Function(d) d.StartsWith("frmCustomMessage")) Then
-                        failures.Add(code & ": " & String.Join(" | ", seen))
-                    ElseIf Not report.Contains(CriteriaLine(family) & longDesc) Then
-                        failures.Add(code & ": no '" & CriteriaLine(family) & longDesc & "'")
-                    End If
-                    If code = IxmeTo.Module_Codes.Code_Stress_CICIND10 Then ChooseCode(mm, "Vortex", Offered("Vortex")(0))
                 Next
-                ChooseCode(mm, family, codes(0))
             Next
-            Assert.Empty(failures)
+            Assert.True(failures.Count = 0, String.Join(vbLf, failures))
         Finally
             IxmeTo.Tracker_Module.IsDataChanged = False
             mm.Close()
@@ -211,11 +224,11 @@ Public Class DesignCodeTests
         Dim mm = NewMainmenu()
         Try
             BuildStack(mm)
-            ChooseCode(mm, "Vortex", IxmeTo.Module_Codes.Code_Vortex_Euro)
+            ChooseCodes(mm, New Dictionary(Of String, String) From {{"Vortex", IxmeTo.Module_Codes.Code_Vortex_Euro}})
             Dim report As String = Nothing
             RunAnalysis(mm, report)
             Assert.NotNull(report)
-            Dim m = System.Text.RegularExpressions.Regex.Match(report, "^\s*K\s+Mode shape factor K\s+([0-9.]+)", System.Text.RegularExpressions.RegexOptions.Multiline)
+            Dim m = System.Text.RegularExpressions.Regex.Match(report, " K Mode shape factor K ([0-9.]+) ")
             Assert.True(m.Success, "no mode shape factor K")
             Assert.InRange(Double.Parse(m.Groups(1).Value, Globalization.CultureInfo.InvariantCulture), 0.125, 0.135)
         Finally
