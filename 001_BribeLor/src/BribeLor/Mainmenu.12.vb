@@ -29,9 +29,9 @@ Partial Public Class Mainmenu
             Dim oProgessForm As New frmBatchFolders
             oProgessForm.LaunchForm(GlobalState.ExportFileName, GlobalState.ReportFolder, sDir)
 
-            ' A value of "CANCEL" in any letter case stops here, before settings are saved or any
-            ' folder is touched.
-            If sDir.ToUpper = "CANCEL" Then Exit Sub
+            ' The folders dialog answers "YES" only through its OK button; a dialog closed without
+            ' it stops here, before settings are saved or any folder is touched.
+            If sDir.ToUpper <> "YES" Then Exit Sub
 
             GlobalState.BatchProgressForm = New frmBatchProgress
             GlobalState.BatchProgressForm.Show()
@@ -110,7 +110,7 @@ Partial Public Class Mainmenu
             End If
 
             oBaseDir = New DirectoryInfo(GlobalState.ReportFolder)
-            oFiles = oBaseDir.GetFiles("")
+            oFiles = oBaseDir.GetFiles()
 
             GlobalState.BatchProgressForm.TotalFileCount(oFiles.Length)
 
@@ -135,13 +135,13 @@ Partial Public Class Mainmenu
 
                         GlobalState.IsBatchSaving = False
                         iGoodProcessed += 1
-                        System.IO.File.Move(oFile.FullName, sFailProcessDir & "\" & oFile.Name)
+                        System.IO.File.Move(oFile.FullName, sGoodProcessDir & "\" & oFile.Name)
                         GlobalState.BatchProgressForm.AddItem(iGoodProcessed)
 
 
                     Else
                         'load results if any
-                        System.IO.File.Move(oFile.FullName, sGoodProcessDir & "\" & oFile.Name)
+                        System.IO.File.Move(oFile.FullName, sFailProcessDir & "\" & oFile.Name)
 
                         ' Drops the last four characters, for example "Part1.dxf" becomes
                         ' "Part1.H_L".
