@@ -531,6 +531,8 @@ Public Class frmGuyWire
                 ' A new combo cell replaces the old one and drops its value. The test below
                 ' therefore finds it empty, and the shackle size comes from GuyInst.
                 dgvGuyWireInfo.Rows(Index).Cells("ShackleSize") = cellShackleSize
+                ' Mono inserts a cell set by name before the old one; the old one is dropped.
+                If dgvGuyWireInfo.Rows(Index).Cells.Count > dgvGuyWireInfo.ColumnCount Then dgvGuyWireInfo.Rows(Index).Cells.RemoveAt(ShackleSize.Index + 1)
 
                 If .Hardware.ShackleSize Is Nothing Then
                     If (.Hardware.GuyTerm.Trim.ToLower.Equals("Spelter".Trim.ToLower)) Then
@@ -592,6 +594,7 @@ Public Class frmGuyWire
                 ' As with ShackleSize, the replaced cell starts empty. AdjSize below comes from
                 ' GuyInst or from the turnbuckle calculation.
                 dgvGuyWireInfo.Rows(Index).Cells("AdjSize") = cellAdjSize
+                If dgvGuyWireInfo.Rows(Index).Cells.Count > dgvGuyWireInfo.ColumnCount Then dgvGuyWireInfo.Rows(Index).Cells.RemoveAt(AdjSize.Index + 1)
 
                 If Not .Hardware.Adj Is Nothing Then
                     If Not String.IsNullOrEmpty(.Hardware.Adj) Then
@@ -717,7 +720,9 @@ Public Class frmGuyWire
                 With Me.Guys.GuySets(iR)
                     If (Demo) Then 'demo check block if demo is true then disable values 
                         dgvfWireDia.ReadOnly = True ' Changes made for Wire Dia column.
-                        dgvGuyWireInfo.Rows(iR).Cells("dgvfWireDia").Value = Wire_Dia_Val.ToString
+                        ' Written only when it differs: Mono raises CellValueChanged (which calls back
+                        ' here) for an equal value too.
+                        If CStr(dgvGuyWireInfo.Rows(iR).Cells("dgvfWireDia").Value) <> Wire_Dia_Val.ToString Then dgvGuyWireInfo.Rows(iR).Cells("dgvfWireDia").Value = Wire_Dia_Val.ToString
                     Else
                         dgvfWireDia.ReadOnly = False
                     End If
@@ -1097,8 +1102,8 @@ Public Class frmGuyWire
             ' Guys.GuysPerSet must be set before this loop because it limits how many orientation
             ' columns are read. With 3 per set, the fourth column is ignored.
             For j = 1 To Guys.GuysPerSet
-                TempElevVar.Add(Unit_Elev.GetValFromForm(CStr(dgvDeadMan.Rows(i).Cells(j).Value), Units_Form, False))
-                TempRadVar.Add(Unit_Elev.GetValFromForm(CStr(dgvDeadMan.Rows(i + 1).Cells(j).Value), Units_Form, True))
+                TempRadVar.Add(Unit_Elev.GetValFromForm(CStr(dgvDeadMan.Rows(i).Cells(j).Value), Units_Form, False))
+                TempElevVar.Add(Unit_Elev.GetValFromForm(CStr(dgvDeadMan.Rows(i + 1).Cells(j).Value), Units_Form, True))
                 TempOrientVar.Add(Unit_Deg.GetValFromForm(CStr(dgvDeadMan.Rows(i + 2).Cells(j).Value), Units_Form, False))
             Next
 
@@ -1732,6 +1737,7 @@ Public Class frmGuyWire
                                         cellAdjSize.Items.Add(TempAdjSize(i))
                                     Next
                                     dgvGuyWireInfo.CurrentRow.Cells("AdjSize") = cellAdjSize
+                                    If dgvGuyWireInfo.CurrentRow.Cells.Count > dgvGuyWireInfo.ColumnCount Then dgvGuyWireInfo.CurrentRow.Cells.RemoveAt(AdjSize.Index + 1)
 
                                     If Not String.IsNullOrEmpty(dgvGuyWireInfo.Rows(e.RowIndex).Cells("Adj").Value) Then
                                         If (dgvGuyWireInfo.Rows(e.RowIndex).Cells("Adj").Value.Trim.ToLower.Equals("Take Up".Trim.ToLower)) Then
@@ -1981,6 +1987,7 @@ Public Class frmGuyWire
                                 ' the AdjSize set below must be one of its items.
                                 newDeadman.DataSource = .CommonItemList
                                 dgvGuyWireInfo.CurrentRow.Cells("AdjSize") = newDeadman
+                                If dgvGuyWireInfo.CurrentRow.Cells.Count > dgvGuyWireInfo.ColumnCount Then dgvGuyWireInfo.CurrentRow.Cells.RemoveAt(AdjSize.Index + 1)
                                 dgvGuyWireInfo.Rows(e.RowIndex).Cells("AdjSize").Value = .HardInst.AdjSize
                                 dgvGuyWireInfo.Rows(e.RowIndex).Cells("DeMEff").Value = .Eff
                             Else
