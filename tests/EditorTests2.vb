@@ -558,6 +558,7 @@ Public Class EditorTests2
                                              FormDriver.Find(Of TextBox)(d, "txtElevation").Text = "60"
                                              Click(d, "btnOk", Note(msgs))
                                              FormDriver.Find(Of TextBox)(d, "txtElevation").Text = "45"
+                                             FormDriver.Find(Of TextBox)(d, "txtSingleLugThickness").Text = "1.25"
                                              Click(d, "btnOk")
                                          End Sub)
                                   Click(f, "btnOk")
@@ -566,6 +567,10 @@ Public Class EditorTests2
             Assert.Equal("40.000/0.750/Rope", shown)
             Assert.Equal({"Error, Elevation 60 ft > 50.000 ft, which is not allowed.  Please revise Elevation."}, msgs)
             Assert.Equal(45.0, m.CurrentRiser.Guys.GuySets(0).GuyLug.Elevation, 3)
+            ' The lug's details survive a save and a reopen.
+            Dim lug = m.CurrentRiser.Guys.GuySets(0).GuyLug, back = SaveAndReopen(m).Guys.GuySets(0).GuyLug
+            Assert.Equal({"Single", "1.25"}, {back.GuyLugType, CStr(back.SingleLugThickness)})
+            Assert.Equal(lug.Material, back.Material)
             Assert.True(CType(Menu(m, "GuyLengthMenuItem"), ToolStripMenuItem).Checked)
         Finally
             CloseMain(m)
