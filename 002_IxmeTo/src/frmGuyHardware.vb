@@ -602,7 +602,7 @@ Public Class frmGuyHardware
                     'Stack Connection Tab
 
                     Dim rowexits As Boolean = False
-                    Dim cbGuyShackle As DataGridViewComboBoxCell = New DataGridViewComboBoxCell()
+                    Dim cbGuyShackle As DataGridViewComboBoxCell = dgvStackConn.Rows(I).Cells("ShackleSize")
 
                     ' GetShackleSizeDataSource returns the shared SizeDataList and refills it on
                     ' each call, so its items are copied into this row's own cell before any other
@@ -630,7 +630,6 @@ Public Class frmGuyHardware
                             Exit For
                         End If
                     Next
-                    dgvStackConn.Rows(I).Cells("ShackleSize") = cbGuyShackle
                     If rowexits Then
                         dgvStackConn.Rows(I).Cells("ShackleSize").Value = GHard.ShackleSize
                     Else
@@ -720,12 +719,11 @@ Public Class frmGuyHardware
                                     .Cells("dgvDAdjType").Value = "Open Strand"
                                     .Cells("dgvDAdjType").ReadOnly = True 'Set ComboBox
                                     Dim r1 As DataGridViewComboBoxCell
-                                    r1 = New DataGridViewComboBoxCell
+                                    r1 = .Cells("dgvDAdjSize") : r1.Items.Clear()
                                     Dim DList = GetAdjSizeDataSource(GHard.Adj)
                                     For i3 = 0 To DList.Count - 1
                                         r1.Items.Add(DList(i3))
                                     Next
-                                    .Cells("dgvDAdjSize") = r1
                                     .Cells("dgvDAdjSize").Value = GHard.AdjSize
                                     ' The cell already holds the stored size, so this "96" default
                                     ' changes only the hardware object. A value of exactly 4
@@ -735,12 +733,11 @@ Public Class frmGuyHardware
                                     End If
                                     .Cells("dgvDAdjSize").ReadOnly = False
                                 ElseIf GHard.Adj = "Turnbuckle" Then
-                                    Dim SizeCell11 As New DataGridViewComboBoxCell
+                                    Dim SizeCell11 As DataGridViewComboBoxCell = .Cells("dgvDAdjSize") : SizeCell11.Items.Clear()
                                     Dim DList = GetAdjSizeDataSource(GHard.Adj)
                                     For i3 = 0 To DList.Count - 1
                                         SizeCell11.Items.Add(DList(i3))
                                     Next
-                                    .Cells("dgvDAdjSize") = SizeCell11
                                     .Cells("dgvDAdjSize").Value = GHard.AdjSize
                                     dgvDeadManConn.CurrentRow.Cells("dgvDAdjSize").Value = GHard.AdjSize
                                     .Cells("dgvDEndTerm").Value = "Spelter"
@@ -772,13 +769,12 @@ Public Class frmGuyHardware
                                 .Cells("dgvDAdjst").ReadOnly = True
                                 .Cells("dgvDAdjSize").ReadOnly = False
 
-                                Dim r1 = New DataGridViewComboBoxCell
+                                Dim r1 As DataGridViewComboBoxCell = .Cells("dgvDAdjSize") : r1.Items.Clear()
 
                                 Dim DList = GetAdjSizeDataSource(GHard.Adj)
                                 For i3 = 0 To DList.Count - 1
                                     r1.Items.Add(DList(i3))
                                 Next
-                                .Cells("dgvDAdjSize") = r1
                                 .Cells("dgvDAdjSize").Value = GHard.AdjSize
                                 .Cells("dgvDAdjType").ReadOnly = False
                                 ' Rope clips fix the adjustment type, so its cell is locked.
@@ -829,12 +825,11 @@ Public Class frmGuyHardware
                                 .Cells("dgvDAdjst").Value = "Turnbuckle"
                                 .Cells("dgvDAdjst").ReadOnly = True
                                 .Cells("dgvDAdjSize").ReadOnly = False
-                                Dim r1 = New DataGridViewComboBoxCell
+                                Dim r1 As DataGridViewComboBoxCell = .Cells("dgvDAdjSize") : r1.Items.Clear()
                                 Dim DList = GetAdjSizeDataSource(GHard.Adj)
                                 For i3 = 0 To DList.Count - 1
                                     r1.Items.Add(DList(i3))
                                 Next
-                                .Cells("dgvDAdjSize") = r1
                                 .Cells("dgvDAdjSize").Value = GHard.AdjSize
                                 .Cells("dgvDAdjType").ReadOnly = False
                                 If GHard.EndTerm = "Rope Clips" Then
@@ -945,17 +940,15 @@ Public Class frmGuyHardware
                             dgvDeadManConn.Rows(e.RowIndex).Cells("dgvDAdjst").Value = newfrm.HardInst.Adj
                             dgvDeadManConn.Rows(e.RowIndex).Cells("dgvDEndTerm").Value = newfrm.HardInst.EndTerm
                             dgvDeadManConn.Rows(e.RowIndex).Cells("dgvDAdjType").Value = newfrm.HardInst.AdjType
-                            ' A new combo cell, filled from the child form's list, replaces the
-                            ' old one before the size is set, so the size value is among the
-                            ' cell's items.
-                            Dim r1 = New DataGridViewComboBoxCell
+                            ' The row's combo cell is refilled from the child form's list before
+                            ' the size is set, so the size value is among the cell's items.
+                            Dim r1 As DataGridViewComboBoxCell = dgvDeadManConn.CurrentRow.Cells("dgvDAdjSize") : r1.Items.Clear()
 
                             Dim DList = newfrm.CommonItemList
 
                             For i3 = 0 To DList.Count - 1
                                 r1.Items.Add(DList(i3))
                             Next
-                            dgvDeadManConn.CurrentRow.Cells("dgvDAdjSize") = r1
                             dgvDeadManConn.Rows(e.RowIndex).Cells("dgvDAdjSize").Value = newfrm.HardInst.AdjSize
                         End If
                     End If

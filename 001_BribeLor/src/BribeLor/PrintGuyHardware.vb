@@ -183,7 +183,7 @@ Partial Module PrintGuyHardware
                 Hardware4 = "Minimum Break Strength: " & Unit_Force_Big.SendStrToForm(GuySet.BS, GuyUnits, True, False)
                 ' Slots 1 to 4 describe the wire. From slot 5 on, the layout depends on GuyTerm,
                 ' and any other value leaves those slots blank.
-                If GuySetHardware.GuyTerm = "ROPE_CLIPS" Then
+                If GuySetHardware.GuyTerm = "Rope Clips" Then
                     Dim RopeClips As clsRopeClips = GuySetHardware.RopeClips
                     Dim Thimble As clsThimble = GuySetHardware.Thimble
                     Dim Shackle As clsShackle = GuySetHardware.Shackle
@@ -208,7 +208,7 @@ Partial Module PrintGuyHardware
                     Hardware19 = "Safe Working Load: " & Unit_Force_Big.SendStrToForm(Shackle.Capacity, GuyUnits, True, False)
                     Hardware20 = "Model No.: " & Shackle.Model
 
-                ElseIf GuySetHardware.GuyTerm = "THIMBLE" Then
+                ElseIf GuySetHardware.GuyTerm = "Spelter" Then
                     Dim Spelter As clsSpelter = GuySetHardware.Spelter
                     Hardware5 = "Part No.: " & CStr(Spelter.PartNo_G416)
                     Hardware6 = "THIMBLE SPELTER"
@@ -250,16 +250,16 @@ Partial Module PrintGuyHardware
                 Hardware26 = ""
                 Hardware27 = ""
                 Dim Turnbuckle As clsTurnbuckle
-                ' The turnbuckle block has three layouts: CLOSED with a thimble spelter, OPEN with
-                ' rope clips and a thimble, and OPEN with any other EndTerm, which uses the closed
-                ' sleeve. Any other AdjType leaves every slot blank.
-                If GuySetHardware.Adj = "TURNBUCKLE" Then
+                ' The turnbuckle block has three layouts: Jaw-Eye with a thimble spelter, Jaw-Jaw
+                ' with rope clips and a thimble, and Jaw-Jaw with any other EndTerm, which uses the
+                ' closed sleeve. Any other AdjType leaves every slot blank.
+                If GuySetHardware.Adj = "Turnbuckle" Then
                     Turnbuckle = GuySetHardware.Turnbuckle
                     Dim Spelter As clsSpelter = GuySetHardware.Spelter
                     Dim RopeClips As clsRopeClips
                     Dim Thimble As clsThimble
 
-                    If GuySetHardware.AdjType = "CLOSED" Then
+                    If GuySetHardware.AdjType = "Jaw-Eye" Then
                         Hardware1 = "Classification:" & GuySetHardware.AdjType
                         Hardware2 = "Size: " & GuySetHardware.AdjSize
                         Hardware4 = "Weight: " & Unit_Wt.SendStrToForm(Turnbuckle.Weight, GuyUnits, True, False)
@@ -295,8 +295,8 @@ Partial Module PrintGuyHardware
                         End If
 
 
-                    ElseIf GuySetHardware.AdjType = "OPEN" Then
-                        If GuySetHardware.EndTerm = "ROPE_CLIPS" Then
+                    ElseIf GuySetHardware.AdjType = "Jaw-Jaw" Then
+                        If GuySetHardware.EndTerm = "Rope Clips" Then
                             RopeClips = GuySetHardware.RopeClips
                             Thimble = GuySetHardware.Thimble
                             Hardware1 = "ROPE CLIPS"
@@ -358,7 +358,7 @@ Partial Module PrintGuyHardware
 
 
 
-                ElseIf GuySetHardware.Adj = "TAKEUP" Then
+                ElseIf GuySetHardware.Adj = "Take Up" Then
 
                     'GuySetHardware inside here is the Ajustment Unit.
                     'As of this time the only adjustment is the Takeup TKUP.  This may change in the future.
@@ -464,9 +464,9 @@ Partial Module PrintGuyHardware
                 '**********************************************************************
                 Dim Unit_Name As String
                 Dim wToF As Double
-                ' Any GuyUnits other than "EN" takes the metric label and the 0.3048 factor. The
+                ' Any GuyUnits other than "ENGLISH" takes the metric label and the 0.3048 factor. The
                 ' factor is passed with every length column, and the GUY NO column gets 1.
-                If GuyUnits = "EN" Then
+                If GuyUnits = "ENGLISH" Then
                     Unit_Name = "(inch)"
                     wToF = 1
                 Else
@@ -481,7 +481,7 @@ Partial Module PrintGuyHardware
                 ' The column layout follows EndTerm, while the termination image and the upper
                 ' notes follow GuyTerm. With rope clips at the end, Extra Clips takes column 3 and
                 ' Pin-To-Pin moves to column 4.
-                If GuySet.Hardware.EndTerm = "ROPE_CLIPS" Then
+                If GuySet.Hardware.EndTerm = "Rope Clips" Then
                     GWTableData(3, num_columns, "Extra Clips", Unit_Name, 3, 3, Extra_Clips, wToF) 'getting Extra Clips
                     GWTableData(4, num_columns, "Pin-To-Pin", Unit_Name, 3, 3, Shackle_Needed, wToF) 'Printing Pin-To-Pin in column 4
                 Else
@@ -718,7 +718,7 @@ Partial Module PrintGuyHardware
                 HeightVariable = HeightVariable + HeightVariable
 
                 ' The HARDWARE heading appears only when Note1 has text. A set whose Adj is
-                ' neither TURNBUCKLE nor TAKEUP therefore prints no heading and no lines here.
+                ' neither Turnbuckle nor Take Up therefore prints no heading and no lines here.
                 If Len(Note1) <> 0 Then
                     e.Graphics.DrawString("HARDWARE: ", New Font("Times New Roman", 6, FontStyle.Bold), Brushes.Black, pLeft, pTop)
                     pLeft = pLeft
@@ -1033,13 +1033,13 @@ Partial Module PrintGuyHardware
                 pLeft = e.PageBounds.Left + e.PageBounds.Width * percLeft
                 pTop = pTop + HeightVariable
                 ' These notes check GuyTerm first. EndTerm is checked only when GuyTerm is not
-                ' ROPE_CLIPS, and a set matching neither gets only the two general lines.
-                If GuySet.Hardware.GuyTerm = "ROPE_CLIPS" Then
+                ' Rope Clips, and a set matching neither gets only the two general lines.
+                If GuySet.Hardware.GuyTerm = "Rope Clips" Then
                     e.Graphics.DrawString("Ropeclips one end uses a Thimble, for the other end one termination uses a thimble and a turnbuckle.", New Font("Times New Roman", 6, FontStyle.Regular), Brushes.Black, pLeft, pTop)
                     pLeft = e.PageBounds.Left + e.PageBounds.Width * percLeft
                     pTop = pTop + HeightVariable
                     e.Graphics.DrawString("The other termination uses a Thimble and a Turnbuckle in the shackles.", New Font("Times New Roman", 6, FontStyle.Regular), Brushes.Black, pLeft, pTop)
-                ElseIf GuySet.Hardware.EndTerm = "ROPE_CLIPS" Then
+                ElseIf GuySet.Hardware.EndTerm = "Rope Clips" Then
                     e.Graphics.DrawString("Rope clips one end uses a Thimble, for the other termination the Thimble is attached to the point on the tower.", New Font("Times New Roman", 6, FontStyle.Regular), Brushes.Black, pLeft, pTop)
                     pLeft = e.PageBounds.Left + e.PageBounds.Width * percLeft
                     pTop = pTop + HeightVariable
