@@ -269,10 +269,6 @@ Public Class EditorTests4
     Public Sub StructuralFlangeEditsTheModelAndChecksTheBoltSpacing()
         Dim m As Mainmenu = OpenMain()
         m.CurrentRiser.Codes.Stress = "ASCE 10-97"
-        ' The model counts as changed already: the editor's change tracker then stays out, as under
-        ' Mono its grid snapshot fails on the lookup button cells, which Mono inserts into a row
-        ' rather than putting in place of a cell.
-        IxmeTo.Tracker_Module.IsDataChanged = True
         Try
             Dim extra = Drive(Sub() Menu(m, "StructuralFlangeMenu").PerformClick(),
                               Sub(f)
@@ -292,7 +288,6 @@ Public Class EditorTests4
                 Assert.Equal("No Gussets", flg.Type)
             Next
         Finally
-            IxmeTo.Tracker_Module.IsDataChanged = False
             CloseMain(m)
         End Try
     End Sub
@@ -306,7 +301,6 @@ Public Class EditorTests4
     Public Sub StructuralFlangeAboveTheStackIsRefusedAndCancelLeavesTheModel()
         Dim m As Mainmenu = OpenMain()
         m.CurrentRiser.Codes.Stress = "ASCE 10-97"
-        IxmeTo.Tracker_Module.IsDataChanged = True
         Dim said As New List(Of String)
         Dim stillOpen As Boolean
         Try
@@ -327,7 +321,6 @@ Public Class EditorTests4
             Assert.True(stillOpen)
             Assert.Equal(0, m.CurrentRiser.StrucFlanges.Count)
         Finally
-            IxmeTo.Tracker_Module.IsDataChanged = False
             CloseMain(m)
         End Try
     End Sub
@@ -343,7 +336,6 @@ Public Class EditorTests4
     Public Sub StructuralFlangeStandardValuesComeFromTheAnsiTable()
         Dim m As Mainmenu = OpenMain()
         m.CurrentRiser.Codes.Stress = "ASCE 10-97"
-        IxmeTo.Tracker_Module.IsDataChanged = True
         Try
             Dim extra = Drive(Sub() Menu(m, "StructuralFlangeMenu").PerformClick(),
                               Sub(f)
@@ -371,7 +363,6 @@ Public Class EditorTests4
             Assert.Equal(1.25, flg.Dbolt, 3)
             Assert.Equal(0.313, flg.Tw, 3)
         Finally
-            IxmeTo.Tracker_Module.IsDataChanged = False
             CloseMain(m)
         End Try
     End Sub

@@ -263,6 +263,8 @@ Public Class frmStrucFlgMenu
                     For a = 1 To dgvFlangData1.Columns.Count - 1
                         bd = New DataGridViewButtonCell()
                         row.Cells(a) = bd
+                        ' Mono inserts a cell set by index before the old one; the old one is dropped.
+                        If row.Cells.Count > dgvFlangData1.ColumnCount Then row.Cells.RemoveAt(a + 1)
                         row.Cells(a).Value = "Bolt Lookup"
                         bd = Nothing
                     Next
@@ -271,6 +273,7 @@ Public Class frmStrucFlgMenu
                     For a = 1 To dgvFlangData1.Columns.Count - 1
                         bd = New DataGridViewButtonCell()
                         row.Cells(a) = bd
+                        If row.Cells.Count > dgvFlangData1.ColumnCount Then row.Cells.RemoveAt(a + 1)
                         row.Cells(a).Value = "Matl Lookup"
                         bd = Nothing
                     Next
