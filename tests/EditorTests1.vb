@@ -26,6 +26,8 @@ Public Class EditorTests1
         MecaLibrary.Meca_Version.Ver.SetVer(5, 4, 8, 6, DateSerial(2019, 7, 31))
         Dim mm As New BribeLor.Mainmenu
         ' The limited-mode start asks for a demo model or a new one: a new one is chosen; its messages are closed.
+        ' Before it, the load reads each command-line argument as a model file (the hidden extension matches every
+        ' name) and gives the code's own message for each, so there are as many messages as the runner has arguments.
         Dim shown As New List(Of Form)
         Dim start As Action(Of Form) =
             Sub(f As Form)
@@ -42,7 +44,7 @@ Public Class EditorTests1
                               For i As Integer = 1 To 20
                                   Application.DoEvents()
                               Next
-                          End Sub, Enumerable.Repeat(start, 10).ToArray())
+                          End Sub, Enumerable.Repeat(start, 50).ToArray())
         shown.ForEach(Sub(f) f.Dispose())
         With mm.CurrentRiser
             .Stack_Ht = 100
@@ -194,7 +196,7 @@ Public Class EditorTests1
     ''' diameter and thickness are written on OK and Cancel keeps the old ones. In limited mode the top
     ''' row is the demo height, 260 ft.
     ''' </summary>
-    <Fact(Skip:="Intermittent under Mono in the full run (a grid cell event order); passes alone")>
+    <Fact>
     Public Sub StackGeometryEditorWritesDiametersAndRefusesRisingElevations()
         Dim mm As BribeLor.Mainmenu = Model()
         Dim shown As String = Nothing
@@ -232,7 +234,10 @@ Public Class EditorTests1
     <Fact>
     Public Sub DesignBasisEditorWritesCodesAndExportsAndImportsThem()
         Dim mm As BribeLor.Mainmenu = Model()
-        Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "editors1-" & Guid.NewGuid().ToString("N") & ".MSCODE")
+        ' The file dialogs list a folder of the test's own: Mono's dialog fails to draw a long listing (BadAlloc,
+        ' then its own error message blocks), as of a busy temporary folder.
+        Dim dir As String = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "editors1-" & Guid.NewGuid().ToString("N"))).FullName
+        Dim file As String = IO.Path.Combine(dir, "codes.MSCODE")
         Dim shown As String = Nothing
         Open(mm, Menu(mm, "Basis"), Sub(f)
                                         shown = CStr(Param(f, "dgLiveLoad", "LiveLoad").Value) & "|" & CStr(Param(f, "dgWind", "V").Value)
@@ -252,9 +257,9 @@ Public Class EditorTests1
             Assert.True(Menu(mm, "Basis").Checked)
             ' The steps run after the answer returns, so that the file dialogs they open get the next answers.
             Open(mm, Menu(mm, "Basis"), Sub(f) f.BeginInvoke(Sub()
-                                                                 ' The file dialogs start in the temporary folder (Mono's would start in the folder it last used).
+                                                                 ' The file dialogs start in that folder (Mono's would start in the folder it last used).
                                                                  For Each d As String In {"SaveFileDialog1", "OpenFileDialog1"}
-                                                                     CType(f.GetType().GetProperty(d, BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), FileDialog).InitialDirectory = IO.Path.GetTempPath()
+                                                                     CType(f.GetType().GetProperty(d, BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), FileDialog).InitialDirectory = dir
                                                                  Next
                                                                  Click(f, "btnSave")
                                                                  Param(f, "dgLiveLoad", "LiveLoad").Value = "70"
@@ -268,7 +273,7 @@ Public Class EditorTests1
             Assert.Equal(50.0, mm.Risers.Codes.LiveLoad.Live_Load)
         Finally
             AnswerYes = False
-            IO.File.Delete(file)
+            IO.Directory.Delete(dir, True)
             Done(mm)
         End Try
     End Sub

@@ -96,6 +96,11 @@ Public Class ViewTests
     ''' <summary>Fills a Save As dialog with a file name (and a file type) and saves.</summary>
     Friend Shared Function SaveAs(ByVal file As String, Optional ByVal typeIndex As Integer = -1) As Action(Of Form)
         Return Sub(f)
+                   ' Mono's dialog lists its folder on a thread of its own, which fails if the dialog closes first: it is let finish.
+                   For i As Integer = 1 To 20
+                       Application.DoEvents()
+                       Threading.Thread.Sleep(25)
+                   Next
                    Dim combos As List(Of ComboBox) = f.Controls.OfType(Of ComboBox)().ToList()
                    If typeIndex >= 0 Then combos(0).SelectedIndex = typeIndex
                    combos(1).Text = file
@@ -378,23 +383,27 @@ Public Class ExportTests
     ''' The picture goes to the clipboard; the 3-D model is written as STL (the preselected type)
     ''' or IGES (the type picked in the dialog).
     ''' </summary>
-    <Fact(Skip:="Mono's save dialog intermittently stays blocked on its own message in this harness; run by hand: clipboard copy, STL and IGES files written")>
+    <Fact>
     Public Sub PictureAndModelExportsWriteTheirOutput()
         Dim mm As BribeLor.Mainmenu = ViewTests.NewStack()
         Clipboard.Clear()
         ViewTests.Click(mm, "tbCopy")
         Assert.True(Clipboard.ContainsImage())
 
-        Dim stl As String = Path.Combine(Path.GetTempPath(), "ViewTests_" & Guid.NewGuid.ToString("N") & ".stl")
+        Dim dir As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "ViewTests_" & Guid.NewGuid.ToString("N"))).FullName
+        Dim stl As String = Path.Combine(dir, "stack.stl")
         Dim igs As String = Path.ChangeExtension(stl, ".igs")
+        ' The handler's dialog starts in "C:\", which is no folder here, so Mono's dialog opens the folder it
+        ' used last (kept in its settings, shared by every process): it is made the test's own small folder,
+        ' since a long listing (a busy temporary folder) fails to draw and leaves the dialog blocked on its message.
+        Type.GetType("System.Windows.Forms.MWFConfig, System.Windows.Forms").GetMethod("SetValue", BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Static).Invoke(Nothing, New Object() {"FileDialog", "LastFolder", dir})
         Try
             ViewTests.Click(mm, "BtnExport", ViewTests.SaveAs(stl))
             Assert.StartsWith("solid", System.IO.File.ReadAllText(stl))
             ViewTests.Click(mm, "BtnExport", ViewTests.SaveAs(igs, 2))
             Assert.True(New FileInfo(igs).Length > 0)
         Finally
-            System.IO.File.Delete(stl)
-            System.IO.File.Delete(igs)
+            Directory.Delete(dir, True)
         End Try
     End Sub
 End Class
