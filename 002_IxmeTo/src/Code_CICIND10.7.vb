@@ -167,7 +167,7 @@ Partial Public Module Code_CICIND10
                 LcFactors.AddWind(1.0)
 
 
-                Combos.AddGuyorSelf("D+W", False, True, SS, LcFactors, HasGuys)
+                Combos.AddGuyorSelf("D+W", False, True, SS, LcFactors.Clone, HasGuys)
 
 
                 If Codes.Seismic = "Code_Seismic_None" Then

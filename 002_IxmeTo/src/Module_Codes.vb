@@ -2354,7 +2354,7 @@ Public Module Module_Codes
                     FacVec.AddDead(1)
                     FacVec.AddOper(1)
                     FacVec.Add("Pressure", 1)
-                    Combo.AddGuyorSelf("D+O+P", True, False, 1, FacVec, IsGuyed)
+                    Combo.AddGuyorSelf("D+O+P", True, False, 1, FacVec.Clone, IsGuyed)
 
                 End If
 

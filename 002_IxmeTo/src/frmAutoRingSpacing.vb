@@ -138,7 +138,7 @@ Public Class frmAutoRingSpacing
             End If
 
             Dim STS_Min As Double = MinStiffSpacing(Dia_Max)
-            Dim CICIND_Min As Double = Oval_Static_Lmax(Dia_Max, Thk_Use)
+            Dim CICIND_Min As Double = Oval_Static_Lmax(Dia_Max, Thk_Use / 12)
             lblSTS.Text = "ASME STS-1: " & MecaUnits.Unit_Elev.SendStrToForm(STS_Min, Units_Form, True, False)
             lblCICIND.Text = "CICIND 2010: " & MecaUnits.Unit_Elev.SendStrToForm(CICIND_Min, Units_Form, True, False)
             ' Any standard not listed falls back to the STS-1 spacing.

@@ -615,8 +615,8 @@ Public Class frmLadderAndPlatForm
     End Sub
 
     ''' <summary>
-    ''' Column numbers follow the designer order: 4 is Weight, 5 is the hidden PlatOverride_Wt, and
-    ''' 7 is PlatOverride.
+    ''' Column numbers follow the designer order: 4 is Weight, 5 is the hidden PlatOverride_Wt, 6 is
+    ''' PlatOverride_WindArea and 7 is PlatOverride. The calculated columns 4 to 6 start no recalculation.
     ''' </summary>
     Private Sub dgvPlatformList_CellValueChanged(sender As Object, e As DataGridViewCellEventArgs) Handles dgvPlatformList.CellValueChanged
         Try
@@ -661,7 +661,7 @@ Public Class frmLadderAndPlatForm
                             End If
                         End If
                     End If
-                ElseIf e.ColumnIndex <> 4 AndAlso e.ColumnIndex <> 5 AndAlso e.ColumnIndex <> 7 Then
+                ElseIf e.ColumnIndex <> 4 AndAlso e.ColumnIndex <> 5 AndAlso e.ColumnIndex <> 6 AndAlso e.ColumnIndex <> 7 Then
                     If dgvPlatformList.Item("Elev", e.RowIndex).Value Is Nothing = False AndAlso dgvPlatformList.Item("Start_Ang", e.RowIndex).Value Is Nothing = False AndAlso
                                dgvPlatformList.Item("End_Ang", e.RowIndex).Value Is Nothing = False AndAlso dgvPlatformList.Item("PlatWidth", e.RowIndex).Value Is Nothing = False Then
                         ' This value was defaulted above, so it is never Nothing here.

@@ -185,7 +185,7 @@ Public Class frmStiffMenu
 
             ' IsDataChanged is only ever raised here, never lowered. A form closed with Cancel
             ' leaves it as it was.
-            If IsDataChanged = False And _ControlTracker.IsDirty Then
+            If IsDataChanged = False AndAlso _ControlTracker.IsDirty Then
                 IsDataChanged = True
             End If
             Me.Close()

@@ -149,8 +149,9 @@ Partial Public Class Mainmenu
             FEAC.Add(FEA)
 
             Dim TrimMode As New Meca_FEA.clsDynMode    'hard coded , this is the index of the strength gen case
-            ' DynModes(0) is the first mode of the analysis; an analysis with no modes throws here
-            ' and the handler only shows the message.
+            ' The modes are solved from the masses the analysis left on the riser; DynModes(0) is the
+            ' first of them (with no masses there is none, and the handler only shows the message).
+            FEA.Solve_Modes(Risers(0).Damp_Criteria.NumOfModes, Risers(0).Damp_Criteria.NF_Manual_Override, Risers(0).Damp_Criteria.NF_Manual_List)
             Dim WindMode As Meca_FEA.clsDynMode = FEA.DynModes(0)
 
         ' just need to pass normal loads, neglect secondary loads

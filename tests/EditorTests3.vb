@@ -1,0 +1,348 @@
+Imports System.Reflection
+Imports BribeLor
+Imports MecaLibrary
+Imports MecaLibrary.MecaUnits
+
+''' <summary>
+''' The load, damping, stiffening ring and ladder editors (jobs 18, 20, 27, 29): each is opened from
+''' its menu item of the main window on a small model, takes a change through its own forms, writes
+''' it into the model on OK and keeps it through a save and a reopen.
+''' </summary>
+Public Class EditorTests3
+
+    ''' <summary>What opened under a Click beyond its answers.</summary>
+    Private Shared ReadOnly Stray As New List(Of String)
+    ''' <summary>The dialogs answered during a Drive.</summary>
+    Private Shared ReadOnly Answered As New List(Of Form)
+    Private Shared ReadOnly GlobalStateType As Type = GetType(BribeLor.Mainmenu).Assembly.GetType("AppState.GlobalState")
+
+    Private Shared Sub SetGlobal(ByVal name As String, ByVal value As Object)
+        GlobalStateType.GetField(name, BindingFlags.Static Or BindingFlags.NonPublic Or BindingFlags.Public).SetValue(Nothing, value)
+    End Sub
+
+    ''' <summary>The program's own main window (My.Forms.Mainmenu), which the drawing code draws on.</summary>
+    Private Shared Function ProgramMainWindow() As Mainmenu
+        Dim myProject As Type = GetType(Mainmenu).Assembly.GetType("My.MyProject")
+        Dim forms As Object = myProject.GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(Nothing)
+        ' A window left by an earlier test is dropped (setting it to Nothing disposes it), so Load runs afresh.
+        FormDriver.Answer(Sub() forms.GetType.GetProperty("Mainmenu").SetValue(forms, Nothing))
+        Return CType(forms.GetType.GetProperty("Mainmenu").GetValue(forms), Mainmenu)
+    End Function
+
+    ''' <summary>The main window, shown, holding a 50 ft stack of 3 ft (36 in) diameter and 0.375 in shell.</summary>
+    Private Shared Function OpenMain(Optional ByVal units As String = "ENGLISH") As Mainmenu
+        ' At start in limited mode no project file is named.
+        SetGlobal("OutputPath", "")
+        Dim m As Mainmenu = ProgramMainWindow()
+        FormDriver.Answer(Sub()
+                              m.Show()
+                              Application.DoEvents()
+                          End Sub)
+        m.CurrentRiser.Diameters.Add(0, 3)
+        m.CurrentRiser.Diameters.Add(50, 3)
+        m.CurrentRiser.Thickness.Add(0, 0.375)
+        m.CurrentRiser.Thickness.Add(50, 0.375)
+        m.CurrentRiser.Stack_Ht = 50
+        m.Units = units
+        Return m
+    End Function
+
+    ''' <summary>Takes the main window down without its exit prompt.</summary>
+    Private Shared Sub CloseMain(ByVal m As Mainmenu)
+        FormDriver.Answer(Sub() m.Dispose())
+    End Sub
+
+    ''' <summary>A menu item or tool button of the main window by its field name (some are Friend).</summary>
+    Private Shared Function Menu(ByVal m As Mainmenu, ByVal name As String) As ToolStripItem
+        Return CType(GetType(Mainmenu).GetProperty(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(m), ToolStripItem)
+    End Function
+
+    ''' <summary>Writes the model to a temporary file and reads it back into a new collection.</summary>
+    Private Shared Function SaveAndReopen(ByVal m As Mainmenu) As Riser.clsRiser_Collection
+        Dim path As String = IO.Path.GetTempFileName()
+        Dim before As Object = GlobalStateType.GetField("OutputPath", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
+        Try
+            SetGlobal("OutputPath", path)
+            m.Risers.FileIO("WRITE")
+            Dim back As New Riser.clsRiser_Collection
+            back.FileIO("READ")
+            Return back
+        Finally
+            SetGlobal("OutputPath", before)
+            IO.File.Delete(path)
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Runs the action with the answers, and gives back what opened beyond them: the text of each
+    ''' message box or error dialog, or the form's type name (each is closed).
+    ''' </summary>
+    Private Shared Function Drive(ByVal act As Action, ByVal ParamArray answers() As Action(Of Form)) As List(Of String)
+        Dim extra As New List(Of String)
+        Dim all As List(Of Action(Of Form)) = answers.Select(Function(a) CType(Sub(f)
+                                                                                  Answered.Add(f)
+                                                                                  a(f)
+                                                                              End Sub, Action(Of Form))).ToList()
+        For k As Integer = 1 To 8
+            all.Add(Sub(f)
+                        extra.Add(Describe(f))
+                        f.Close()
+                    End Sub)
+        Next
+        Stray.Clear()
+        Answered.Clear()
+        FormDriver.Answer(act, all.ToArray())
+        extra.AddRange(Stray)
+        ' The dialogs are disposed here, as Mono's finalizer of an undisposed dialog fails.
+        For Each f As Form In Answered
+            f.Dispose()
+        Next
+        Return extra
+    End Function
+
+    ''' <summary>The text of a message box or of the program's error dialog, else the form's type name.</summary>
+    Private Shared Function Describe(ByVal f As Form) As String
+        If f.GetType.FullName.Contains("MessageBox") Then Return MsgText(f)
+        If TypeOf f Is IxmeTo.frmCustomMessage Then Return "ERROR " & String.Join(" | ", {"txtMessage", "txtErrorMsg"}.SelectMany(Function(n) f.Controls.Find(n, True)).Select(Function(c) c.Text))
+        Return f.GetType.Name
+    End Function
+
+    ''' <summary>An answer that notes a message box's text in the list and closes it with the given result.</summary>
+    Private Shared Function Note(ByVal list As List(Of String), Optional ByVal result As DialogResult = DialogResult.OK) As Action(Of Form)
+        Return Sub(f)
+                   list.Add(Describe(f))
+                   f.DialogResult = result
+               End Sub
+    End Function
+
+    ''' <summary>
+    ''' Clicks a button of a form that is itself being answered, handing each modal form that the click
+    ''' opens to the next of the answers (a form with no answer left is closed).
+    ''' </summary>
+    Private Shared Sub Click(ByVal f As Form, ByVal button As String, ByVal ParamArray answers() As Action(Of Form))
+        Within(Sub() FormDriver.Find(Of Button)(f, button).PerformClick(), answers)
+    End Sub
+
+    ''' <summary>Runs an action inside a form being answered, handing the modal forms it opens to the answers.</summary>
+    Private Shared Sub Within(ByVal act As Action, ByVal ParamArray answers() As Action(Of Form))
+        Dim queue As New Queue(Of Action(Of Form))(answers)
+        Dim before As New HashSet(Of Form)(Application.OpenForms.Cast(Of Form))
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               For Each o As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                   If o.Visible AndAlso o.Modal AndAlso Not before.Contains(o) Then
+                                       before.Add(o)
+                                       Answered.Add(o)
+                                       If queue.Count > 0 Then
+                                           queue.Dequeue()(o)
+                                       Else
+                                           Stray.Add(Describe(o))
+                                           o.Close()
+                                       End If
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+        Try
+            act()
+        Finally
+            t.Stop()
+            t.Dispose()
+        End Try
+    End Sub
+
+    Private Shared Function MsgText(ByVal f As Form) As String
+        Return CStr(f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
+    End Function
+
+    ''' <summary>A menu item of the main window by its field name, as a menu item.</summary>
+    Private Shared Function Item(ByVal m As Mainmenu, ByVal name As String) As ToolStripMenuItem
+        Return CType(Menu(m, name), ToolStripMenuItem)
+    End Function
+
+    ''' <summary>
+    ''' Job 18: on a model the analysis has weighed (fixed base, A36 shell), the load combination
+    ''' editor shows the design code's standard set; switched to manual with a stress factor of 1.33
+    ''' on the first row, OK keeps that set in the model and the file. D+O+P keeps its own factors
+    ''' (dead, operating, pressure), not those of the vortex combination built after it.
+    ''' </summary>
+    <Fact>
+    Public Sub LoadCombinationsEditTheModel()
+        Dim m As Mainmenu = OpenMain()
+        Try
+            Dim r = m.CurrentRiser
+            r.RisMatls.Add("A36", 50, 490, 70, 36000, 29000000.0, 20000, 0.0000065, 70, 36000, 29000000.0, 20000, 0.0000065, 58000, 58000)
+            r.RisSupports.Add("Base", 0, 1, 1, 1, 1, 1, 1, 0)
+            ' The riser's masses, as an analysis leaves them.
+            r.SequenceAll(True, True, True, False)
+            r.CalcWeightSummary(m.Risers.TOC, Nothing, "Empty Weight", True, m.Risers.CheckOut)
+            Dim shown As New List(Of String)
+            Dim extra = Drive(Sub() Menu(m, "mnuLoadCombo").PerformClick(),
+                              Sub(f)
+                                  Dim g = FormDriver.Find(Of DataGridView)(f, "dgCombos")
+                                  shown.AddRange(g.Rows.Cast(Of DataGridViewRow).Select(Function(w) CStr(w.Cells("Description").Value)))
+                                  FormDriver.Find(Of RadioButton)(f, "rdManual").Checked = True
+                                  g.Item("SF", 0).Value = "1.33"
+                                  Click(f, "btnOk")
+                              End Sub)
+            Assert.Empty(extra)
+            Assert.Equal({"D+W", "D+L+W", "D+V", "D+L+V", "D+O+P", "D+V"}, shown)
+            Dim back = SaveAndReopen(m).LoadCombos
+            Assert.False(back.Automatic)
+            Assert.Equal(6, back.Count)
+            Assert.Equal(1.33, back(0).SF, 3)
+            Assert.Equal("D+O+P", back(4).Desc_Long)
+            Assert.Equal(1.0, back(4).Load_Factors.Get_Factor("Dead"), 3)
+            Assert.Equal(1.0, back(4).Load_Factors.Get_Factor("Pressure"), 3)
+            Assert.Equal(0.0, back(4).Load_Factors.Get_Factor("Vortex"), 3)
+        Finally
+            CloseMain(m)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Job 20: strakes chosen without strake data are refused with the code's message, as is a strake
+    ''' of zero width; the standard strake of the 50 ft stack of 3 ft diameter (top 50 ft, bottom
+    ''' 2/3 x 50 = 33.333 ft, pitch 5 x 3 = 15 ft, width 0.1 x 36 = 3.6 in, 0.109 in thick, shape
+    ''' factor 1.4) is kept, with manual structural damping, in the model and the file.
+    ''' </summary>
+    <Fact>
+    Public Sub StrakesEditTheDampingCriteria()
+        Dim m As Mainmenu = OpenMain()
+        Try
+            Dim msgs As New List(Of String)
+            Dim extra = Drive(Sub() m.StrucDamp.PerformClick(),
+                              Sub(f)
+                                  FormDriver.Find(Of RadioButton)(f, "optStrake").Checked = True
+                                  Click(f, "btnOk", Note(msgs))
+                                  Click(f, "cmdDamping", Sub(s)
+                                                             Click(s, "btnOk", Note(msgs))
+                                                             Click(s, "Std")
+                                                             Click(s, "btnOk")
+                                                         End Sub)
+                                  Click(f, "btnOk")
+                              End Sub)
+            Assert.Empty(extra)
+            Assert.Equal({"Error, you have selected strakes but the strake information is incomplete.", "Error, the width of the strake can not be zero."}, msgs)
+            Assert.True(m.StrucDamp.Checked)
+            Dim d = SaveAndReopen(m)(0).Damp_Criteria
+            Assert.Equal("Strakes", d.Vortex_Device)
+            Assert.Equal("MANUAL", d.Criteria_Struc)
+            Dim s1 As IxmeTo.Module_Strake.clsStrake = d.Strakes(0)
+            Assert.Equal(50.0, s1.Top, 3)
+            Assert.Equal(33.333, s1.Bot, 3)
+            Assert.Equal(15.0, s1.Pitch, 3)
+            Assert.Equal(3.6, s1.Width, 3)
+            Assert.Equal(0.109, s1.Thick, 3)
+            Assert.Equal(1.4, s1.Shape, 3)
+        Finally
+            CloseMain(m)
+        End Try
+    End Sub
+
+    ''' <summary>Adds a ring through the stiffener menu, spaced by the auto spacing; gives the spacing shown.</summary>
+    Private Shared Function AddSpacedRing(ByVal m As Mainmenu) As String
+        Dim spacing As String = ""
+        Dim extra = Drive(Sub() Item(m, "mnuStiffRing").PerformClick(),
+                          Sub(f)
+                              Click(f, "btnAddRow", Sub(s)
+                                                        Click(s, "btnAutoRingSpacing", Sub(a)
+                                                                                           spacing = FormDriver.Find(Of TextBox)(a, "txtRingSpacing").Text
+                                                                                           Click(a, "btnOk")
+                                                                                       End Sub)
+                                                        Click(s, "btnOK")
+                                                    End Sub)
+                              Click(f, "btnOk")
+                              If f.Visible Then f.Close()
+                          End Sub)
+        Assert.Empty(extra)
+        Return spacing
+    End Function
+
+    ''' <summary>
+    ''' Job 27: a ring added in the stiffener menu and defined in its selection form takes the auto
+    ''' spacing of ASME STS-1 (5 D for D up to 3.5 ft: 5 x 3 = 15 ft) from the top of the 50 ft stack
+    ''' down, at 50, 35, 20 and 5 ft, and is kept in the model and the file.
+    ''' </summary>
+    <Fact>
+    Public Sub StiffeningRingsTakeTheAutoSpacing()
+        Dim m As Mainmenu = OpenMain()
+        Try
+            Assert.Equal("15.000", AddSpacedRing(m))
+            Assert.True(Item(m, "mnuStiffRing").Checked)
+            Dim back = SaveAndReopen(m)(0).StiffRings
+            Assert.Equal(1, back.Count)
+            Assert.Equal("L2X2X1/4", back(0).Size)
+            Assert.Equal("A-36", back(0).Material)
+            Assert.Equal({50.0, 35.0, 20.0, 5.0}, back(0).Elevations.Cast(Of Object).Select(Function(e) Math.Round(CDbl(e), 3)).ToArray())
+        Finally
+            CloseMain(m)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Job 27, the auto spacing under the CICIND standard: L = 0.56 D sqrt(D / t), with the diameter
+    ''' and the shell in one unit (D = 36 in, t = 0.375 in): 0.56 x 3 ft x sqrt(96) = 16.461 ft; the
+    ''' spacing as shown steps the rings down from the top: 50, 33.539, 17.078 and 0.617 ft. In a
+    ''' session with earlier changes (no change tracker on the form) OK still closes the menu.
+    ''' </summary>
+    <Fact>
+    Public Sub AutoRingSpacingUnderCICINDTakesDiameterOverThickness()
+        Dim m As Mainmenu = OpenMain()
+        Try
+            m.Risers.Codes.Standard = IxmeTo.Module_Codes.Code_Std_CICIND10
+            IxmeTo.Tracker_Module.IsDataChanged = True
+            Assert.Equal("16.461", AddSpacedRing(m))
+            Assert.Equal({50.0, 33.539, 17.078, 0.617}, m.CurrentRiser.StiffRings(0).Elevations.Cast(Of Object).Select(Function(e) Math.Round(CDbl(e), 3)).ToArray())
+        Finally
+            IxmeTo.Tracker_Module.IsDataChanged = False
+            CloseMain(m)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Job 29: the generator on the 50 ft stack of 3 ft diameter (top 50 - 12 = 38 ft, rest platforms
+    ''' every 30 ft) gives a caged ladder from 0 to 35 ft at 0 deg and one from 30 to 38 ft at
+    ''' round(3 x 360 / (pi x 3)) = 115 deg, a rest platform at 30 ft from round(1.25 x 360 / (pi x 3))
+    ''' = 48 to 48 + 115 = 163 deg and a full one at 38 ft, weighing (165 d + 1150)(c / 360) =
+    ''' 1645 x 115 / 360 = 525 lb and 1645 lb. Cancel leaves the model; a platform above the stack is
+    ''' refused with the code's message.
+    ''' </summary>
+    <Fact>
+    Public Sub LaddersAndPlatformsAreGenerated()
+        Dim m As Mainmenu = OpenMain()
+        Try
+            Dim msgs As New List(Of String)
+            Dim generate As Action(Of Form) = Sub(f) Click(f, "btnAutoGenerate", Sub(g) Click(g, "btnGenerate", Note(msgs, DialogResult.Yes)))
+            Dim extra = Drive(Sub() Item(m, "mnuLadAndPlat").PerformClick(),
+                              Sub(f)
+                                  generate(f)
+                                  Click(f, "btnCancel")
+                              End Sub)
+            Assert.Empty(extra)
+            Assert.Equal(0, m.CurrentRiser.Ladders.Count + m.CurrentRiser.Platforms.Count)
+
+            msgs.Clear()
+            extra = Drive(Sub() Item(m, "mnuLadAndPlat").PerformClick(),
+                          Sub(f)
+                              generate(f)
+                              Dim p = FormDriver.Find(Of DataGridView)(f, "dgvPlatformList")
+                              p.Item("Elev", 1).Value = "60"
+                              Click(f, "btnOk", Note(msgs))
+                              p.Item("Elev", 1).Value = "38"
+                              Click(f, "btnOk")
+                          End Sub)
+            Assert.Empty(extra)
+            Assert.Equal(2, msgs.Count)
+            Assert.Equal("Error, Elevation 60 ft > 50.000 ft, which is not allowed.  Please revise Elevation.", msgs(1))
+            Assert.True(Item(m, "mnuLadAndPlat").Checked)
+            Dim r = SaveAndReopen(m)(0)
+            Assert.Equal({"0/35/0/Caged Ladder Only", "30/38/115/Caged Ladder Only"},
+                         r.Ladders.Cast(Of IxmeTo.Ladder.clsLadder).Select(Function(l) l.Bot & "/" & l.Top & "/" & l.Orientation & "/" & l.Type).ToArray())
+            Assert.Equal({"30/48/163/525", "38/0/360/1645"},
+                         r.Platforms.Cast(Of IxmeTo.Platform_Module.clsPlatform).Select(Function(p) p.Elev & "/" & p.Start_Ang & "/" & p.End_Ang & "/" & p.Weight).ToArray())
+        Finally
+            CloseMain(m)
+        End Try
+    End Sub
+End Class
