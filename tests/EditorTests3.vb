@@ -173,9 +173,6 @@ Public Class EditorTests3
             Dim r = m.CurrentRiser
             r.RisMatls.Add("A36", 50, 490, 70, 36000, 29000000.0, 20000, 0.0000065, 70, 36000, 29000000.0, 20000, 0.0000065, 58000, 58000)
             r.RisSupports.Add("Base", 0, 1, 1, 1, 1, 1, 1, 0)
-            ' The riser's masses, as an analysis leaves them.
-            r.SequenceAll(True, True, True, False)
-            r.CalcWeightSummary(m.Risers.TOC, Nothing, "Empty Weight", True, m.Risers.CheckOut)
             Dim shown As New List(Of String)
             Dim extra = Drive(Sub() Menu(m, "mnuLoadCombo").PerformClick(),
                               Sub(f)

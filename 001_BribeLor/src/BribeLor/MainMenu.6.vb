@@ -136,10 +136,11 @@ Partial Public Class Mainmenu
         'Perform the applied loads with ice/wind at 0 degrees reference upwind
             Dim Confg As New Meca_FEA.clsConfig()
             Confg.SetAll(True, True, 0, 90, "Reference Upwind")
-            ' Every riser is sequenced before FEA_Setup builds the model that the primary loads
-            ' are taken from.
+            ' Every riser is sequenced, and its masses worked out, before FEA_Setup builds the model
+            ' that the primary loads and the modes are taken from.
             For Each R As Riser.clsRiser In Risers
                 R.SequenceAll(True, True, True, False)
+                R.CalcWeightSummary(New clsTOC_Collection, Nothing, "", False, New clsCheckOutput_Collection)
             Next
             Dim FEA As Meca_RisFEA.clsRisFEA = Risers.FEA_Setup(Confg, False, False, 1, 1, Nothing)
         'I want to run the steady state case to perform the frequencies and average temps, I still need to pass hte average response temps
@@ -149,8 +150,7 @@ Partial Public Class Mainmenu
             FEAC.Add(FEA)
 
             Dim TrimMode As New Meca_FEA.clsDynMode    'hard coded , this is the index of the strength gen case
-            ' The modes are solved from the masses the analysis left on the riser; DynModes(0) is the
-            ' first of them (with no masses there is none, and the handler only shows the message).
+            ' The modes are solved from the riser's masses; DynModes(0) is the first of them.
             FEA.Solve_Modes(Risers(0).Damp_Criteria.NumOfModes, Risers(0).Damp_Criteria.NF_Manual_Override, Risers(0).Damp_Criteria.NF_Manual_List)
             Dim WindMode As Meca_FEA.clsDynMode = FEA.DynModes(0)
 
