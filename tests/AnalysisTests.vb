@@ -9,41 +9,6 @@ Imports System.Threading
 ''' </summary>
 Public Class AnalysisTests
 
-    ''' <summary>The main window in limited mode with a new (blank) model.</summary>
-    Private Shared Function NewMainmenu() As BribeLor.Mainmenu
-        GS("IsLicensed") = True
-        Dim mm As BribeLor.Mainmenu = Nothing
-        FormDriver.Answer(Sub()
-                              mm = New BribeLor.Mainmenu
-                              mm.Show()
-                              Pump(Function() Not mm.IsLoading, 10000)
-                          End Sub,
-                          Repeat(Sub(f)
-                                     If f.Name <> "frmLimitedDemo" Then f.Close() : Return
-                                     FormDriver.Find(Of RadioButton)(f, "rdNew").Checked = True
-                                     FormDriver.Find(Of Button)(f, "btnOk").PerformClick()
-                                 End Sub))
-        Return mm
-    End Function
-
-    ''' <summary>
-    ''' A uniform stack of demo height (260 ft), OD 10 ft, wall 1/2 in, A-36 steel (E 29000 ksi cold,
-    ''' 490 lb/ft³), fixed at its base.
-    ''' </summary>
-    Private Shared Sub BuildStack(mm As BribeLor.Mainmenu, od As Double)
-        Dim ht As Double = BribeLor.SecuritySoftware.Demo_Stack_Ht(mm.Units)
-        With mm.CurrentRiser
-            .Diameters.Clear()
-            .Diameters.Add(ht, od)
-            .Diameters.Add(0, od)
-            .Thickness.Clear()
-            .Thickness.Add(ht, 0.5)
-            .RisMatls.Clear()
-            .RisMatls.Add("A-36", ht, 490, 650, 28800, 26100000.0, 16000, 0.0000077, 70, 36000, 29000000.0, 21600, 0.0000064, 58000, 58000)
-            .Stack_Ht = ht
-        End With
-    End Sub
-
     ''' <summary>
     ''' One set of three guys at the given elevation, anchored 150 ft out at grade at 0, 120 and 240
     ''' degrees: 1 in IWRC rope, 0.4 in² metallic area, 20000 ksi, 10 kips pretension, 100 kips
@@ -95,14 +60,6 @@ Public Class AnalysisTests
         Return seen
     End Function
 
-    ''' <summary>The report as plain text.</summary>
-    Private Shared Function ReportText(o As MecaLibrary.MecaOutput.clsOutput_Collection) As String
-        Using rtb As New RichTextBox
-            o.RTBAdd("", New MecaLibrary.MecaOutput.clsTOC_Collection, rtb, 0, False, 10, 64)
-            Return rtb.Text
-        End Using
-    End Function
-
     ''' <summary>The frequency of mode 1 of the given configuration in the Natural Frequencies table.</summary>
     Private Shared Function Mode1Frequency(report As String, config As String) As Double
         Dim m = System.Text.RegularExpressions.Regex.Match(report, "^\s*" & config & "\s+1\s+([0-9.]+)", System.Text.RegularExpressions.RegexOptions.Multiline)
@@ -116,47 +73,6 @@ Public Class AnalysisTests
             titles.Add(n.Text.Trim)
         Next
         Return titles
-    End Function
-
-    Private Shared Function Repeat(answer As Action(Of Form)) As Action(Of Form)()
-        Return Enumerable.Repeat(answer, 20).ToArray()
-    End Function
-
-    Private Shared Function DialogText(f As Form) As String
-        Dim mf = f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
-        If mf IsNot Nothing Then Return CStr(mf.GetValue(f))
-        Return f.Text
-    End Function
-
-    ''' <summary>A Friend menu item of a form, by its name.</summary>
-    Private Shared Function Item(f As Object, name As String) As ToolStripItem
-        Return CType(Member(f, name), ToolStripItem)
-    End Function
-
-    ''' <summary>A Friend control or component of a form, by its field name (designer names are hidden).</summary>
-    Private Shared Function Member(f As Object, name As String) As Object
-        Return f.GetType().GetProperty(name, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic).GetValue(f)
-    End Function
-
-    ''' <summary>A field of the program's Friend module AppState.GlobalState.</summary>
-    Private Shared Property GS(name As String) As Object
-        Get
-            Return GetType(BribeLor.Mainmenu).Assembly.GetType("AppState.GlobalState").GetField(name, BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic).GetValue(Nothing)
-        End Get
-        Set(value As Object)
-            GetType(BribeLor.Mainmenu).Assembly.GetType("AppState.GlobalState").GetField(name, BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic).SetValue(Nothing, value)
-        End Set
-    End Property
-
-    ''' <summary>Runs the message loop until the condition holds or the time is up.</summary>
-    Private Shared Function Pump(cond As Func(Of Boolean), ms As Integer) As Boolean
-        Dim sw = Stopwatch.StartNew()
-        While sw.ElapsedMilliseconds < ms
-            Application.DoEvents()
-            If cond() Then Return True
-            Thread.Sleep(20)
-        End While
-        Return cond()
     End Function
 
     ''' <summary>
@@ -326,7 +242,7 @@ Public Class AnalysisTests
             BuildStack(mm, 10)
             Dim cells As New List(Of String)
             Dim seen As New List(Of String)
-            FormDriver.Answer(Sub() Item(mm, "mnuShellProps").PerformClick(),
+            FormDriver.Answer(Sub() Menu(mm, "mnuShellProps").PerformClick(),
                               Repeat(Sub(f)
                                          seen.Add(f.GetType.Name & ":" & DialogText(f))
                                          If TypeOf f Is BribeLor.frmShellProp Then

@@ -9,46 +9,12 @@ Imports System.Threading
 ''' </summary>
 Public Class DesignCodeTests
 
-    ''' <summary>The main window in limited mode with a new (blank) model.</summary>
-    Private Shared Function NewMainmenu() As BribeLor.Mainmenu
-        GS("IsLicensed") = True
-        Dim mm As BribeLor.Mainmenu = Nothing
-        FormDriver.Answer(Sub()
-                              mm = New BribeLor.Mainmenu
-                              mm.Show()
-                              Pump(Function() Not mm.IsLoading, 10000)
-                          End Sub,
-                          Repeat(Sub(f)
-                                     If f.Name <> "frmLimitedDemo" Then f.Close() : Return
-                                     FormDriver.Find(Of RadioButton)(f, "rdNew").Checked = True
-                                     FormDriver.Find(Of Button)(f, "btnOk").PerformClick()
-                                 End Sub))
-        Return mm
-    End Function
-
-    ''' <summary>
-    ''' A uniform stack of demo height (260 ft), OD 10 ft, wall 1/2 in, A-36 steel, fixed at its base.
-    ''' </summary>
-    Private Shared Sub BuildStack(mm As BribeLor.Mainmenu)
-        Dim ht As Double = BribeLor.SecuritySoftware.Demo_Stack_Ht(mm.Units)
-        With mm.CurrentRiser
-            .Diameters.Clear()
-            .Diameters.Add(ht, 10)
-            .Diameters.Add(0, 10)
-            .Thickness.Clear()
-            .Thickness.Add(ht, 0.5)
-            .RisMatls.Clear()
-            .RisMatls.Add("A-36", ht, 490, 650, 28800, 26100000.0, 16000, 0.0000077, 70, 36000, 29000000.0, 21600, 0.0000064, 58000, 58000)
-            .Stack_Ht = ht
-        End With
-    End Sub
-
     ''' <summary>
     ''' The Basis menu item: in the design-code editor, Customized frees the code lists; each code is
     ''' chosen in its family's list (cbStress, cbWind, ...) and OK keeps them.
     ''' </summary>
     Private Shared Sub ChooseCodes(mm As BribeLor.Mainmenu, codes As IDictionary(Of String, String))
-        FormDriver.Answer(Sub() Item(mm, "Basis").PerformClick(),
+        FormDriver.Answer(Sub() Menu(mm, "Basis").PerformClick(),
                           Repeat(Sub(f)
                                      If TypeOf f Is IxmeTo.frmDesignCodes Then
                                          FormDriver.Find(Of CheckBox)(f, "chkbxCustomized").Checked = True
@@ -102,42 +68,6 @@ Public Class DesignCodeTests
     Private Shared Function PageText(path As String) As String
         Dim text = System.Text.RegularExpressions.Regex.Replace(IO.File.ReadAllText(path), "<[^>]*>", " ")
         Return System.Text.RegularExpressions.Regex.Replace(Net.WebUtility.HtmlDecode(text), "\s+", " ")
-    End Function
-
-    Private Shared Function Repeat(answer As Action(Of Form)) As Action(Of Form)()
-        Return Enumerable.Repeat(answer, 20).ToArray()
-    End Function
-
-    Private Shared Function DialogText(f As Form) As String
-        Dim mf = f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
-        If mf IsNot Nothing Then Return CStr(mf.GetValue(f))
-        Return f.Text
-    End Function
-
-    ''' <summary>A Friend menu item of a form, by its name.</summary>
-    Private Shared Function Item(f As Object, name As String) As ToolStripItem
-        Return CType(f.GetType().GetProperty(name, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic).GetValue(f), ToolStripItem)
-    End Function
-
-    ''' <summary>A field of the program's Friend module AppState.GlobalState.</summary>
-    Private Shared Property GS(name As String) As Object
-        Get
-            Return GetType(BribeLor.Mainmenu).Assembly.GetType("AppState.GlobalState").GetField(name, BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic).GetValue(Nothing)
-        End Get
-        Set(value As Object)
-            GetType(BribeLor.Mainmenu).Assembly.GetType("AppState.GlobalState").GetField(name, BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic).SetValue(Nothing, value)
-        End Set
-    End Property
-
-    ''' <summary>Runs the message loop until the condition holds or the time is up.</summary>
-    Private Shared Function Pump(cond As Func(Of Boolean), ms As Integer) As Boolean
-        Dim sw = Stopwatch.StartNew()
-        While sw.ElapsedMilliseconds < ms
-            Application.DoEvents()
-            If cond() Then Return True
-            Thread.Sleep(20)
-        End While
-        Return cond()
     End Function
 
     ''' <summary>The codes a family's list offers, from its data file beside the program.</summary>

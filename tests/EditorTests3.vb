@@ -10,151 +10,6 @@ Imports MecaLibrary.MecaUnits
 ''' </summary>
 Public Class EditorTests3
 
-    ''' <summary>What opened under a Click beyond its answers.</summary>
-    Private Shared ReadOnly Stray As New List(Of String)
-    ''' <summary>The dialogs answered during a Drive.</summary>
-    Private Shared ReadOnly Answered As New List(Of Form)
-    Private Shared ReadOnly GlobalStateType As Type = GetType(BribeLor.Mainmenu).Assembly.GetType("AppState.GlobalState")
-
-    Private Shared Sub SetGlobal(ByVal name As String, ByVal value As Object)
-        GlobalStateType.GetField(name, BindingFlags.Static Or BindingFlags.NonPublic Or BindingFlags.Public).SetValue(Nothing, value)
-    End Sub
-
-    ''' <summary>The program's own main window (My.Forms.Mainmenu), which the drawing code draws on.</summary>
-    Private Shared Function ProgramMainWindow() As Mainmenu
-        Dim myProject As Type = GetType(Mainmenu).Assembly.GetType("My.MyProject")
-        Dim forms As Object = myProject.GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(Nothing)
-        ' A window left by an earlier test is dropped (setting it to Nothing disposes it), so Load runs afresh.
-        FormDriver.Answer(Sub() forms.GetType.GetProperty("Mainmenu").SetValue(forms, Nothing))
-        Return CType(forms.GetType.GetProperty("Mainmenu").GetValue(forms), Mainmenu)
-    End Function
-
-    ''' <summary>The main window, shown, holding a 50 ft stack of 3 ft (36 in) diameter and 0.375 in shell.</summary>
-    Private Shared Function OpenMain(Optional ByVal units As String = "ENGLISH") As Mainmenu
-        ' At start in limited mode no project file is named.
-        SetGlobal("OutputPath", "")
-        Dim m As Mainmenu = ProgramMainWindow()
-        FormDriver.Answer(Sub()
-                              m.Show()
-                              Application.DoEvents()
-                          End Sub)
-        m.CurrentRiser.Diameters.Add(0, 3)
-        m.CurrentRiser.Diameters.Add(50, 3)
-        m.CurrentRiser.Thickness.Add(0, 0.375)
-        m.CurrentRiser.Thickness.Add(50, 0.375)
-        m.CurrentRiser.Stack_Ht = 50
-        m.Units = units
-        Return m
-    End Function
-
-    ''' <summary>Takes the main window down without its exit prompt.</summary>
-    Private Shared Sub CloseMain(ByVal m As Mainmenu)
-        FormDriver.Answer(Sub() m.Dispose())
-    End Sub
-
-    ''' <summary>A menu item or tool button of the main window by its field name (some are Friend).</summary>
-    Private Shared Function Menu(ByVal m As Mainmenu, ByVal name As String) As ToolStripItem
-        Return CType(GetType(Mainmenu).GetProperty(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(m), ToolStripItem)
-    End Function
-
-    ''' <summary>Writes the model to a temporary file and reads it back into a new collection.</summary>
-    Private Shared Function SaveAndReopen(ByVal m As Mainmenu) As Riser.clsRiser_Collection
-        Dim path As String = IO.Path.GetTempFileName()
-        Dim before As Object = GlobalStateType.GetField("OutputPath", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
-        Try
-            SetGlobal("OutputPath", path)
-            m.Risers.FileIO("WRITE")
-            Dim back As New Riser.clsRiser_Collection
-            back.FileIO("READ")
-            Return back
-        Finally
-            SetGlobal("OutputPath", before)
-            IO.File.Delete(path)
-        End Try
-    End Function
-
-    ''' <summary>
-    ''' Runs the action with the answers, and gives back what opened beyond them: the text of each
-    ''' message box or error dialog, or the form's type name (each is closed).
-    ''' </summary>
-    Private Shared Function Drive(ByVal act As Action, ByVal ParamArray answers() As Action(Of Form)) As List(Of String)
-        Dim extra As New List(Of String)
-        Dim all As List(Of Action(Of Form)) = answers.Select(Function(a) CType(Sub(f)
-                                                                                  Answered.Add(f)
-                                                                                  a(f)
-                                                                              End Sub, Action(Of Form))).ToList()
-        For k As Integer = 1 To 8
-            all.Add(Sub(f)
-                        extra.Add(Describe(f))
-                        f.Close()
-                    End Sub)
-        Next
-        Stray.Clear()
-        Answered.Clear()
-        FormDriver.Answer(act, all.ToArray())
-        extra.AddRange(Stray)
-        ' The dialogs are disposed here, as Mono's finalizer of an undisposed dialog fails.
-        For Each f As Form In Answered
-            f.Dispose()
-        Next
-        Return extra
-    End Function
-
-    ''' <summary>The text of a message box or of the program's error dialog, else the form's type name.</summary>
-    Private Shared Function Describe(ByVal f As Form) As String
-        If f.GetType.FullName.Contains("MessageBox") Then Return MsgText(f)
-        If TypeOf f Is IxmeTo.frmCustomMessage Then Return "ERROR " & String.Join(" | ", {"txtMessage", "txtErrorMsg"}.SelectMany(Function(n) f.Controls.Find(n, True)).Select(Function(c) c.Text))
-        Return f.GetType.Name
-    End Function
-
-    ''' <summary>An answer that notes a message box's text in the list and closes it with the given result.</summary>
-    Private Shared Function Note(ByVal list As List(Of String), Optional ByVal result As DialogResult = DialogResult.OK) As Action(Of Form)
-        Return Sub(f)
-                   list.Add(Describe(f))
-                   f.DialogResult = result
-               End Sub
-    End Function
-
-    ''' <summary>
-    ''' Clicks a button of a form that is itself being answered, handing each modal form that the click
-    ''' opens to the next of the answers (a form with no answer left is closed).
-    ''' </summary>
-    Private Shared Sub Click(ByVal f As Form, ByVal button As String, ByVal ParamArray answers() As Action(Of Form))
-        Within(Sub() FormDriver.Find(Of Button)(f, button).PerformClick(), answers)
-    End Sub
-
-    ''' <summary>Runs an action inside a form being answered, handing the modal forms it opens to the answers.</summary>
-    Private Shared Sub Within(ByVal act As Action, ByVal ParamArray answers() As Action(Of Form))
-        Dim queue As New Queue(Of Action(Of Form))(answers)
-        Dim before As New HashSet(Of Form)(Application.OpenForms.Cast(Of Form))
-        Dim t As New Timer With {.Interval = 100}
-        AddHandler t.Tick, Sub()
-                               For Each o As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                   If o.Visible AndAlso o.Modal AndAlso Not before.Contains(o) Then
-                                       before.Add(o)
-                                       Answered.Add(o)
-                                       If queue.Count > 0 Then
-                                           queue.Dequeue()(o)
-                                       Else
-                                           Stray.Add(Describe(o))
-                                           o.Close()
-                                       End If
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
-        Try
-            act()
-        Finally
-            t.Stop()
-            t.Dispose()
-        End Try
-    End Sub
-
-    Private Shared Function MsgText(ByVal f As Form) As String
-        Return CStr(f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
-    End Function
-
     ''' <summary>A menu item of the main window by its field name, as a menu item.</summary>
     Private Shared Function Item(ByVal m As Mainmenu, ByVal name As String) As ToolStripMenuItem
         Return CType(Menu(m, name), ToolStripMenuItem)
@@ -184,7 +39,7 @@ Public Class EditorTests3
                               End Sub)
             Assert.Empty(extra)
             Assert.Equal({"D+W", "D+L+W", "D+V", "D+L+V", "D+O+P", "D+V"}, shown)
-            Dim back = SaveAndReopen(m).LoadCombos
+            Dim back = SaveAndReopenAll(m).LoadCombos
             Assert.False(back.Automatic)
             Assert.Equal(6, back.Count)
             Assert.Equal(1.33, back(0).SF, 3)
@@ -222,7 +77,7 @@ Public Class EditorTests3
             Assert.Empty(extra)
             Assert.Equal({"Error, you have selected strakes but the strake information is incomplete.", "Error, the width of the strake can not be zero."}, msgs)
             Assert.True(m.StrucDamp.Checked)
-            Dim d = SaveAndReopen(m)(0).Damp_Criteria
+            Dim d = SaveAndReopen(m).Damp_Criteria
             Assert.Equal("Strakes", d.Vortex_Device)
             Assert.Equal("MANUAL", d.Criteria_Struc)
             Dim s1 As IxmeTo.Module_Strake.clsStrake = d.Strakes(0)
@@ -267,7 +122,7 @@ Public Class EditorTests3
         Try
             Assert.Equal("15.000", AddSpacedRing(m))
             Assert.True(Item(m, "mnuStiffRing").Checked)
-            Dim back = SaveAndReopen(m)(0).StiffRings
+            Dim back = SaveAndReopen(m).StiffRings
             Assert.Equal(1, back.Count)
             Assert.Equal("L2X2X1/4", back(0).Size)
             Assert.Equal("A-36", back(0).Material)
@@ -333,7 +188,7 @@ Public Class EditorTests3
             Assert.Equal(2, msgs.Count)
             Assert.Equal("Error, Elevation 60 ft > 50.000 ft, which is not allowed.  Please revise Elevation.", msgs(1))
             Assert.True(Item(m, "mnuLadAndPlat").Checked)
-            Dim r = SaveAndReopen(m)(0)
+            Dim r = SaveAndReopen(m)
             Assert.Equal({"0/35/0/Caged Ladder Only", "30/38/115/Caged Ladder Only"},
                          r.Ladders.Cast(Of IxmeTo.Ladder.clsLadder).Select(Function(l) l.Bot & "/" & l.Top & "/" & l.Orientation & "/" & l.Type).ToArray())
             Assert.Equal({"30/48/163/525", "38/0/360/1645"},

@@ -9,154 +9,11 @@ Imports MecaLibrary.MecaUnits
 ''' </summary>
 Public Class GuyEditorTests
 
-    ''' <summary>What opened under a Click beyond its answers.</summary>
-    Private Shared ReadOnly Stray As New List(Of String)
-    ''' <summary>The dialogs answered during a Drive.</summary>
-    Private Shared ReadOnly Answered As New List(Of Form)
-    Private Shared ReadOnly GlobalStateType As Type = GetType(BribeLor.Mainmenu).Assembly.GetType("AppState.GlobalState")
-
-    Private Shared Sub SetGlobal(ByVal name As String, ByVal value As Object)
-        GlobalStateType.GetField(name, BindingFlags.Static Or BindingFlags.NonPublic Or BindingFlags.Public).SetValue(Nothing, value)
-    End Sub
-
-    ''' <summary>The program's own main window (My.Forms.Mainmenu), which the drawing code draws on.</summary>
-    Private Shared Function ProgramMainWindow() As Mainmenu
-        Dim myProject As Type = GetType(Mainmenu).Assembly.GetType("My.MyProject")
-        Dim forms As Object = myProject.GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(Nothing)
-        ' A window left by an earlier test is dropped (setting it to Nothing disposes it), so Load runs afresh.
-        FormDriver.Answer(Sub() forms.GetType.GetProperty("Mainmenu").SetValue(forms, Nothing))
-        Return CType(forms.GetType.GetProperty("Mainmenu").GetValue(forms), Mainmenu)
+    ''' <summary>EditorDriver.OpenMain's main window, with the program in its limited mode (as it runs here).</summary>
+    Private Shared Function OpenMain() As Mainmenu
+        GS("IsLicensed") = True
+        Return EditorDriver.OpenMain()
     End Function
-
-    ''' <summary>The main window, shown, holding a 50 ft stack of 3 ft (36 in) diameter and 0.375 in shell.</summary>
-    Private Shared Function OpenMain(Optional ByVal units As String = "ENGLISH") As Mainmenu
-        ' At start in limited mode no project file is named; the program runs in its limited mode here.
-        SetGlobal("OutputPath", "")
-        SetGlobal("IsLicensed", True)
-        Dim m As Mainmenu = ProgramMainWindow()
-        FormDriver.Answer(Sub()
-                              m.Show()
-                              Application.DoEvents()
-                          End Sub)
-        m.CurrentRiser.Diameters.Add(0, 3)
-        m.CurrentRiser.Diameters.Add(50, 3)
-        m.CurrentRiser.Thickness.Add(0, 0.375)
-        m.CurrentRiser.Thickness.Add(50, 0.375)
-        m.CurrentRiser.Stack_Ht = 50
-        m.Units = units
-        Return m
-    End Function
-
-    ''' <summary>Takes the main window down without its exit prompt.</summary>
-    Private Shared Sub CloseMain(ByVal m As Mainmenu)
-        FormDriver.Answer(Sub() m.Dispose())
-    End Sub
-
-    ''' <summary>Writes the model to a temporary file and reads it back into a new collection.</summary>
-    Private Shared Function SaveAndReopen(ByVal m As Mainmenu) As Riser.clsRiser
-        Dim path As String = IO.Path.GetTempFileName()
-        Dim before As Object = GlobalStateType.GetField("OutputPath", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
-        Try
-            SetGlobal("OutputPath", path)
-            m.Risers.FileIO("WRITE")
-            Dim back As New Riser.clsRiser_Collection
-            back.FileIO("READ")
-            Return back(0)
-        Finally
-            SetGlobal("OutputPath", before)
-            IO.File.Delete(path)
-        End Try
-    End Function
-
-    ''' <summary>
-    ''' Runs the action with the answers, and gives back what opened beyond them: the text of each
-    ''' message box or error dialog, or the form's type name (each is closed).
-    ''' </summary>
-    Private Shared Function Drive(ByVal act As Action, ByVal ParamArray answers() As Action(Of Form)) As List(Of String)
-        Dim extra As New List(Of String)
-        Dim all As List(Of Action(Of Form)) = answers.Select(Function(a) CType(Sub(f)
-                                                                                  Answered.Add(f)
-                                                                                  a(f)
-                                                                              End Sub, Action(Of Form))).ToList()
-        For k As Integer = 1 To 8
-            all.Add(Sub(f)
-                        extra.Add(Describe(f))
-                        f.Close()
-                    End Sub)
-        Next
-        Stray.Clear()
-        Answered.Clear()
-        FormDriver.Answer(act, all.ToArray())
-        extra.AddRange(Stray)
-        ' The dialogs are disposed here, as Mono's finalizer of an undisposed dialog fails.
-        For Each f As Form In Answered
-            f.Dispose()
-        Next
-        Return extra
-    End Function
-
-    ''' <summary>The text of a message box or of the program's error dialog, else the form's type name.</summary>
-    Private Shared Function Describe(ByVal f As Form) As String
-        If f.GetType.FullName.Contains("MessageBox") Then Return MsgText(f)
-        If TypeOf f Is IxmeTo.frmCustomMessage Then Return "ERROR " & String.Join(" | ", {"txtMessage", "txtErrorMsg"}.SelectMany(Function(n) f.Controls.Find(n, True)).Select(Function(c) c.Text))
-        Return f.GetType.Name
-    End Function
-
-    ''' <summary>An answer that notes a message box's text in the list and closes it with the given result.</summary>
-    Private Shared Function Note(ByVal list As List(Of String), Optional ByVal result As DialogResult = DialogResult.OK) As Action(Of Form)
-        Return Sub(f)
-                   list.Add(Describe(f))
-                   f.DialogResult = result
-               End Sub
-    End Function
-
-    ''' <summary>Number of drawn entities on the viewport layer of the given index.</summary>
-    Private Shared Function OnLayer(ByVal m As Mainmenu, ByVal layer As Integer) As Integer
-        Dim vp = CType(GetType(Mainmenu).GetProperty("MainViewport", BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(m), devDept.Eyeshot.ViewportLayout)
-        Dim name As String = vp.Layers(layer).Name
-        Return vp.Entities.Cast(Of devDept.Eyeshot.Entities.Entity).Count(Function(e) e.LayerName = name)
-    End Function
-
-    ''' <summary>
-    ''' Clicks a button of a form that is itself being answered, handing each modal form that the click
-    ''' opens to the next of the answers (a form with no answer left is closed).
-    ''' </summary>
-    Private Shared Sub Click(ByVal f As Form, ByVal button As String, ByVal ParamArray answers() As Action(Of Form))
-        Within(Sub() FormDriver.Find(Of Button)(f, button).PerformClick(), answers)
-    End Sub
-
-    ''' <summary>Runs an action inside a form being answered, handing the modal forms it opens to the answers.</summary>
-    Private Shared Sub Within(ByVal act As Action, ByVal ParamArray answers() As Action(Of Form))
-        Dim queue As New Queue(Of Action(Of Form))(answers)
-        Dim before As New HashSet(Of Form)(Application.OpenForms.Cast(Of Form))
-        Dim t As New Timer With {.Interval = 100}
-        AddHandler t.Tick, Sub()
-                               For Each o As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                   If o.Visible AndAlso o.Modal AndAlso Not before.Contains(o) Then
-                                       before.Add(o)
-                                       Answered.Add(o)
-                                       If queue.Count > 0 Then
-                                           queue.Dequeue()(o)
-                                       Else
-                                           Stray.Add(Describe(o))
-                                           o.Close()
-                                       End If
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
-        Try
-            act()
-        Finally
-            t.Stop()
-            t.Dispose()
-        End Try
-    End Sub
-
-    Private Shared Function MsgText(ByVal f As Form) As String
-        Return CStr(f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
-    End Function
-
 
     ''' <summary>Cell text of the guy grid or of the deadman grid.</summary>
     Private Shared Function Txt(ByVal f As Form, ByVal grid As String, ByVal col As Object, ByVal row As Integer) As String
@@ -254,17 +111,6 @@ Public Class GuyEditorTests
         End Try
     End Sub
 
-    ''' <summary>Runs the message loop until the condition holds or the time is up.</summary>
-    Private Shared Function Pump(ByVal cond As Func(Of Boolean), ByVal ms As Integer) As Boolean
-        Dim sw = Stopwatch.StartNew()
-        While sw.ElapsedMilliseconds < ms
-            Application.DoEvents()
-            If cond() Then Return True
-            Threading.Thread.Sleep(20)
-        End While
-        Return cond()
-    End Function
-
     ''' <summary>
     ''' F2 on the main window: the settings dialog (OK), the progress form's worker and the report
     ''' window, whose table of contents is returned; the other dialogs are closed.
@@ -276,7 +122,7 @@ Public Class GuyEditorTests
         Dim done As Boolean = False
         FormDriver.Answer(Sub()
                               m.PerformAnal.PerformClick()
-                              Pump(Function() done OrElse Not CType(GlobalStateType.GetField("ProgressForm", BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic).GetValue(Nothing), Form).Visible, 60000)
+                              Pump(Function() done OrElse Not CType(GS("ProgressForm"), Form).Visible, 60000)
                           End Sub,
                           Enumerable.Repeat(Of Action(Of Form))(
                               Sub(f)
@@ -291,14 +137,6 @@ Public Class GuyEditorTests
                                   End If
                               End Sub, 20).ToArray())
         Return toc
-    End Function
-
-    ''' <summary>The report as plain text.</summary>
-    Private Shared Function ReportText(ByVal o As MecaOutput.clsOutput_Collection) As String
-        Using rtb As New RichTextBox
-            o.RTBAdd("", New MecaOutput.clsTOC_Collection, rtb, 0, False, 10, 64)
-            Return rtb.Text
-        End Using
     End Function
 
     ''' <summary>

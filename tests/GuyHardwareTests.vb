@@ -10,21 +10,8 @@ Imports MecaLibrary.Module_Guys
 ''' </summary>
 Public Class GuyHardwareTests
 
-    Private Shared ReadOnly GlobalStateType As Type = GetType(Mainmenu).Assembly.GetType("AppState.GlobalState")
     ''' <summary>What opened under a Within beyond its answers.</summary>
     Private Shared ReadOnly Stray As New List(Of String)
-
-    Private Shared Sub SetGlobal(ByVal name As String, ByVal value As Object)
-        GlobalStateType.GetField(name, BindingFlags.Static Or BindingFlags.NonPublic Or BindingFlags.Public).SetValue(Nothing, value)
-    End Sub
-
-    ''' <summary>The program's own main window (My.Forms.Mainmenu), dropped first if an earlier test left one.</summary>
-    Private Shared Function ProgramMainWindow() As Mainmenu
-        Dim myProject As Type = GetType(Mainmenu).Assembly.GetType("My.MyProject")
-        Dim forms As Object = myProject.GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(Nothing)
-        FormDriver.Answer(Sub() forms.GetType.GetProperty("Mainmenu").SetValue(forms, Nothing))
-        Return CType(forms.GetType.GetProperty("Mainmenu").GetValue(forms), Mainmenu)
-    End Function
 
     ''' <summary>
     ''' The main window, shown, holding a 100 ft stack of 3 ft diameter with two guy sets of three
@@ -34,18 +21,7 @@ Public Class GuyHardwareTests
     ''' stack and a 48 in take-up at the dead man.
     ''' </summary>
     Private Shared Function OpenMain() As Mainmenu
-        SetGlobal("OutputPath", "")
-        Dim m As Mainmenu = ProgramMainWindow()
-        FormDriver.Answer(Sub()
-                              m.Show()
-                              Application.DoEvents()
-                          End Sub)
-        m.CurrentRiser.Diameters.Add(0, 3)
-        m.CurrentRiser.Diameters.Add(100, 3)
-        m.CurrentRiser.Thickness.Add(0, 0.375)
-        m.CurrentRiser.Thickness.Add(100, 0.375)
-        m.CurrentRiser.Stack_Ht = 100
-        m.Units = "ENGLISH"
+        Dim m As Mainmenu = EditorDriver.OpenMain("ENGLISH", 100)
         Dim Guys As New clsGuySys
         Dim DM As New clsDMSet
         DM.SetAll("Deadman Set #1", 1, New ArrayList From {62.5, 62.5, 62.5}, New ArrayList From {0.0, 0.0, 0.0}, New ArrayList From {0.0, 120.0, 240.0})
@@ -78,21 +54,17 @@ Public Class GuyHardwareTests
         Return m
     End Function
 
-    Private Shared Sub CloseMain(ByVal m As Mainmenu)
-        FormDriver.Answer(Sub() m.Dispose())
-    End Sub
-
     ''' <summary>Writes the model to a temporary file and reads it back into a new collection.</summary>
     Private Shared Function SaveAndReopen(ByVal m As Mainmenu) As Riser.clsRiser
         Dim path As String = IO.Path.GetTempFileName()
         Try
-            SetGlobal("OutputPath", path)
+            GS("OutputPath") = path
             m.Risers.FileIO("WRITE")
             Dim back As New Riser.clsRiser_Collection
             back.FileIO("READ")
             Return back(0)
         Finally
-            SetGlobal("OutputPath", "")
+            GS("OutputPath") = ""
             IO.File.Delete(path)
         End Try
     End Function
@@ -128,10 +100,6 @@ Public Class GuyHardwareTests
             t.Dispose()
         End Try
     End Sub
-
-    Private Shared Function Cell(ByVal f As Form, ByVal grid As String, ByVal col As String, ByVal row As Integer) As DataGridViewCell
-        Return FormDriver.Find(Of DataGridView)(f, grid).Item(col, row)
-    End Function
 
     ''' <summary>
     ''' Job 41: the hardware editor opens from its menu item on the model's guys and shows them (one

@@ -7,26 +7,6 @@ Imports System.Threading
 ''' </summary>
 Public Class ReportJobsTests
 
-    Private Shared Function NewMainmenu() As BribeLor.Mainmenu
-        GS("IsLicensed") = True
-        Dim mm As BribeLor.Mainmenu = Nothing
-        FormDriver.Answer(Sub()
-                              mm = New BribeLor.Mainmenu
-                              mm.Show()
-                              Pump(Function() Not mm.IsLoading, 10000)
-                          End Sub,
-                          Repeat(Sub(f)
-                                     If f.Name <> "frmLimitedDemo" Then f.Close() : Return
-                                     FormDriver.Find(Of RadioButton)(f, "rdNew").Checked = True
-                                     FormDriver.Find(Of Button)(f, "btnOk").PerformClick()
-                                 End Sub))
-        Return mm
-    End Function
-
-    Private Shared Function Repeat(answer As Action(Of Form)) As Action(Of Form)()
-        Return Enumerable.Repeat(answer, 20).ToArray()
-    End Function
-
     Private Shared Function DialogText(f As Form) As String
         Dim mf = f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
         If mf IsNot Nothing Then Return CStr(mf.GetValue(f))
@@ -34,43 +14,6 @@ Public Class ReportJobsTests
         Return f.Text
     End Function
 
-    Private Shared Function Member(f As Object, name As String) As Object
-        Return f.GetType().GetProperty(name, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic).GetValue(f)
-    End Function
-
-    Private Shared Property GS(name As String) As Object
-        Get
-            Return GetType(BribeLor.Mainmenu).Assembly.GetType("AppState.GlobalState").GetField(name, BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic).GetValue(Nothing)
-        End Get
-        Set(value As Object)
-            GetType(BribeLor.Mainmenu).Assembly.GetType("AppState.GlobalState").GetField(name, BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic).SetValue(Nothing, value)
-        End Set
-    End Property
-
-    Private Shared Function Pump(cond As Func(Of Boolean), ms As Integer) As Boolean
-        Dim sw = Stopwatch.StartNew()
-        While sw.ElapsedMilliseconds < ms
-            Application.DoEvents()
-            If cond() Then Return True
-            Thread.Sleep(20)
-        End While
-        Return cond()
-    End Function
-
-
-    Private Shared Sub BuildStack(mm As BribeLor.Mainmenu, od As Double)
-        Dim ht As Double = BribeLor.SecuritySoftware.Demo_Stack_Ht(mm.Units)
-        With mm.CurrentRiser
-            .Diameters.Clear()
-            .Diameters.Add(ht, od)
-            .Diameters.Add(0, od)
-            .Thickness.Clear()
-            .Thickness.Add(ht, 0.5)
-            .RisMatls.Clear()
-            .RisMatls.Add("A-36", ht, 490, 650, 28800, 26100000.0, 16000, 0.0000077, 70, 36000, 29000000.0, 21600, 0.0000064, 58000, 58000)
-            .Stack_Ht = ht
-        End With
-    End Sub
 
     ''' <summary>A model with a single base plate of OD 60 in, ID 48 in and 8 bolts.</summary>
     Private Shared Function DampPad(mm As BribeLor.Mainmenu) As IxmeTo.Module_Damping.clsDampPadValretro
