@@ -53,6 +53,33 @@ Public Class EditorTests3
     End Sub
 
     ''' <summary>
+    ''' CICIND 2010 stress with a seismic code: the service combination D+W keeps its own factors (dead 1,
+    ''' wind 1), not those of the seismic combinations built after it from the same factor list.
+    ''' </summary>
+    <Fact>
+    Public Sub CicindServiceWindCombinationKeepsItsFactors()
+        Dim m As Mainmenu = OpenMain()
+        Try
+            Dim r = m.CurrentRiser
+            r.RisMatls.Add("A36", 50, 490, 70, 36000, 29000000.0, 20000, 0.0000065, 70, 36000, 29000000.0, 20000, 0.0000065, 58000, 58000)
+            r.RisSupports.Add("Base", 0, 1, 1, 1, 1, 1, 1, 0)
+            m.Risers.Codes.Stress = "Code_Stress_CICIND10"
+            m.Risers.Codes.Seismic = "Code_Seismic_IBC12"
+            ' Kept as a manual set on OK, so the model holds the combinations the code built.
+            Dim extra = Drive(Sub() Menu(m, "mnuLoadCombo").PerformClick(),
+                              Sub(f)
+                                  FormDriver.Find(Of RadioButton)(f, "rdManual").Checked = True
+                                  Click(f, "btnOk")
+                              End Sub)
+            Assert.Empty(extra)
+            Dim dw = m.Risers.LoadCombos.Cast(Of Meca_Loading.clsLoadCombo).Single(Function(c) c.Desc_Long = "D+W")
+            Assert.Equal({1.0, 1.0, 0.0}, {dw.Load_Factors.Get_Factor("Dead"), dw.Load_Factors.Get_Factor("Wind"), dw.Load_Factors.Get_Factor("Seismic")})
+        Finally
+            CloseMain(m)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Job 20: strakes chosen without strake data are refused with the code's message, as is a strake
     ''' of zero width; the standard strake of the 50 ft stack of 3 ft diameter (top 50 ft, bottom
     ''' 2/3 x 50 = 33.333 ft, pitch 5 x 3 = 15 ft, width 0.1 x 36 = 3.6 in, 0.109 in thick, shape
