@@ -44,24 +44,6 @@ Public Class DrawingTests
         Return vp.Entities.Where(Function(e) e.LayerName = layer).ToList()
     End Function
 
-    Private Shared Function TextIndex(ByVal vp As ViewportLayout, ByVal part As String) As Integer
-        For i As Integer = 0 To vp.Entities.Count - 1
-            If TypeOf vp.Entities(i) Is Text AndAlso CType(vp.Entities(i), Text).TextString.Contains(part) Then Return i
-        Next
-        Return -1
-    End Function
-
-    ''' <summary>The screen point of a point of the XY plane, solved from three ScreenToPlane answers.</summary>
-    Private Shared Function ScreenOf(ByVal vp As ViewportLayout, ByVal p As Point3D) As Point
-        Dim o As Point3D = Nothing, ex As Point3D = Nothing, ey As Point3D = Nothing
-        vp.ScreenToPlane(New Point(0, 0), Plane.XY, o)
-        vp.ScreenToPlane(New Point(1, 0), Plane.XY, ex)
-        vp.ScreenToPlane(New Point(0, 1), Plane.XY, ey)
-        Dim a As Double = ex.X - o.X, b As Double = ey.X - o.X, c As Double = ex.Y - o.Y, d As Double = ey.Y - o.Y
-        Dim det As Double = a * d - b * c, rx As Double = p.X - o.X, ry As Double = p.Y - o.Y
-        Return New Point(CInt((d * rx - b * ry) / det), CInt((a * ry - c * rx) / det))
-    End Function
-
     ''' <summary>Raises a mouse event of the viewport, as the control does for the user.</summary>
     Private Shared Sub Mouse(ByVal vp As ViewportLayout, ByVal onEvent As String, ByVal at As Point, Optional ByVal clicks As Integer = 1)
         GetType(Control).GetMethod(onEvent, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(vp, New Object() {New MouseEventArgs(MouseButtons.Left, clicks, at.X, at.Y, 0)})

@@ -250,4 +250,23 @@ Public Module EditorDriver
             Return rtb.Text
         End Using
     End Function
+
+    ''' <summary>The index of the first text entity of the viewport holding the given text, or -1.</summary>
+    Public Function TextIndex(ByVal vp As devDept.Eyeshot.ViewportLayout, ByVal part As String) As Integer
+        For i As Integer = 0 To vp.Entities.Count - 1
+            If TypeOf vp.Entities(i) Is devDept.Eyeshot.Entities.Text AndAlso CType(vp.Entities(i), devDept.Eyeshot.Entities.Text).TextString.Contains(part) Then Return i
+        Next
+        Return -1
+    End Function
+
+    ''' <summary>The screen point of a point of the XY plane, solved from three ScreenToPlane answers.</summary>
+    Public Function ScreenOf(ByVal vp As devDept.Eyeshot.ViewportLayout, ByVal p As devDept.Geometry.Point3D) As Point
+        Dim o As devDept.Geometry.Point3D = Nothing, ex As devDept.Geometry.Point3D = Nothing, ey As devDept.Geometry.Point3D = Nothing
+        vp.ScreenToPlane(New Point(0, 0), devDept.Geometry.Plane.XY, o)
+        vp.ScreenToPlane(New Point(1, 0), devDept.Geometry.Plane.XY, ex)
+        vp.ScreenToPlane(New Point(0, 1), devDept.Geometry.Plane.XY, ey)
+        Dim a As Double = ex.X - o.X, b As Double = ey.X - o.X, c As Double = ex.Y - o.Y, d As Double = ey.Y - o.Y
+        Dim det As Double = a * d - b * c, rx As Double = p.X - o.X, ry As Double = p.Y - o.Y
+        Return New Point(CInt((d * rx - b * ry) / det), CInt((a * ry - c * rx) / det))
+    End Function
 End Module
